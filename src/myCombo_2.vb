@@ -44,7 +44,7 @@ Public Class myCombo_2
                 vpole11(vvj, vvi) = vvs1
             Next vvi
         Next vvj
-        M12.fPriv3_Main(vpole10, , vSizePole2, simvol)
+        M12.fPriv3_Main(vpole10, Nothing, vSizePole2, simvol)
         ' vpole11 is always analysed for "+", whatever simvol is, while vpole10 uses simvol.
         M12.fPriv3_Main(vpole11, vpole12, vSizePole2, "+")
         Erase vpole3_1, vpole3_2, vpole4_1, vpole4_2, vpole5_1, vpole5_2, _

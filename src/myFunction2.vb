@@ -1341,7 +1341,7 @@ Public Class myFunction2
     ''' 6 changes the vPozicProtivnik20 test. 0, 1, 8 and 9 add the vPozicProtivnik26 table, and 4
     ''' and 5 add the single-partner rule.
     ''' </summary>
-    Public Function fNotToLoseAdvantage(ByVal vPos As Int32, ByVal vPosB As Int32, ByVal vPosB2 As Int32, ByVal vType As Int32) As Boolean
+    Public Function fNotToLoseAdvantage(ByVal vPos As Int32, Optional ByVal vPosB As Int32 = -1, Optional ByVal vPosB2 As Int32 = -1, Optional ByVal vType As Int32 = 0) As Boolean
         Dim v41_1 As Int32
         Dim v1 As Int32, v2_ As Int32
         Dim v20_1 As Int32, v20_2 As Int32, v22_1 As Int32
@@ -1612,7 +1612,7 @@ maz4567:
     ''' would reject the cell there returns True here, and False means no rule fired. The vpole
     ''' tests at the top are not all inverted.
     ''' </summary>
-    Public Function fAdvantage_prize(ByVal vPos As Int32, ByVal vPosB As Int32, ByVal vPosB2 As Int32, ByVal vType As Int32) As Boolean
+    Public Function fAdvantage_prize(ByVal vPos As Int32, Optional ByVal vPosB As Int32 = -1, Optional ByVal vPosB2 As Int32 = -1, Optional ByVal vType As Int32 = 0) As Boolean
         Dim v41_1 As Int32
         Dim v1 As Int32, v2_ As Int32
         Dim v20_1 As Int32, v20_2 As Int32, v22_1 As Int32

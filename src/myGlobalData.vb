@@ -644,11 +644,12 @@ Module myGlobalData
                     vpole1(vvj, vvi) = vsimvol1
                 End If
                 If vsimvol1 = "+" Then vpole1(vvj, vvi) = vsimvol1
-                ' A '_' marks the right edge of the board. The size becomes that column index plus
-                ' one, the array is recreated empty, and reading restarts from the top of the
-                ' file. Rows already read are therefore read again at the new size.
+                ' A '_' marks the right edge of the board: its column is the first one outside the
+                ' board, so the size becomes that column index, the array is recreated empty, and
+                ' reading restarts from the top of the file. Rows already read are therefore read
+                ' again at the new size.
                 If vsimvol1 = "_" Then
-                    vSizePole1 = vvi + 1
+                    vSizePole1 = vvi
                     ReDim vpole1(vSizePole1 - 1, vSizePole1 - 1)
                     ' The stream is closed here because the restart at label 1 opens a new one
                     ' over the same file.

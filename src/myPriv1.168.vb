@@ -663,7 +663,7 @@ Partial Public Class myPriv1
     ''' </summary>
     Private Sub f3_Advantage_prize_6()
         Dim h, i, k, j As Integer
-        Dim vY1, vY2, vY3, vY4, vY5, vVid1, vKlass1, vKlass2, vKlass3, vClass4 As Integer
+        Dim vY1, vY2, vY3, vY4, vY5, vY6, vVid1, vKlass1, vKlass2, vKlass3, vClass4 As Integer
         Dim vNo2, vNo3, vNo4, vNo5, vNo6, vNo7, vNo8, vNo9, vNo10, vNo11, vNo12, vNo13 As Integer
 
 

@@ -159,7 +159,7 @@ Partial Public Class myPriv1
                                                                                         If p9 = 1 Then
                                                                                             Select Case True
                                                                                                 Case True
-                                                                                                    For f = 0 To vNumPozicIgrok12 - 1
+                                                                                                    For f As Integer = 0 To vNumPozicIgrok12 - 1
                                                                                                         Dim a22, a26, a32, a42, a52, a62 As Integer
                                                                                                         ' The second table-12 row is anchored at a10, column
                                                                                                         ' 1 of the second table-24 row. Its columns 1 to 3
@@ -597,7 +597,7 @@ Partial Public Class myPriv1
                                                                                         If p9 = 1 Then
                                                                                             Select Case True
                                                                                                 Case True
-                                                                                                    For f = 0 To vNumPozicProtivnik12 - 1
+                                                                                                    For f As Integer = 0 To vNumPozicProtivnik12 - 1
                                                                                                         Dim a22, a26, a32, a42, a52, a62 As Integer
                                                                                                         Select Case vPozicProtivnik12(f, 0)
                                                                                                             Case a10

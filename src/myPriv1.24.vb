@@ -36,7 +36,7 @@ Partial Public Class myPriv1
                 If Not f2.fAdvantage_loss(j) Then
 
                     ' The whole vPozicIgrok13 table is rescanned for every outer row that passed.
-                    For f = 0 To vNumPozicIgrok13 - 1
+                    For f As Integer = 0 To vNumPozicIgrok13 - 1
 
                         Dim m As Integer
                         Dim n1 As Integer
@@ -365,7 +365,7 @@ Partial Public Class myPriv1
                 ' scanned.
                 If Not f2.fAdvantage_prize_4Z(j) Then
 
-                    For f = 0 To vNumPozicProtivnik13 - 1
+                    For f As Integer = 0 To vNumPozicProtivnik13 - 1
 
                         Dim m As Integer
                         Dim n1 As Integer

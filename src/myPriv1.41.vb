@@ -31,38 +31,37 @@ Partial Public Class myPriv1
 		' -1), so nothing can match.
 		If n = 2 Then
 			
-			With myGlobalData
 				
 				' Each 24 row gives the start square bn in column 0, the pair av, be in columns 2
 				' and 3, and three squares in columns 1, 4 and 5 that must pass the check. The
 				' array needs at least 6 columns.
-				For bu = 0 To .vNumPozicIgrok24 - 1
+				For bu = 0 To myGlobalData.vNumPozicIgrok24 - 1
 					
-					h = .vPozicIgrok24(bu, 1)
-					y = .vPozicIgrok24(bu, 4)
-					ak = .vPozicIgrok24(bu, 5)
-					av = .vPozicIgrok24(bu, 2)
-					be = .vPozicIgrok24(bu, 3)
-					bn = .vPozicIgrok24(bu, 0)
+					h = myGlobalData.vPozicIgrok24(bu, 1)
+					y = myGlobalData.vPozicIgrok24(bu, 4)
+					ak = myGlobalData.vPozicIgrok24(bu, 5)
+					av = myGlobalData.vPozicIgrok24(bu, 2)
+					be = myGlobalData.vPozicIgrok24(bu, 3)
+					bn = myGlobalData.vPozicIgrok24(bu, 0)
 					
 					' VB's And evaluates both operands, so all three checks run even after one has
 					' failed. The same holds for every And chain below, including the final
 					' condition, where fCheck_DangerousCagesAtDagger(bn) is called even when Igrok
 					' is "0".
-					If Not .f2.fAdvantage_loss(h) And Not .f2.fAdvantage_loss(y) And Not .f2.fAdvantage_loss(ak) Then
+					If Not myGlobalData.f2.fAdvantage_loss(h) And Not myGlobalData.f2.fAdvantage_loss(y) And Not myGlobalData.f2.fAdvantage_loss(ak) Then
 						
-						For bv = 0 To .vNumPozicIgrok27 - 1
+						For bv = 0 To myGlobalData.vNumPozicIgrok27 - 1
 							
 							' The 27 table is read up to column 4, so it needs at least 5 columns.
-							i = .vPozicIgrok27(bv, 0)
+							i = myGlobalData.vPozicIgrok27(bv, 0)
 							Select Case i
 								Case bn
 									
-									o = .vPozicIgrok27(bv, 0)
-									aa = .vPozicIgrok27(bv, 1)
-									am = .vPozicIgrok27(bv, 2)
-									ax = .vPozicIgrok27(bv, 3)
-									bg = .vPozicIgrok27(bv, 4)
+									o = myGlobalData.vPozicIgrok27(bv, 0)
+									aa = myGlobalData.vPozicIgrok27(bv, 1)
+									am = myGlobalData.vPozicIgrok27(bv, 2)
+									ax = myGlobalData.vPozicIgrok27(bv, 3)
+									bg = myGlobalData.vPozicIgrok27(bv, 4)
 									
 									' A 27 row whose columns 3 and 4 form the same pair as av, be,
 									' in either order, is skipped. Every other row goes on.
@@ -75,17 +74,17 @@ Partial Public Class myPriv1
 										' gives three squares in columns 1 to 3 and a further
 										' square in column 4, and the table needs at least 5
 										' columns.
-										For by = 0 To .vNumPozicIgrok31 - 1
+										For by = 0 To myGlobalData.vNumPozicIgrok31 - 1
 											
-											i = .vPozicIgrok31(by, 0)
+											i = myGlobalData.vPozicIgrok31(by, 0)
 											Select Case i
 												Case bn
 													
-													s = .vPozicIgrok31(by, 0)
-													ae = .vPozicIgrok31(by, 1)
-													ap = .vPozicIgrok31(by, 2)
-													ay = .vPozicIgrok31(by, 3)
-													bh = .vPozicIgrok31(by, 4)
+													s = myGlobalData.vPozicIgrok31(by, 0)
+													ae = myGlobalData.vPozicIgrok31(by, 1)
+													ap = myGlobalData.vPozicIgrok31(by, 2)
+													ay = myGlobalData.vPozicIgrok31(by, 3)
+													bh = myGlobalData.vPozicIgrok31(by, 4)
 													
 													' bh must differ from all four squares of the two
 													' pairs found so far.
@@ -95,17 +94,17 @@ Partial Public Class myPriv1
 														' the by row itself. That row has bi = bh and fails
 														' the next test, so only a second row with a
 														' different column 4 square goes on.
-														For bw = 0 To .vNumPozicIgrok31 - 1
+														For bw = 0 To myGlobalData.vNumPozicIgrok31 - 1
 															
-															i = .vPozicIgrok31(bw, 0)
+															i = myGlobalData.vPozicIgrok31(bw, 0)
 															Select Case i
 																Case bn
 																	
-																	t = .vPozicIgrok31(bw, 0)
-																	af = .vPozicIgrok31(bw, 1)
-																	aq = .vPozicIgrok31(bw, 2)
-																	az = .vPozicIgrok31(bw, 3)
-																	bi = .vPozicIgrok31(bw, 4)
+																	t = myGlobalData.vPozicIgrok31(bw, 0)
+																	af = myGlobalData.vPozicIgrok31(bw, 1)
+																	aq = myGlobalData.vPozicIgrok31(bw, 2)
+																	az = myGlobalData.vPozicIgrok31(bw, 3)
+																	bi = myGlobalData.vPozicIgrok31(bw, 4)
 																	
 																	' bi must also differ from bh, so the two 31 rows
 																	' have different column 4 squares.
@@ -113,17 +112,17 @@ Partial Public Class myPriv1
 																		
 																		' This 27 row is keyed on aa or am from the first 27
 																		' row, not on bn.
-																		For bs = 0 To .vNumPozicIgrok27 - 1
+																		For bs = 0 To myGlobalData.vNumPozicIgrok27 - 1
 																			
-																			i = .vPozicIgrok27(bs, 0)
+																			i = myGlobalData.vPozicIgrok27(bs, 0)
 																			Select Case i
 																				Case aa, am
 																					
-																					u = .vPozicIgrok27(bs, 0)
-																					ag = .vPozicIgrok27(bs, 1)
-																					ar = .vPozicIgrok27(bs, 2)
-																					ba = .vPozicIgrok27(bs, 3)
-																					bj = .vPozicIgrok27(bs, 4)
+																					u = myGlobalData.vPozicIgrok27(bs, 0)
+																					ag = myGlobalData.vPozicIgrok27(bs, 1)
+																					ar = myGlobalData.vPozicIgrok27(bs, 2)
+																					ba = myGlobalData.vPozicIgrok27(bs, 3)
+																					bj = myGlobalData.vPozicIgrok27(bs, 4)
 																					
 																					' The pair ba, bj is rejected if it repeats either
 																					' earlier pair in either order, or if either square
@@ -159,41 +158,41 @@ Partial Public Class myPriv1
 																							' The 12 table is read up to column 5, so it needs
 																							' at least 6 columns. This row is keyed on u, the
 																							' key of the current 27 row.
-																							For bt = 0 To .vNumPozicIgrok12 - 1
+																							For bt = 0 To myGlobalData.vNumPozicIgrok12 - 1
 																								
-																								i = .vPozicIgrok12(bt, 0)
+																								i = myGlobalData.vPozicIgrok12(bt, 0)
 																								Select Case i
 																									Case u
 																										
-																										v = .vPozicIgrok12(bt, 0)
-																										ah = .vPozicIgrok12(bt, 1)
-																										[as] = .vPozicIgrok12(bt, 2)
-																										bb = .vPozicIgrok12(bt, 3)
-																										bk = .vPozicIgrok12(bt, 4)
-																										bo = .vPozicIgrok12(bt, 5)
+																										v = myGlobalData.vPozicIgrok12(bt, 0)
+																										ah = myGlobalData.vPozicIgrok12(bt, 1)
+																										[as] = myGlobalData.vPozicIgrok12(bt, 2)
+																										bb = myGlobalData.vPozicIgrok12(bt, 3)
+																										bk = myGlobalData.vPozicIgrok12(bt, 4)
+																										bo = myGlobalData.vPozicIgrok12(bt, 5)
 																										
-																										If Not .f2.fAdvantage_loss(bk) And Not .f2.fAdvantage_loss(bo) Then
+																										If Not myGlobalData.f2.fAdvantage_loss(bk) And Not myGlobalData.f2.fAdvantage_loss(bo) Then
 																											
 																											' The 15 table is read up to column 7, so it needs
 																											' at least 8 columns. bp comes from column 3, while
 																											' bc and bl come from columns 6 and 7.
-																											For bx = 0 To .vNumPozicIgrok15 - 1
+																											For bx = 0 To myGlobalData.vNumPozicIgrok15 - 1
 																												
-																												i = .vPozicIgrok15(bx, 0)
+																												i = myGlobalData.vPozicIgrok15(bx, 0)
 																												Select Case i
 																													Case ag, ar
 																														
-																														w = .vPozicIgrok15(bx, 0)
-																														ai = .vPozicIgrok15(bx, 1)
-																														at = .vPozicIgrok15(bx, 2)
-																														bc = .vPozicIgrok15(bx, 6)
-																														bl = .vPozicIgrok15(bx, 7)
-																														bp = .vPozicIgrok15(bx, 3)
+																														w = myGlobalData.vPozicIgrok15(bx, 0)
+																														ai = myGlobalData.vPozicIgrok15(bx, 1)
+																														at = myGlobalData.vPozicIgrok15(bx, 2)
+																														bc = myGlobalData.vPozicIgrok15(bx, 6)
+																														bl = myGlobalData.vPozicIgrok15(bx, 7)
+																														bp = myGlobalData.vPozicIgrok15(bx, 3)
 																														
 																														' bp must differ from av, be, bh, bi, ba and bj, and
 																														' the squares in columns 6 and 7 must both pass the
 																														' check.
-																														If bp <> av And bp <> be And bp <> bh And bp <> bi And bp <> ba And bp <> bj And Not .f2.fAdvantage_loss(bc) And Not .f2.fAdvantage_loss(bl) Then
+																														If bp <> av And bp <> be And bp <> bh And bp <> bi And bp <> ba And bp <> bj And Not myGlobalData.f2.fAdvantage_loss(bc) And Not myGlobalData.f2.fAdvantage_loss(bl) Then
 																															
 																															' i still holds the key of the 15 row read just
 																															' above, which the enclosing Case limits to ag or
@@ -221,24 +220,24 @@ Partial Public Class myPriv1
 																																
 																																' k, the unmatched one of ag and ar, must pass the
 																																' check before the second 12 scan starts.
-																																If Not .f2.fAdvantage_loss(k) Then
+																																If Not myGlobalData.f2.fAdvantage_loss(k) Then
 																																	
 																																	' The second 12 row is keyed on w, the key of the 15
 																																	' row.
-																																	For br = 0 To .vNumPozicIgrok12 - 1
+																																	For br = 0 To myGlobalData.vNumPozicIgrok12 - 1
 																																		
-																																		i = .vPozicIgrok12(br, 0)
+																																		i = myGlobalData.vPozicIgrok12(br, 0)
 																																		Select Case i
 																																			Case w
 																																				
-																																				x = .vPozicIgrok12(br, 0)
-																																				aj = .vPozicIgrok12(br, 1)
-																																				au = .vPozicIgrok12(br, 2)
-																																				bd = .vPozicIgrok12(br, 3)
-																																				bm = .vPozicIgrok12(br, 4)
-																																				bq = .vPozicIgrok12(br, 5)
+																																				x = myGlobalData.vPozicIgrok12(br, 0)
+																																				aj = myGlobalData.vPozicIgrok12(br, 1)
+																																				au = myGlobalData.vPozicIgrok12(br, 2)
+																																				bd = myGlobalData.vPozicIgrok12(br, 3)
+																																				bm = myGlobalData.vPozicIgrok12(br, 4)
+																																				bq = myGlobalData.vPozicIgrok12(br, 5)
 																																				
-																																				If Not .f2.fAdvantage_loss(bm) And Not .f2.fAdvantage_loss(bq) Then
+																																				If Not myGlobalData.f2.fAdvantage_loss(bm) And Not myGlobalData.f2.fAdvantage_loss(bq) Then
 																																					
 																																					' Links the first 12 row to the first 31 row. The
 																																					' first of ah, as, bb (tried in that order) that
@@ -384,7 +383,7 @@ Partial Public Class myPriv1
 																																							
 																																							If d = 1 Then
 																																								
-																																								If Not .f2.fAdvantage_loss(m) Then
+																																								If Not myGlobalData.f2.fAdvantage_loss(m) Then
 																																									
 																																									' Links to the second 31 row. al or aw must equal
 																																									' one of af, aq, az, with al tried before aw and af,
@@ -456,7 +455,7 @@ Partial Public Class myPriv1
 																																									
 																																									If e = 1 Then
 																																										
-																																										If Not .f2.fAdvantage_loss(an) Then
+																																										If Not myGlobalData.f2.fAdvantage_loss(an) Then
 																																											
 																																											' Links the second 12 row to p or ab. One of aj, au,
 																																											' bd must equal p or ab, and q is whichever of p, ab
@@ -527,7 +526,7 @@ Partial Public Class myPriv1
 																																											
 																																											If f = 1 Then
 																																												
-																																												If Not .f2.fAdvantage_loss(q) Then
+																																												If Not myGlobalData.f2.fAdvantage_loss(q) Then
 																																													
 																																													' Closes the chain back to the first 31 row. l or z
 																																													' must equal ac or ao. r is the other of l, z and ad
@@ -573,7 +572,7 @@ Partial Public Class myPriv1
 																																													
 																																													If g = 1 Then
 																																														
-																																														If Not .f2.fAdvantage_loss(r) And Not .f2.fAdvantage_loss(ad) Then
+																																														If Not myGlobalData.f2.fAdvantage_loss(r) And Not myGlobalData.f2.fAdvantage_loss(ad) Then
 																																															
 																																															' The move is taken only if fCourseIsResolved_2
 																																															' accepts bn and either Igrok is "+" with
@@ -581,12 +580,12 @@ Partial Public Class myPriv1
 																																															' is "0". Any other Igrok value rejects every
 																																															' candidate, and the scans carry on with the next
 																																															' rows.
-																																															If .f2.fCourseIsResolved_2(bn, n) And ((.Igrok = "+" And Not .f2.fCheck_DangerousCagesAtDagger(bn)) Or .Igrok = "0") Then
+																																															If myGlobalData.f2.fCourseIsResolved_2(bn, n) And ((myGlobalData.Igrok = "+" And Not myGlobalData.f2.fCheck_DangerousCagesAtDagger(bn)) Or myGlobalData.Igrok = "0") Then
 																																																
 																																																' Exit Sub leaves all eight scans at once, so later
 																																																' rows are never looked at even if they would also
 																																																' match.
-																																																.vPozicIgrok = bn
+																																																myGlobalData.vPozicIgrok = bn
 																																																vFlag3 = 1
 																																																Exit Sub
 																																																
@@ -664,84 +663,82 @@ Partial Public Class myPriv1
 					
 				Next bu
 				
-			End With
 			
 		ElseIf n = 1 Then
 			
 			' This branch follows the n = 2 branch step for step over the ...Protivnik tables. It
 			' uses the same column layout, the same link order and the same reuse of i. The two
 			' branches differ only in the tables, the check function and the final condition.
-			With myGlobalData
 				
-				For bu = 0 To .vNumPozicProtivnik24 - 1
+				For bu = 0 To myGlobalData.vNumPozicProtivnik24 - 1
 					
-					h = .vPozicProtivnik24(bu, 1)
-					y = .vPozicProtivnik24(bu, 4)
-					ak = .vPozicProtivnik24(bu, 5)
-					av = .vPozicProtivnik24(bu, 2)
-					be = .vPozicProtivnik24(bu, 3)
-					bn = .vPozicProtivnik24(bu, 0)
+					h = myGlobalData.vPozicProtivnik24(bu, 1)
+					y = myGlobalData.vPozicProtivnik24(bu, 4)
+					ak = myGlobalData.vPozicProtivnik24(bu, 5)
+					av = myGlobalData.vPozicProtivnik24(bu, 2)
+					be = myGlobalData.vPozicProtivnik24(bu, 3)
+					bn = myGlobalData.vPozicProtivnik24(bu, 0)
 					
 					' Here a square passes when fAdvantage_prize_4Z returns False. Every check in
 					' this branch uses that function.
-					If Not .f2.fAdvantage_prize_4Z(h) And Not .f2.fAdvantage_prize_4Z(y) And Not .f2.fAdvantage_prize_4Z(ak) Then
+					If Not myGlobalData.f2.fAdvantage_prize_4Z(h) And Not myGlobalData.f2.fAdvantage_prize_4Z(y) And Not myGlobalData.f2.fAdvantage_prize_4Z(ak) Then
 						
-						For bv = 0 To .vNumPozicProtivnik27 - 1
+						For bv = 0 To myGlobalData.vNumPozicProtivnik27 - 1
 							
-							i = .vPozicProtivnik27(bv, 0)
+							i = myGlobalData.vPozicProtivnik27(bv, 0)
 							Select Case i
 								Case bn
 									
-									o = .vPozicProtivnik27(bv, 0)
-									aa = .vPozicProtivnik27(bv, 1)
-									am = .vPozicProtivnik27(bv, 2)
-									ax = .vPozicProtivnik27(bv, 3)
-									bg = .vPozicProtivnik27(bv, 4)
+									o = myGlobalData.vPozicProtivnik27(bv, 0)
+									aa = myGlobalData.vPozicProtivnik27(bv, 1)
+									am = myGlobalData.vPozicProtivnik27(bv, 2)
+									ax = myGlobalData.vPozicProtivnik27(bv, 3)
+									bg = myGlobalData.vPozicProtivnik27(bv, 4)
 									
 									If (ax = av And bg = be) Or (ax = be And bg = av) Then
 									ElseIf True Then
 										
-										For by = 0 To .vNumPozicProtivnik31 - 1
+										For by = 0 To myGlobalData.vNumPozicProtivnik31 - 1
 											
-											i = .vPozicProtivnik31(by, 0)
+											i = myGlobalData.vPozicProtivnik31(by, 0)
 											Select Case i
 												Case bn
 													
-													s = .vPozicProtivnik31(by, 0)
-													ae = .vPozicProtivnik31(by, 1)
-													ap = .vPozicProtivnik31(by, 2)
-													ay = .vPozicProtivnik31(by, 3)
-													bh = .vPozicProtivnik31(by, 4)
+													s = myGlobalData.vPozicProtivnik31(by, 0)
+													ae = myGlobalData.vPozicProtivnik31(by, 1)
+													ap = myGlobalData.vPozicProtivnik31(by, 2)
+													ay = myGlobalData.vPozicProtivnik31(by, 3)
+													bh = myGlobalData.vPozicProtivnik31(by, 4)
 													
 													If bh <> av And bh <> be And bh <> ax And bh <> bg Then
 														
 														' As in the other branch, this scan can reach the by
 														' row itself, and that row fails because bi = bh.
-														For bw = 0 To .vNumPozicProtivnik31 - 1
+														For bw = 0 To myGlobalData.vNumPozicProtivnik31 - 1
 															
-															i = .vPozicProtivnik31(bw, 0)
+															i = myGlobalData.vPozicProtivnik31(bw, 0)
 															Select Case i
 																Case bn
 																	
-																	t = .vPozicProtivnik31(bw, 0)
-																	af = .vPozicProtivnik31(bw, 1)
-																	aq = .vPozicProtivnik31(bw, 2)
-																	az = .vPozicProtivnik31(bw, 3)
-																	bi = .vPozicProtivnik31(bw, 4)
+																	t = myGlobalData.vPozicProtivnik31(bw, 0)
+																	af = myGlobalData.vPozicProtivnik31(bw, 1)
+																	aq = myGlobalData.vPozicProtivnik31(bw, 2)
+																	az = myGlobalData.vPozicProtivnik31(bw, 3)
+																	bi = myGlobalData.vPozicProtivnik31(bw, 4)
 																	
 																	If bi <> av And bi <> be And bi <> ax And bi <> bg And bi <> bh Then
 																		
-																		For bs = 0 To .vNumPozicProtivnik27 - 1
+																		For bs = 0 To myGlobalData.vNumPozicProtivnik27 - 1
 																			
-																			i = .vPozicProtivnik27(bs, 0)
+																			i = myGlobalData.vPozicProtivnik27(bs, 0)
 																			Select Case i
 																				Case aa, am
 																					
-																					u = .vPozicProtivnik27(bs, 0)
-																					ag = .vPozicProtivnik27(bs, 1)
-																					ar = .vPozicProtivnik27(bs, 2)
-																					ba = .vPozicProtivnik27(bs, 3)
-																					bj = .vPozicProtivnik27(bs, 4)
+																					u = myGlobalData.vPozicProtivnik27(bs, 0)
+																					ag = myGlobalData.vPozicProtivnik27(bs, 1)
+																					ar = myGlobalData.vPozicProtivnik27(bs, 2)
+																					ba = myGlobalData.vPozicProtivnik27(bs, 3)
+																					bj = myGlobalData.vPozicProtivnik27(bs, 4)
 																					
 																					If (ba = av And bj = be) Or (ba = be And bj = av) Or (ba = ax And bj = bg) Or (ba = bg And bj = ax) Or (ba = ax And bj = bg) Or (ba = bg And bj = ax) Then
 																					ElseIf ba <> bh And bj <> bh Then
@@ -767,35 +764,35 @@ Partial Public Class myPriv1
 																						
 																						If a = 1 Then
 																							
-																							For bt = 0 To .vNumPozicProtivnik12 - 1
+																							For bt = 0 To myGlobalData.vNumPozicProtivnik12 - 1
 																								
-																								i = .vPozicProtivnik12(bt, 0)
+																								i = myGlobalData.vPozicProtivnik12(bt, 0)
 																								Select Case i
 																									Case u
 																										
-																										v = .vPozicProtivnik12(bt, 0)
-																										ah = .vPozicProtivnik12(bt, 1)
-																										[as] = .vPozicProtivnik12(bt, 2)
-																										bb = .vPozicProtivnik12(bt, 3)
-																										bk = .vPozicProtivnik12(bt, 4)
-																										bo = .vPozicProtivnik12(bt, 5)
+																										v = myGlobalData.vPozicProtivnik12(bt, 0)
+																										ah = myGlobalData.vPozicProtivnik12(bt, 1)
+																										[as] = myGlobalData.vPozicProtivnik12(bt, 2)
+																										bb = myGlobalData.vPozicProtivnik12(bt, 3)
+																										bk = myGlobalData.vPozicProtivnik12(bt, 4)
+																										bo = myGlobalData.vPozicProtivnik12(bt, 5)
 																										
-																										If Not .f2.fAdvantage_prize_4Z(bk) And Not .f2.fAdvantage_prize_4Z(bo) Then
+																										If Not myGlobalData.f2.fAdvantage_prize_4Z(bk) And Not myGlobalData.f2.fAdvantage_prize_4Z(bo) Then
 																											
-																											For bx = 0 To .vNumPozicProtivnik15 - 1
+																											For bx = 0 To myGlobalData.vNumPozicProtivnik15 - 1
 																												
-																												i = .vPozicProtivnik15(bx, 0)
+																												i = myGlobalData.vPozicProtivnik15(bx, 0)
 																												Select Case i
 																													Case ag, ar
 																														
-																														w = .vPozicProtivnik15(bx, 0)
-																														ai = .vPozicProtivnik15(bx, 1)
-																														at = .vPozicProtivnik15(bx, 2)
-																														bc = .vPozicProtivnik15(bx, 6)
-																														bl = .vPozicProtivnik15(bx, 7)
-																														bp = .vPozicProtivnik15(bx, 3)
+																														w = myGlobalData.vPozicProtivnik15(bx, 0)
+																														ai = myGlobalData.vPozicProtivnik15(bx, 1)
+																														at = myGlobalData.vPozicProtivnik15(bx, 2)
+																														bc = myGlobalData.vPozicProtivnik15(bx, 6)
+																														bl = myGlobalData.vPozicProtivnik15(bx, 7)
+																														bp = myGlobalData.vPozicProtivnik15(bx, 3)
 																														
-																														If bp <> av And bp <> be And bp <> bh And bp <> bi And bp <> ba And bp <> bj And Not .f2.fAdvantage_prize_4Z(bc) And Not .f2.fAdvantage_prize_4Z(bl) Then
+																														If bp <> av And bp <> be And bp <> bh And bp <> bi And bp <> ba And bp <> bj And Not myGlobalData.f2.fAdvantage_prize_4Z(bc) And Not myGlobalData.f2.fAdvantage_prize_4Z(bl) Then
 																															
 																															' i still holds the 15 row's key, so this block has
 																															' to stay above the br scan, which writes i again.
@@ -818,22 +815,22 @@ Partial Public Class myPriv1
 																															
 																															If b = 1 Then
 																																
-																																If Not .f2.fAdvantage_prize_4Z(k) Then
+																																If Not myGlobalData.f2.fAdvantage_prize_4Z(k) Then
 																																	
-																																	For br = 0 To .vNumPozicProtivnik12 - 1
+																																	For br = 0 To myGlobalData.vNumPozicProtivnik12 - 1
 																																		
-																																		i = .vPozicProtivnik12(br, 0)
+																																		i = myGlobalData.vPozicProtivnik12(br, 0)
 																																		Select Case i
 																																			Case w
 																																				
-																																				x = .vPozicProtivnik12(br, 0)
-																																				aj = .vPozicProtivnik12(br, 1)
-																																				au = .vPozicProtivnik12(br, 2)
-																																				bd = .vPozicProtivnik12(br, 3)
-																																				bm = .vPozicProtivnik12(br, 4)
-																																				bq = .vPozicProtivnik12(br, 5)
+																																				x = myGlobalData.vPozicProtivnik12(br, 0)
+																																				aj = myGlobalData.vPozicProtivnik12(br, 1)
+																																				au = myGlobalData.vPozicProtivnik12(br, 2)
+																																				bd = myGlobalData.vPozicProtivnik12(br, 3)
+																																				bm = myGlobalData.vPozicProtivnik12(br, 4)
+																																				bq = myGlobalData.vPozicProtivnik12(br, 5)
 																																				
-																																				If Not .f2.fAdvantage_prize_4Z(bm) And Not .f2.fAdvantage_prize_4Z(bq) Then
+																																				If Not myGlobalData.f2.fAdvantage_prize_4Z(bm) And Not myGlobalData.f2.fAdvantage_prize_4Z(bq) Then
 																																					
 																																					' Same link rule and tie order as the first 12 row
 																																					' to first 31 row link in the n = 2 branch.
@@ -969,7 +966,7 @@ Partial Public Class myPriv1
 																																							
 																																							If d = 1 Then
 																																								
-																																								If Not .f2.fAdvantage_prize_4Z(m) Then
+																																								If Not myGlobalData.f2.fAdvantage_prize_4Z(m) Then
 																																									
 																																									e = 0
 																																									If e = 0 Then
@@ -1034,7 +1031,7 @@ Partial Public Class myPriv1
 																																									
 																																									If e = 1 Then
 																																										
-																																										If Not .f2.fAdvantage_prize_4Z(an) Then
+																																										If Not myGlobalData.f2.fAdvantage_prize_4Z(an) Then
 																																											
 																																											f = 0
 																																											If f = 0 Then
@@ -1099,7 +1096,7 @@ Partial Public Class myPriv1
 																																											
 																																											If f = 1 Then
 																																												
-																																												If Not .f2.fAdvantage_prize_4Z(q) Then
+																																												If Not myGlobalData.f2.fAdvantage_prize_4Z(q) Then
 																																													
 																																													g = 0
 																																													If g = 0 Then
@@ -1140,16 +1137,16 @@ Partial Public Class myPriv1
 																																													
 																																													If g = 1 Then
 																																														
-																																														If Not .f2.fAdvantage_prize_4Z(r) And Not .f2.fAdvantage_prize_4Z(ad) Then
+																																														If Not myGlobalData.f2.fAdvantage_prize_4Z(r) And Not myGlobalData.f2.fAdvantage_prize_4Z(ad) Then
 																																															
 																																															' Unlike the n = 2 branch, bn must be accepted by
 																																															' fCourseIsResolved_2 both for n = 1 and for 2.
-																																															If .f2.fCourseIsResolved_2(bn, n) And .f2.fCourseIsResolved_2(bn, 2) And ((.Igrok = "+" And Not .f2.fCheck_DangerousCagesAtDagger(bn)) Or .Igrok = "0") Then
+																																															If myGlobalData.f2.fCourseIsResolved_2(bn, n) And myGlobalData.f2.fCourseIsResolved_2(bn, 2) And ((myGlobalData.Igrok = "+" And Not myGlobalData.f2.fCheck_DangerousCagesAtDagger(bn)) Or myGlobalData.Igrok = "0") Then
 																																																
 																																																' The result goes into .vPozicIgrok here as well,
 																																																' and vFlag3 is set the same way as in the other
 																																																' branch.
-																																																.vPozicIgrok = bn
+																																																myGlobalData.vPozicIgrok = bn
 																																																vFlag3 = 1
 																																																Exit Sub
 																																																
@@ -1227,7 +1224,6 @@ Partial Public Class myPriv1
 					
 				Next bu
 				
-			End With
 			
 		End If
 		

@@ -17,14 +17,13 @@ Partial Public Class myPriv1
             ' dimension makes the indexing throw IndexOutOfRangeException.
             For i = 0 To myGlobalData.vNumPozicIgrok20 - 1
                 Dim vKlet20Igrok As Integer = myGlobalData.vPozicIgrok20(i, 0)
-                With myGlobalData
-                    Dim vClet20FromolPrize As Integer = .vPozicIgrok20(i, 1)
-                    Dim vKlet20StoronaKletk1 As Integer = .vPozicIgrok20(i, 3)
-                    Dim vKlet20StoronaKletk2 As Integer = .vPozicIgrok20(i, 4)
-                    Dim vKlet20StoronaKletk3 As Integer = .vPozicIgrok20(i, 5)
+                    Dim vClet20FromolPrize As Integer = myGlobalData.vPozicIgrok20(i, 1)
+                    Dim vKlet20StoronaKletk1 As Integer = myGlobalData.vPozicIgrok20(i, 3)
+                    Dim vKlet20StoronaKletk2 As Integer = myGlobalData.vPozicIgrok20(i, 4)
+                    Dim vKlet20StoronaKletk3 As Integer = myGlobalData.vPozicIgrok20(i, 5)
                     ' Column 1 of the row-i entry is tested first, so a failing entry skips all
                     ' the nested scans.
-                    If Not (.f2.fAdvantage_loss(vClet20FromolPrize)) Then
+                    If Not (myGlobalData.f2.fAdvantage_loss(vClet20FromolPrize)) Then
                         Dim j As Integer
                         ' Every row of the 24 table is scanned, and only entries on the same cell
                         ' (column 0) as row i are used.
@@ -44,25 +43,25 @@ Partial Public Class myPriv1
                                 ' two different sides of the row-i entry, in either order. And
                                 ' binds tighter than Or, so "0" passes whatever column 6 holds,
                                 ' while "+" passes only when column 6 is 0.
-                                If (((vKlet24StoronaKletk1 = vKlet20StoronaKletk1) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk2)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk2) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk1)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk1) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk3)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk3) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk1)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk2) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk3)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk3) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk2))) And Not (.f2.fAdvantage_loss(vKlet24FromolPrize1)) And Not (.f2.fAdvantage_loss(vClet24FromolPrize2)) And ((.Igrok = "0") Or (.Igrok = "+") And (vOnlyLevel3Working3 = 0)) Then
+                                If (((vKlet24StoronaKletk1 = vKlet20StoronaKletk1) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk2)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk2) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk1)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk1) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk3)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk3) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk1)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk2) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk3)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk3) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk2))) And Not (myGlobalData.f2.fAdvantage_loss(vKlet24FromolPrize1)) And Not (myGlobalData.f2.fAdvantage_loss(vClet24FromolPrize2)) And ((myGlobalData.Igrok = "0") Or (myGlobalData.Igrok = "+") And (vOnlyLevel3Working3 = 0)) Then
                                     Dim k As Integer
-                                    For k = 0 To .vNumPozicIgrok15 - 1
-                                        Dim vKlet15Igrok As Integer = .vPozicIgrok15(k, 0)
+                                    For k = 0 To myGlobalData.vNumPozicIgrok15 - 1
+                                        Dim vKlet15Igrok As Integer = myGlobalData.vPozicIgrok15(k, 0)
                                         ' Column 1 of the row-j entry links to column 0 of a
                                         ' 15-table entry, and every matching k entry is tried.
                                         If vKlet15Igrok = vClet24FromolIgrok3 Then
-                                            Dim vKlet15Virt5 As Integer = .vPozicIgrok15(k, 0)
-                                            Dim vKlet15FromolPrize1 As Integer = .vPozicIgrok15(k, 1)
-                                            Dim vKlet15FromolPrize2 As Integer = .vPozicIgrok15(k, 2)
-                                            Dim vClet15Level4 As Integer = .vPozicIgrok15(k, 6)
-                                            Dim vClet15Level5 As Integer = .vPozicIgrok15(k, 7)
-                                            Dim vKlet15StoronaKletk3 As Integer = .vPozicIgrok15(k, 3)
+                                            Dim vKlet15Virt5 As Integer = myGlobalData.vPozicIgrok15(k, 0)
+                                            Dim vKlet15FromolPrize1 As Integer = myGlobalData.vPozicIgrok15(k, 1)
+                                            Dim vKlet15FromolPrize2 As Integer = myGlobalData.vPozicIgrok15(k, 2)
+                                            Dim vClet15Level4 As Integer = myGlobalData.vPozicIgrok15(k, 6)
+                                            Dim vClet15Level5 As Integer = myGlobalData.vPozicIgrok15(k, 7)
+                                            Dim vKlet15StoronaKletk3 As Integer = myGlobalData.vPozicIgrok15(k, 3)
                                             ' The row-k side in column 3 must be neither of the
                                             ' row-j sides. Columns 6 and 7 go through the _2
                                             ' variant of the check.
-                                            If (vKlet15StoronaKletk3 <> vKlet24StoronaKletk1) And (vKlet15StoronaKletk3 <> vKlet24StoronaKletk2) And Not (.f2.fAdvantage_loss_2(vClet15Level4)) And Not (.f2.fAdvantage_loss_2(vClet15Level5)) Then
+                                            If (vKlet15StoronaKletk3 <> vKlet24StoronaKletk1) And (vKlet15StoronaKletk3 <> vKlet24StoronaKletk2) And Not (myGlobalData.f2.fAdvantage_loss_2(vClet15Level4)) And Not (myGlobalData.f2.fAdvantage_loss_2(vClet15Level5)) Then
                                                 Dim l As Integer
-                                                For l = 0 To .vNumPozicIgrok24 - 1
+                                                For l = 0 To myGlobalData.vNumPozicIgrok24 - 1
                                                     Dim vKlet24Igrok3 As Integer = myGlobalData.vPozicIgrok24(l, 0)
                                                     ' Either cell of the row-k pair may match, and the
                                                     ' one that matches decides which other cell becomes
@@ -79,7 +78,7 @@ Partial Public Class myPriv1
                                                         ' only an entry on a different pair of sides goes on
                                                         ' to the checks.
                                                         If (((vKlet24StoronaKletk4 = vKlet24StoronaKletk1) And (vKlet24StoronaKletk5 = vKlet24StoronaKletk2)) Or ((vKlet24StoronaKletk4 = vKlet24StoronaKletk2) And (vKlet24StoronaKletk5 = vKlet24StoronaKletk1))) Then
-                                                        ElseIf (vKlet24StoronaKletk4 <> vKlet15StoronaKletk3) And (vKlet24StoronaKletk5 <> vKlet15StoronaKletk3) And Not (.f2.fAdvantage_loss_2(vClet24FromolPrize3)) And Not (.f2.fAdvantage_loss_2(vClet24FromolPrize4)) And Not (.f2.fAdvantage_loss_2(vClet24FromolPrize5)) Then
+                                                        ElseIf (vKlet24StoronaKletk4 <> vKlet15StoronaKletk3) And (vKlet24StoronaKletk5 <> vKlet15StoronaKletk3) And Not (myGlobalData.f2.fAdvantage_loss_2(vClet24FromolPrize3)) And Not (myGlobalData.f2.fAdvantage_loss_2(vClet24FromolPrize4)) And Not (myGlobalData.f2.fAdvantage_loss_2(vClet24FromolPrize5)) Then
                                                             ' m lets only one assignment happen, and the
                                                             ' candidate is the other cell of the row-k pair. For
                                                             ' example, pair (12, 17) with a row-l cell of 17
@@ -99,13 +98,13 @@ Partial Public Class myPriv1
                                                                 End If
                                                             End If
                                                             If m = 1 Then
-                                                                If Not (.f2.fAdvantage_loss(vKlet18Virt)) Then
+                                                                If Not (myGlobalData.f2.fAdvantage_loss(vKlet18Virt)) Then
                                                                     ' By precedence this reads as ("+" and not
                                                                     ' fCheck_DangerousCagesAtDagger) or "0", so the "0"
                                                                     ' player skips the danger check. The cell stored is
                                                                     ' the row-i cell; vKlet18Virt only gates the choice.
-                                                                    If .f2.fCourseIsResolved_2(vKlet20Igrok, n) And ((.Igrok = "+") And Not (.f2.fCheck_DangerousCagesAtDagger(vKlet20Igrok)) Or (.Igrok = "0")) Then
-                                                                        .vPozicIgrok = vKlet20Igrok
+                                                                    If myGlobalData.f2.fCourseIsResolved_2(vKlet20Igrok, n) And ((myGlobalData.Igrok = "+") And Not (myGlobalData.f2.fCheck_DangerousCagesAtDagger(vKlet20Igrok)) Or (myGlobalData.Igrok = "0")) Then
+                                                                        myGlobalData.vPozicIgrok = vKlet20Igrok
                                                                         ' This method never clears vFlag3, so a 1 left by an
                                                                         ' earlier call looks the same as a new find.
                                                                         vFlag3 = 1
@@ -126,7 +125,6 @@ Partial Public Class myPriv1
                             End If
                         Next j
                     End If
-                End With
             Next i
         End If
         ' -------------------
@@ -138,12 +136,11 @@ Partial Public Class myPriv1
             ' still goes into .vPozicIgrok.
             For i = 0 To myGlobalData.vNumPozicProtivnik20 - 1
                 Dim vKlet20Igrok As Integer = myGlobalData.vPozicProtivnik20(i, 0)
-                With myGlobalData
-                    Dim vClet20FromolPrize As Integer = .vPozicProtivnik20(i, 1)
-                    Dim vKlet20StoronaKletk1 As Integer = .vPozicProtivnik20(i, 3)
-                    Dim vKlet20StoronaKletk2 As Integer = .vPozicProtivnik20(i, 4)
-                    Dim vKlet20StoronaKletk3 As Integer = .vPozicProtivnik20(i, 5)
-                    If Not (.f2.fAdvantage_prize_4Z(vClet20FromolPrize)) Then
+                    Dim vClet20FromolPrize As Integer = myGlobalData.vPozicProtivnik20(i, 1)
+                    Dim vKlet20StoronaKletk1 As Integer = myGlobalData.vPozicProtivnik20(i, 3)
+                    Dim vKlet20StoronaKletk2 As Integer = myGlobalData.vPozicProtivnik20(i, 4)
+                    Dim vKlet20StoronaKletk3 As Integer = myGlobalData.vPozicProtivnik20(i, 5)
+                    If Not (myGlobalData.f2.fAdvantage_prize_4Z(vClet20FromolPrize)) Then
                         Dim j As Integer
                         For j = 0 To myGlobalData.vNumPozicProtivnik24 - 1
                             Dim vKlet24Igrok As Integer = myGlobalData.vPozicProtivnik24(j, 0)
@@ -158,20 +155,20 @@ Partial Public Class myPriv1
                                 ' Same pattern as the player's branch, over the opponent tables
                                 ' and with the fAdvantage_prize_4Z checks; here the column 6 gate
                                 ' depends on .Protivnik, not .Igrok.
-                                If (((vKlet24StoronaKletk1 = vKlet20StoronaKletk1) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk2)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk2) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk1)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk1) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk3)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk3) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk1)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk2) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk3)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk3) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk2))) And Not (.f2.fAdvantage_prize_4Z(vKlet24FromolPrize1)) And Not (.f2.fAdvantage_prize_4Z(vClet24FromolPrize2)) And ((.Protivnik = "0") Or (.Protivnik = "+") And (vOnlyLevel3Working3 = 0)) Then
+                                If (((vKlet24StoronaKletk1 = vKlet20StoronaKletk1) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk2)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk2) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk1)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk1) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk3)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk3) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk1)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk2) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk3)) Or ((vKlet24StoronaKletk1 = vKlet20StoronaKletk3) And (vKlet24StoronaKletk2 = vKlet20StoronaKletk2))) And Not (myGlobalData.f2.fAdvantage_prize_4Z(vKlet24FromolPrize1)) And Not (myGlobalData.f2.fAdvantage_prize_4Z(vClet24FromolPrize2)) And ((myGlobalData.Protivnik = "0") Or (myGlobalData.Protivnik = "+") And (vOnlyLevel3Working3 = 0)) Then
                                     Dim k As Integer
-                                    For k = 0 To .vNumPozicProtivnik15 - 1
-                                        Dim vKlet15Igrok As Integer = .vPozicProtivnik15(k, 0)
+                                    For k = 0 To myGlobalData.vNumPozicProtivnik15 - 1
+                                        Dim vKlet15Igrok As Integer = myGlobalData.vPozicProtivnik15(k, 0)
                                         If vKlet15Igrok = vClet24FromolIgrok3 Then
-                                            Dim vKlet15Virt5 As Integer = .vPozicProtivnik15(k, 0)
-                                            Dim vKlet15FromolPrize1 As Integer = .vPozicProtivnik15(k, 1)
-                                            Dim vKlet15FromolPrize2 As Integer = .vPozicProtivnik15(k, 2)
-                                            Dim vClet15Level4 As Integer = .vPozicProtivnik15(k, 6)
-                                            Dim vClet15Level5 As Integer = .vPozicProtivnik15(k, 7)
-                                            Dim vKlet15StoronaKletk3 As Integer = .vPozicProtivnik15(k, 3)
-                                            If (vKlet15StoronaKletk3 <> vKlet24StoronaKletk1) And (vKlet15StoronaKletk3 <> vKlet24StoronaKletk2) And Not (.f2.fAdvantage_prize_4Z_2(vClet15Level4)) And Not (.f2.fAdvantage_prize_4Z_2(vClet15Level5)) Then
+                                            Dim vKlet15Virt5 As Integer = myGlobalData.vPozicProtivnik15(k, 0)
+                                            Dim vKlet15FromolPrize1 As Integer = myGlobalData.vPozicProtivnik15(k, 1)
+                                            Dim vKlet15FromolPrize2 As Integer = myGlobalData.vPozicProtivnik15(k, 2)
+                                            Dim vClet15Level4 As Integer = myGlobalData.vPozicProtivnik15(k, 6)
+                                            Dim vClet15Level5 As Integer = myGlobalData.vPozicProtivnik15(k, 7)
+                                            Dim vKlet15StoronaKletk3 As Integer = myGlobalData.vPozicProtivnik15(k, 3)
+                                            If (vKlet15StoronaKletk3 <> vKlet24StoronaKletk1) And (vKlet15StoronaKletk3 <> vKlet24StoronaKletk2) And Not (myGlobalData.f2.fAdvantage_prize_4Z_2(vClet15Level4)) And Not (myGlobalData.f2.fAdvantage_prize_4Z_2(vClet15Level5)) Then
                                                 Dim l As Integer
-                                                For l = 0 To .vNumPozicProtivnik24 - 1
+                                                For l = 0 To myGlobalData.vNumPozicProtivnik24 - 1
                                                     Dim vKlet24Igrok3 As Integer = myGlobalData.vPozicProtivnik24(l, 0)
                                                     If (vKlet24Igrok3 = vKlet15FromolPrize1) Or (vKlet24Igrok3 = vKlet15FromolPrize2) Then
                                                         Dim vClet24FromolPrize3 As Integer = myGlobalData.vPozicProtivnik24(l, 1)
@@ -181,7 +178,7 @@ Partial Public Class myPriv1
                                                         Dim vKlet24StoronaKletk5 As Integer = myGlobalData.vPozicProtivnik24(l, 3)
                                                         Dim vKlet24Igrok4 As Integer = myGlobalData.vPozicProtivnik24(l, 0)
                                                         If (((vKlet24StoronaKletk4 = vKlet24StoronaKletk1) And (vKlet24StoronaKletk5 = vKlet24StoronaKletk2)) Or ((vKlet24StoronaKletk4 = vKlet24StoronaKletk2) And (vKlet24StoronaKletk5 = vKlet24StoronaKletk1))) Then
-                                                        ElseIf (vKlet24StoronaKletk4 <> vKlet15StoronaKletk3) And (vKlet24StoronaKletk5 <> vKlet15StoronaKletk3) And Not (.f2.fAdvantage_prize_4Z_2(vClet24FromolPrize3)) And Not (.f2.fAdvantage_prize_4Z_2(vClet24FromolPrize4)) And Not (.f2.fAdvantage_prize_4Z_2(vClet24FromolPrize5)) Then
+                                                        ElseIf (vKlet24StoronaKletk4 <> vKlet15StoronaKletk3) And (vKlet24StoronaKletk5 <> vKlet15StoronaKletk3) And Not (myGlobalData.f2.fAdvantage_prize_4Z_2(vClet24FromolPrize3)) And Not (myGlobalData.f2.fAdvantage_prize_4Z_2(vClet24FromolPrize4)) And Not (myGlobalData.f2.fAdvantage_prize_4Z_2(vClet24FromolPrize5)) Then
                                                             Dim m As Integer = 0
                                                             If m = 0 Then
                                                                 If vKlet24Igrok3 = vKlet15FromolPrize1 Then
@@ -196,13 +193,13 @@ Partial Public Class myPriv1
                                                                 End If
                                                             End If
                                                             If m = 1 Then
-                                                                If Not (.f2.fAdvantage_prize_4Z(vKlet18Virt)) Then
+                                                                If Not (myGlobalData.f2.fAdvantage_prize_4Z(vKlet18Virt)) Then
                                                                     ' Unlike the n = 2 branch, the cell must pass
                                                                     ' fCourseIsResolved_2 both with n and with 2. The
                                                                     ' opponent's row-i cell is what gets written into
                                                                     ' .vPozicIgrok.
-                                                                    If .f2.fCourseIsResolved_2(vKlet20Igrok, n) And .f2.fCourseIsResolved_2(vKlet20Igrok, 2) And ((.Igrok = "+") And Not (.f2.fCheck_DangerousCagesAtDagger(vKlet20Igrok)) Or (myGlobalData.Igrok = "0")) Then
-                                                                        .vPozicIgrok = vKlet20Igrok
+                                                                    If myGlobalData.f2.fCourseIsResolved_2(vKlet20Igrok, n) And myGlobalData.f2.fCourseIsResolved_2(vKlet20Igrok, 2) And ((myGlobalData.Igrok = "+") And Not (myGlobalData.f2.fCheck_DangerousCagesAtDagger(vKlet20Igrok)) Or (myGlobalData.Igrok = "0")) Then
+                                                                        myGlobalData.vPozicIgrok = vKlet20Igrok
                                                                         vFlag3 = 1
                                                                         Exit Sub
                                                                     End If
@@ -218,7 +215,6 @@ Partial Public Class myPriv1
                             End If
                         Next j
                     End If
-                End With
             Next i
         End If
         ' -------------------

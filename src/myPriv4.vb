@@ -13,6 +13,7 @@ Public Class myPriv4
     Dim vFlag2 As Integer 'поиск привилегий
     Dim vFlag3 As Integer 'поиск привилегий
     Dim vFlagError As Integer
+    Dim vNull As Char
     '============================================================
 
     Public Sub fPriv4_Main()
