@@ -2456,10 +2456,10 @@ maz4567:
             If mas2(vvj + 1) <> vvG1 Then
                 mas2(vvi) = mas2(vvj)
                 vvi = vvi + 1
-                mas2(vvi) = -1
             End If
             vvj = vvj + 1
         Loop
+        mas2(vvi) = -1
 
         vPozic2 = 0
         For vvj = 0 To vSizeGlobalMas4
