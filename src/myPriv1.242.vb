@@ -68,14 +68,14 @@ Partial Public Class myPriv1
 
     ''' <summary>
     ''' A four that leads to a double four. Cell A, column 0 of a 20 row, makes a four, and the
-    ''' opponent must take its other cell V (column 1). A also keys two 27 rows (closed threes) on
-    ''' two more lines: their stones (columns 3 and 4) are not the four's stones (columns 3 to 5)
-    ''' nor each other's. One gap of the first 27 row equals one gap of the second (columns 1 and
-    ''' 2), so after A and V that cell C makes two fours; the two remaining gaps must differ, and V
-    ''' may be none of the four gaps. n = 2 scans the vPozicIgrok tables, with fNotToLoseAdvantage
-    ''' for V and fAdvantage_loss for C; n = 1 scans the vPozicProtivnik tables with
-    ''' fAdvantage_prize and fAdvantage_prize_4Z. Any other n does nothing. The first hit writes A
-    ''' to vPozicIgrok and sets vFlag3 to 1.
+    ''' opponent must take its other cell V (column 1). A also keys a 27 row (a closed three) on
+    ''' another line: its stones (columns 3 and 4) are not the four's stones (columns 3 to 5) and
+    ''' neither gap (columns 1 and 2) is V. After A and V, gap C of that row makes a second four
+    ''' there, ending on the other gap D, and C must key one more 20 row, on a third line (no stone
+    ''' of the 27 row), whose other cell W is neither D nor V: C then makes two fours at once. n = 2
+    ''' scans the vPozicIgrok tables, with fNotToLoseAdvantage for V and fAdvantage_loss for C; n =
+    ''' 1 scans the vPozicProtivnik tables with fAdvantage_prize and fAdvantage_prize_4Z. Any other
+    ''' n does nothing. The first hit writes A to vPozicIgrok and sets vFlag3 to 1.
     ''' </summary>
     Private Sub fCombo24(ByVal n As Integer)
         If n <> 1 And n <> 2 Then Exit Sub
@@ -85,49 +85,35 @@ Partial Public Class myPriv1
         Dim vNum27 As Integer = If(n = 2, vNumPozicIgrok27, vNumPozicProtivnik27)
         Dim fSafe As Func(Of Integer, Boolean) = Function(p) If(n = 2, f2.fNotToLoseAdvantage(p, -1, -1, 0), Not f2.fAdvantage_prize(p, -1, -1, 0))
         Dim fFree As Func(Of Integer, Boolean) = Function(p) If(n = 2, Not f2.fAdvantage_loss(p), Not f2.fAdvantage_prize_4Z(p))
-        Dim vA, vV, vS1, vS2, vS3, vP1, vP2, vT1, vT2, vQ1, vQ2, vU1, vU2, vC As Integer
+        Dim vA, vV, vS1, vS2, vS3, vT1, vT2, vC, vD, vW As Integer
         For i20 As Integer = 0 To vNum20 - 1
             vA = t20(i20, 0) : vV = t20(i20, 1)
             vS1 = t20(i20, 3) : vS2 = t20(i20, 4) : vS3 = t20(i20, 5)
             If Not fSafe(vV) Then Continue For
             For i27 As Integer = 0 To vNum27 - 1
                 If t27(i27, 0) <> vA Then Continue For
-                vP1 = t27(i27, 1) : vP2 = t27(i27, 2) : vT1 = t27(i27, 3) : vT2 = t27(i27, 4)
-                Select Case vV
-                    Case vP1, vP2 : Continue For
-                End Select
+                vT1 = t27(i27, 3) : vT2 = t27(i27, 4)
                 If vT1 = vS1 Or vT1 = vS2 Or vT1 = vS3 Or vT2 = vS1 Or vT2 = vS2 Or vT2 = vS3 Then Continue For
-                ' Later rows only, so each pair of lines is tried once.
-                For j27 As Integer = i27 + 1 To vNum27 - 1
-                    If t27(j27, 0) <> vA Then Continue For
-                    vQ1 = t27(j27, 1) : vQ2 = t27(j27, 2) : vU1 = t27(j27, 3) : vU2 = t27(j27, 4)
-                    Select Case vV
-                        Case vQ1, vQ2 : Continue For
-                    End Select
-                    Select Case vU1
-                        Case vS1, vS2, vS3, vT1, vT2 : Continue For
-                    End Select
-                    Select Case vU2
-                        Case vS1, vS2, vS3, vT1, vT2 : Continue For
-                    End Select
-                    ' C is the shared gap; the gaps left over are where the two fours would end.
-                    If vP1 = vQ1 And vP2 <> vQ2 Then
-                        vC = vP1
-                    ElseIf vP1 = vQ2 And vP2 <> vQ1 Then
-                        vC = vP1
-                    ElseIf vP2 = vQ1 And vP1 <> vQ2 Then
-                        vC = vP2
-                    ElseIf vP2 = vQ2 And vP1 <> vQ1 Then
-                        vC = vP2
-                    Else
-                        Continue For
-                    End If
-                    If fFree(vC) Then
+                If t27(i27, 1) = vV Or t27(i27, 2) = vV Then Continue For
+                For k As Integer = 1 To 2
+                    vC = t27(i27, k) : vD = t27(i27, 3 - k)
+                    If Not fFree(vC) Then Continue For
+                    For j20 As Integer = 0 To vNum20 - 1
+                        If t20(j20, 0) <> vC Then Continue For
+                        ' The second four stands on a third line and ends away from D and V.
+                        vW = t20(j20, 1)
+                        If vW = vD Or vW = vV Then Continue For
+                        Select Case vT1
+                            Case t20(j20, 3), t20(j20, 4), t20(j20, 5) : Continue For
+                        End Select
+                        Select Case vT2
+                            Case t20(j20, 3), t20(j20, 4), t20(j20, 5) : Continue For
+                        End Select
                         vPozicIgrok = vA
                         vFlag3 = 1
                         Exit Sub
-                    End If
-                Next j27
+                    Next j20
+                Next k
             Next i27
         Next i20
     End Sub
