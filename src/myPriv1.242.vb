@@ -8,9 +8,10 @@ Partial Public Class myPriv1
     ''' 15 row, must then key a second 24 row whose stones are new and whose gap and end cells avoid
     ''' the answers: C makes a three on the 15 line and opens the second three at once. n = 2 scans
     ''' the vPozicIgrok tables, where fNotToLoseAdvantage must accept every answer and
-    ''' fAdvantage_loss must reject the other cells; n = 1 scans the vPozicProtivnik tables with
-    ''' fAdvantage_prize and fAdvantage_prize_4Z in their place. Any other n does nothing. The first
-    ''' hit writes X to vPozicIgrok and sets vFlag3 to 1.
+    ''' fAdvantage_loss must flag none of the other cells (D, the other free cell, and the second
+    ''' row's gap and ends); n = 1 scans the vPozicProtivnik tables with fAdvantage_prize and
+    ''' fAdvantage_prize_4Z in their place. Any other n does nothing. The first hit writes X to
+    ''' vPozicIgrok and sets vFlag3 to 1.
     ''' </summary>
     Private Sub fCombo3(ByVal n As Integer)
         If n <> 1 And n <> 2 Then Exit Sub
