@@ -19,15 +19,11 @@ Partial Public Class myPriv1
         Dim t15(,) As Integer = If(n = 2, vPozicIgrok15, vPozicProtivnik15)
         Dim vNum24 As Integer = If(n = 2, vNumPozicIgrok24, vNumPozicProtivnik24)
         Dim vNum15 As Integer = If(n = 2, vNumPozicIgrok15, vNumPozicProtivnik15)
-        ' A cell the opponent is made to take must give him nothing; a cell of ours must not be
-        ' one of his threat cells.
-        Dim fSafe As Func(Of Integer, Boolean) = Function(p) If(n = 2, f2.fNotToLoseAdvantage(p, -1, -1, 0), Not f2.fAdvantage_prize(p, -1, -1, 0))
-        Dim fFree As Func(Of Integer, Boolean) = Function(p) If(n = 2, Not f2.fAdvantage_loss(p), Not f2.fAdvantage_prize_4Z(p))
         Dim vX, vG, vS1, vS2, vE1, vE2, vQ, vC, vD, vG2, vE3, vE4 As Integer
         For i24 As Integer = 0 To vNum24 - 1
             vX = t24(i24, 0) : vG = t24(i24, 1) : vS1 = t24(i24, 2) : vS2 = t24(i24, 3)
             vE1 = t24(i24, 4) : vE2 = t24(i24, 5)
-            If Not (fSafe(vG) And fSafe(vE1) And fSafe(vE2)) Then Continue For
+            If Not (fSafe(n, vG) And fSafe(n, vE1) And fSafe(n, vE2)) Then Continue For
             For i15 As Integer = 0 To vNum15 - 1
                 If t15(i15, 0) <> vX Then Continue For
                 vQ = t15(i15, 3)
@@ -36,7 +32,7 @@ Partial Public Class myPriv1
                 For k As Integer = 1 To 2
                     vC = t15(i15, k) : vD = t15(i15, 3 - k)
                     If vC = vG Or vC = vE1 Or vC = vE2 Or vD = vG Or vD = vE1 Or vD = vE2 Then Continue For
-                    If Not fFree(vD) Then Continue For
+                    If Not fFree(n, vD) Then Continue For
                     For j24 As Integer = 0 To vNum24 - 1
                         If t24(j24, 0) <> vC Then Continue For
                         ' The second three stands on a third line.
@@ -56,7 +52,7 @@ Partial Public Class myPriv1
                         Select Case vE2
                             Case vG2, vE3, vE4 : Continue For
                         End Select
-                        If fFree(vG2) And fFree(vE3) And fFree(vE4) Then
+                        If fFree(n, vG2) And fFree(n, vE3) And fFree(n, vE4) Then
                             vPozicIgrok = vX
                             vFlag3 = 1
                             Exit Sub
@@ -84,13 +80,11 @@ Partial Public Class myPriv1
         Dim t27(,) As Integer = If(n = 2, vPozicIgrok27, vPozicProtivnik27)
         Dim vNum20 As Integer = If(n = 2, vNumPozicIgrok20, vNumPozicProtivnik20)
         Dim vNum27 As Integer = If(n = 2, vNumPozicIgrok27, vNumPozicProtivnik27)
-        Dim fSafe As Func(Of Integer, Boolean) = Function(p) If(n = 2, f2.fNotToLoseAdvantage(p, -1, -1, 0), Not f2.fAdvantage_prize(p, -1, -1, 0))
-        Dim fFree As Func(Of Integer, Boolean) = Function(p) If(n = 2, Not f2.fAdvantage_loss(p), Not f2.fAdvantage_prize_4Z(p))
         Dim vA, vV, vS1, vS2, vS3, vT1, vT2, vC, vD, vW As Integer
         For i20 As Integer = 0 To vNum20 - 1
             vA = t20(i20, 0) : vV = t20(i20, 1)
             vS1 = t20(i20, 3) : vS2 = t20(i20, 4) : vS3 = t20(i20, 5)
-            If Not fSafe(vV) Then Continue For
+            If Not fSafe(n, vV) Then Continue For
             For i27 As Integer = 0 To vNum27 - 1
                 If t27(i27, 0) <> vA Then Continue For
                 vT1 = t27(i27, 3) : vT2 = t27(i27, 4)
@@ -98,7 +92,7 @@ Partial Public Class myPriv1
                 If t27(i27, 1) = vV Or t27(i27, 2) = vV Then Continue For
                 For k As Integer = 1 To 2
                     vC = t27(i27, k) : vD = t27(i27, 3 - k)
-                    If Not fFree(vC) Then Continue For
+                    If Not fFree(n, vC) Then Continue For
                     For j20 As Integer = 0 To vNum20 - 1
                         If t20(j20, 0) <> vC Then Continue For
                         ' The second four stands on a third line and ends away from D and V.
@@ -137,12 +131,11 @@ Partial Public Class myPriv1
         Dim t27(,) As Integer = If(n = 2, vPozicIgrok27, vPozicProtivnik27)
         Dim vNum24 As Integer = If(n = 2, vNumPozicIgrok24, vNumPozicProtivnik24)
         Dim vNum27 As Integer = If(n = 2, vNumPozicIgrok27, vNumPozicProtivnik27)
-        Dim fFree As Func(Of Integer, Boolean) = Function(p) If(n = 2, Not f2.fAdvantage_loss(p), Not f2.fAdvantage_prize_4Z(p))
         Dim vX, vG, vS1, vS2, vE1, vE2, vT1, vT2, vC, vD, vG2, vE3, vE4 As Integer
         For i24 As Integer = 0 To vNum24 - 1
             vX = t24(i24, 0) : vG = t24(i24, 1) : vS1 = t24(i24, 2) : vS2 = t24(i24, 3)
             vE1 = t24(i24, 4) : vE2 = t24(i24, 5)
-            If Not (fFree(vG) And fFree(vE1) And fFree(vE2)) Then Continue For
+            If Not (fFree(n, vG) And fFree(n, vE1) And fFree(n, vE2)) Then Continue For
             For i27 As Integer = 0 To vNum27 - 1
                 If t27(i27, 0) <> vX Then Continue For
                 vT1 = t27(i27, 3) : vT2 = t27(i27, 4)
@@ -150,7 +143,7 @@ Partial Public Class myPriv1
                 For k As Integer = 1 To 2
                     vC = t27(i27, k) : vD = t27(i27, 3 - k)
                     If vC = vG Or vC = vE1 Or vC = vE2 Or vD = vG Or vD = vE1 Or vD = vE2 Then Continue For
-                    If Not fFree(vD) Then Continue For
+                    If Not fFree(n, vD) Then Continue For
                     For j24 As Integer = 0 To vNum24 - 1
                         If t24(j24, 0) <> vC Then Continue For
                         Select Case t24(j24, 2)
@@ -172,7 +165,7 @@ Partial Public Class myPriv1
                         Select Case vE2
                             Case vG2, vE3, vE4 : Continue For
                         End Select
-                        If fFree(vG2) And fFree(vE3) And fFree(vE4) Then
+                        If fFree(n, vG2) And fFree(n, vE3) And fFree(n, vE4) Then
                             If f2.fCourseIsResolved_2(vX, n) And (n = 2 OrElse f2.fCourseIsResolved_2(vX, 2)) And ((Igrok = "+" And Not f2.fCheck_DangerousCagesAtDagger(vX)) Or Igrok = "0") Then
                                 vPozicIgrok = vX
                                 vFlag3 = 1
@@ -205,12 +198,11 @@ Partial Public Class myPriv1
         Dim vNum20 As Integer = If(n = 2, vNumPozicIgrok20, vNumPozicProtivnik20)
         Dim vNum15 As Integer = If(n = 2, vNumPozicIgrok15, vNumPozicProtivnik15)
         Dim vNum24 As Integer = If(n = 2, vNumPozicIgrok24, vNumPozicProtivnik24)
-        Dim fFree As Func(Of Integer, Boolean) = Function(p) If(n = 2, Not f2.fAdvantage_loss(p), Not f2.fAdvantage_prize_4Z(p))
         Dim vA, vV, vS1, vS2, vS3, vQ, vC, vD As Integer
         For i20 As Integer = 0 To vNum20 - 1
             vA = t20(i20, 0) : vV = t20(i20, 1)
             vS1 = t20(i20, 3) : vS2 = t20(i20, 4) : vS3 = t20(i20, 5)
-            If Not fFree(vV) Then Continue For
+            If Not fFree(n, vV) Then Continue For
             For i15 As Integer = 0 To vNum15 - 1
                 If t15(i15, 0) <> vA Then Continue For
                 vQ = t15(i15, 3)
@@ -218,10 +210,10 @@ Partial Public Class myPriv1
                     Case vS1, vS2, vS3 : Continue For
                 End Select
                 If t15(i15, 1) = vV Or t15(i15, 2) = vV Then Continue For
-                If Not (fFree(t15(i15, 6)) And fFree(t15(i15, 7))) Then Continue For
+                If Not (fFree(n, t15(i15, 6)) And fFree(n, t15(i15, 7))) Then Continue For
                 For k As Integer = 1 To 2
                     vC = t15(i15, k) : vD = t15(i15, 3 - k)
-                    If Not fFree(vD) Then Continue For
+                    If Not fFree(n, vD) Then Continue For
                     For j24 As Integer = 0 To vNum24 - 1
                         If t24(j24, 0) <> vC Then Continue For
                         Select Case t24(j24, 2)
@@ -233,7 +225,7 @@ Partial Public Class myPriv1
                         Select Case vV
                             Case t24(j24, 1), t24(j24, 4), t24(j24, 5) : Continue For
                         End Select
-                        If fFree(t24(j24, 1)) And fFree(t24(j24, 4)) And fFree(t24(j24, 5)) Then
+                        If fFree(n, t24(j24, 1)) And fFree(n, t24(j24, 4)) And fFree(n, t24(j24, 5)) Then
                             If f2.fCourseIsResolved_2(vA, n) And (n = 2 OrElse f2.fCourseIsResolved_2(vA, 2)) And ((Igrok = "+" And Not f2.fCheck_DangerousCagesAtDagger(vA)) Or Igrok = "0") Then
                                 vPozicIgrok = vA
                                 vFlag3 = 1
@@ -246,4 +238,21 @@ Partial Public Class myPriv1
         Next i20
     End Sub
 
+    ''' <summary>
+    ''' A cell the opponent is made to take must give him nothing: n = 2 asks fNotToLoseAdvantage,
+    ''' n = 1 fAdvantage_prize.
+    ''' </summary>
+    Private Function fSafe(ByVal n As Integer, ByVal vPos As Integer) As Boolean
+        If n = 2 Then Return f2.fNotToLoseAdvantage(vPos, -1, -1, 0)
+        Return Not f2.fAdvantage_prize(vPos, -1, -1, 0)
+    End Function
+
+    ''' <summary>
+    ''' A cell of ours must not be one of his threat cells: n = 2 asks fAdvantage_loss, n = 1
+    ''' fAdvantage_prize_4Z.
+    ''' </summary>
+    Private Function fFree(ByVal n As Integer, ByVal vPos As Integer) As Boolean
+        If n = 2 Then Return Not f2.fAdvantage_loss(vPos)
+        Return Not f2.fAdvantage_prize_4Z(vPos)
+    End Function
 End Class
