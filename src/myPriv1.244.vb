@@ -4,10 +4,11 @@ Partial Public Class myPriv1
     ''' Chains two table-13 rows (11B and 21B) through a table-20 row (4Z), a table-27 row (3Z) and
     ''' a table-15 row (2). The 11B row holds the keys of the 4Z, 3Z and 2 rows in three different
     ''' cells (columns 0, 3, 4, 5). The 21B row is another table-13 row that holds a cell of the 2
-    ''' row and a different cell of the 3Z row (columns 1 and 2 of each). The two cells of the 21B
-    ''' row left over are recorded as type 10, each only when the other does not lose the
-    ''' advantage. The player pass records with 2, then the opponent pass with 1, which tests
-    ''' fAdvantage_prize_4Z where the player tests fAdvantage_loss.
+    ''' row and a different cell of the 3Z row (columns 1 and 2 of each), and none of the three
+    ''' keys. The two cells of the 21B row left over are recorded as type 10 with the 4Z and 3Z
+    ''' keys, each only when the other does not lose the advantage. The player pass records with
+    ''' 2, then the opponent pass with 1, which tests fAdvantage_prize_4Z where the player tests
+    ''' fAdvantage_loss.
     ''' </summary>
     Private Sub fF11B_4Z_3Z_2_Plus_2_21B_Plus_21B_3Z()
         Dim i13, i20, i27, i15, j13, k As Integer
@@ -40,10 +41,16 @@ Partial Public Class myPriv1
                                                                 For j13 = 0 To vNumPozicIgrok13 - 1
                                                                     If j13 <> i13 And Not f2.fAdvantage_loss(vPozicIgrok13(j13, 8)) And Not f2.fAdvantage_loss(vPozicIgrok13(j13, 9)) Then
                                                                         B(0) = vPozicIgrok13(j13, 0) : B(1) = vPozicIgrok13(j13, 3) : B(2) = vPozicIgrok13(j13, 4) : B(3) = vPozicIgrok13(j13, 5)
-                                                                        ' 2_21B: column 1 of the 2 row is tried before
-                                                                        ' column 2. 21B_3Z: then column 1 of the 3Z row
-                                                                        ' before column 2, on a cell other than vCell2.
+                                                                        ' A row holding one of the three keys lies on the
+                                                                        ' line of the 11B row and is not a 21B row; -2 keeps
+                                                                        ' both link cells from being found. 2_21B: column 1
+                                                                        ' of the 2 row is tried before column 2. 21B_3Z: then
+                                                                        ' column 1 of the 3Z row before column 2, on a cell
+                                                                        ' other than vCell2.
                                                                         vCell2 = -1 : vCell3Z = -1
+                                                                        For k = 0 To 3
+                                                                            If B(k) = vKey4Z Or B(k) = vKey3Z Or B(k) = vKey2 Then vCell2 = -2
+                                                                        Next k
                                                                         For k = 0 To 3
                                                                             If vCell2 = -1 And B(k) = vPozicIgrok15(i15, 1) Then vCell2 = B(k)
                                                                         Next k
@@ -58,7 +65,9 @@ Partial Public Class myPriv1
                                                                         Next k
                                                                         If vCell2 >= 0 And vCell3Z >= 0 Then
                                                                             ' S1 and S2 are the two cells of the 21B row that
-                                                                            ' are neither link cell, in column order.
+                                                                            ' are neither link cell, in column order. Only the
+                                                                            ' first 21B row that closes the chain is used, so
+                                                                            ' repeated table-13 rows do not record it again.
                                                                             S1 = -1 : S2 = -1
                                                                             For k = 0 To 3
                                                                                 If B(k) <> vCell2 And B(k) <> vCell3Z Then
@@ -71,6 +80,7 @@ Partial Public Class myPriv1
                                                                             If f2.fCourseIsResolved_2(S2, 2) And ((Igrok = "+" And Not f2.fCheck_DangerousCagesAtDagger(S2)) Or Igrok = "0") And Not f2.fAdvantage_loss(S1) Then
                                                                                 fMass3_Mass26(S2, -1, 10, 2, vKey4Z, vKey3Z, -1, -1)
                                                                             End If
+                                                                            Exit For
                                                                         End If
                                                                     End If
                                                                 Next j13
@@ -110,6 +120,9 @@ Partial Public Class myPriv1
                                                                         B(0) = vPozicProtivnik13(j13, 0) : B(1) = vPozicProtivnik13(j13, 3) : B(2) = vPozicProtivnik13(j13, 4) : B(3) = vPozicProtivnik13(j13, 5)
                                                                         vCell2 = -1 : vCell3Z = -1
                                                                         For k = 0 To 3
+                                                                            If B(k) = vKey4Z Or B(k) = vKey3Z Or B(k) = vKey2 Then vCell2 = -2
+                                                                        Next k
+                                                                        For k = 0 To 3
                                                                             If vCell2 = -1 And B(k) = vPozicProtivnik15(i15, 1) Then vCell2 = B(k)
                                                                         Next k
                                                                         For k = 0 To 3
@@ -134,6 +147,7 @@ Partial Public Class myPriv1
                                                                             If f2.fCourseIsResolved_2(S2, 1) And ((Igrok = "+" And Not f2.fCheck_DangerousCagesAtDagger(S2)) Or Igrok = "0") And Not f2.fAdvantage_prize_4Z(S1) Then
                                                                                 fMass3_Mass26(S2, -1, 10, 1, vKey4Z, vKey3Z, -1, -1)
                                                                             End If
+                                                                            Exit For
                                                                         End If
                                                                     End If
                                                                 Next j13
@@ -152,35 +166,37 @@ Partial Public Class myPriv1
     End Sub
 
     ''' <summary>
-    ''' Runs for each side whose marker is "+", like f2F6ZDagger_3Dagger_or_3ZDagger. Each table-48
-    ''' cell (6Z dagger) is looked up as the key of table-20 rows (4Z dagger). The other cell of
-    ''' such a row (column 1) is recorded as type 9 with the dagger cell as the second argument,
-    ''' when it does not lose the advantage. The player pass records with 2, the opponent pass with
-    ''' 1 and tests fAdvantage_prize_4Z instead.
+    ''' Runs for a side playing "0" against "+", like fFClosedCageOfDagger_3ZZero. Each table-48
+    ''' cell of the "+" side (6Z dagger: the gap of five stones in a row of six, where "+" may not
+    ''' play) is looked up as the key of the "0" side's table-20 rows (4Z dagger), as
+    ''' f2F6ZDagger_3Dagger_or_3ZDagger does with tables 24 and 27. The other cell of such a row
+    ''' (column 1) is recorded as type 9 with the dagger cell as the second argument, when the
+    ''' dagger cell does not lose the advantage. The player pass records with 2, the opponent pass
+    ''' with 1 and tests fAdvantage_prize_4Z instead.
     ''' </summary>
     Private Sub fF6ZDagger_4ZDagger()
         Dim pp10, pp2 As Integer
         Dim i10, i1 As Integer
 
-        If Igrok = "+" Then
-            For i10 = 0 To vNumPozicIgrok48 - 1
-                pp10 = vPozicIgrok48(i10, 0)
+        If Igrok = "0" Then
+            For i10 = 0 To vNumPozicProtivnik48 - 1
+                pp10 = vPozicProtivnik48(i10, 0)
                 For i1 = 0 To vNumPozicIgrok20 - 1
                     If vPozicIgrok20(i1, 0) = pp10 Then
                         pp2 = vPozicIgrok20(i1, 1)
-                        If Not f2.fAdvantage_loss(pp2) Then fMass3_Mass26(pp2, pp10, 9, 2, -1, -1, -1, -1)
+                        If Not f2.fAdvantage_loss(pp10) Then fMass3_Mass26(pp2, pp10, 9, 2, -1, -1, -1, -1)
                     End If
                 Next i1
             Next i10
         End If
 
-        If Protivnik = "+" Then
-            For i10 = 0 To vNumPozicProtivnik48 - 1
-                pp10 = vPozicProtivnik48(i10, 0)
+        If Protivnik = "0" Then
+            For i10 = 0 To vNumPozicIgrok48 - 1
+                pp10 = vPozicIgrok48(i10, 0)
                 For i1 = 0 To vNumPozicProtivnik20 - 1
                     If vPozicProtivnik20(i1, 0) = pp10 Then
                         pp2 = vPozicProtivnik20(i1, 1)
-                        If Not f2.fAdvantage_prize_4Z(pp2) Then fMass3_Mass26(pp2, pp10, 9, 1, -1, -1, -1, -1)
+                        If Not f2.fAdvantage_prize_4Z(pp10) Then fMass3_Mass26(pp2, pp10, 9, 1, -1, -1, -1, -1)
                     End If
                 Next i1
             Next i10
