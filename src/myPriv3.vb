@@ -146,6 +146,7 @@ Public Class myPriv3
         e.fLoadShablon322()
         myGlobalData.vFlagProgon = 0
         e.fLoadShablon322()
+        If myGlobalData.vFlagProtection = 0 Then vFlag3 = e.vFlag2
 
         If vFlag3 = 1 Then
             myGlobalData.vPozicProtivnik = -1
