@@ -3,7 +3,8 @@
 ''' written and looks for a free cell where several lines of one side cross. A hit for Igrok, the
 ''' side that moves, sets vFlag2 and vPozicIgrok; a hit for Protivnik sets vFlag1 and
 ''' vPozicProtivnik. A row gives its line from column 0 (the cell) to the stone in column 3 (table
-''' 20: 4_Z, table 34: 3D, table 27: 3_Z).
+''' 20: 4_Z, table 34: 3D, table 27: 3_Z). Every cell that a check accepts for a side is also
+''' listed in that side's table 35, the cells each of which wins, save a 3-3 of the side "+".
 ''' </summary>
 Public Class myShablons_1
     Public vFlag1, vFlag2 As Integer
@@ -38,11 +39,14 @@ Public Class myShablons_1
     End Sub
 
     ''' <summary>
-    ''' 3-3: a cell that makes open threes (table 34) on two lines.
+    ''' 3-3: a cell that makes open threes (table 34) on two lines. Every such cell, also one that
+    ''' the side may not take, is listed in that side's table 33.
     ''' </summary>
     Public Sub fLoadShablon33()
         Dim k As Integer
         vFlag1 = 0 : vFlag2 = 0
+        fLoad33(myGlobalData.vPozicIgrok34, myGlobalData.vNumPozicIgrok34, myGlobalData.vPozicIgrok33, myGlobalData.vNumPozicIgrok33)
+        fLoad33(myGlobalData.vPozicProtivnik34, myGlobalData.vNumPozicProtivnik34, myGlobalData.vPozicProtivnik33, myGlobalData.vNumPozicProtivnik33)
         k = fCross(2, myGlobalData.vPozicIgrok34, myGlobalData.vNumPozicIgrok34, 2, myGlobalData.vPozicIgrok34, 0, 0)
         If k >= 0 Then myGlobalData.vPozicIgrok = k : vFlag2 = 1
         k = fCross(1, myGlobalData.vPozicProtivnik34, myGlobalData.vNumPozicProtivnik34, 2, myGlobalData.vPozicProtivnik34, 0, 0)
@@ -106,19 +110,51 @@ Public Class myShablons_1
 
     ''' <summary>
     ''' Returns the first cell of column 0 of vMass1 that side n may take and where at least vNeed1
-    ''' lines of vMass1 and then vNeed2 further lines of vMass2 cross, or -1.
+    ''' lines of vMass1 and then vNeed2 further lines of vMass2 cross, or -1. Each such cell goes
+    ''' into table 35 of side n.
     ''' </summary>
     Private Function fCross(ByVal n As Integer, ByRef vMass1(,) As Integer, ByVal vNum1 As Integer, ByVal vNeed1 As Integer, ByRef vMass2(,) As Integer, ByVal vNum2 As Integer, ByVal vNeed2 As Integer) As Integer
         Dim k As Integer
+        fCross = -1
         For r As Integer = 0 To vNum1 - 1
             k = vMass1(r, 0)
             vNumLine = 0
             If fAddLines(k, vMass1, vNum1) >= vNeed1 AndAlso fAddLines(k, vMass2, vNum2) >= vNeed2 Then
-                If myGlobalData.f2.fCourseIsResolved(k, n) Then Return k
+                If myGlobalData.f2.fCourseIsResolved(k, n) Then
+                    If fCross < 0 Then fCross = k
+                    ' A cell of table 33 wins nothing for the side "+". With vFlagProtection = 1 Protivnik
+                    ' has a three, and only a cell that makes a four (table 20) still wins.
+                    If myGlobalData.vFlagProtection = 0 Or vMass1 Is myGlobalData.vPozicIgrok20 Or vMass1 Is myGlobalData.vPozicProtivnik20 Then
+                        If n = 2 AndAlso Not myGlobalData.f2.fCheck_Mass33Dagger(k) Then fAddCell(myGlobalData.vPozicIgrok35, myGlobalData.vNumPozicIgrok35, k)
+                        If n = 1 AndAlso Not myGlobalData.f2.fCheck_Mass33DaggerProtivnik(k) Then fAddCell(myGlobalData.vPozicProtivnik35, myGlobalData.vNumPozicProtivnik35, k)
+                    End If
+                End If
             End If
         Next
-        Return -1
     End Function
+
+    ''' <summary>
+    ''' Lists in vMass33 each column-0 cell of vMass34 where open threes cross on two lines.
+    ''' </summary>
+    Private Sub fLoad33(ByRef vMass34(,) As Integer, ByVal vNum34 As Integer, ByRef vMass33() As Integer, ByRef vNum33 As Integer)
+        Dim k As Integer
+        For r As Integer = 0 To vNum34 - 1
+            k = vMass34(r, 0)
+            vNumLine = 0
+            If fAddLines(k, vMass34, vNum34) >= 2 Then fAddCell(vMass33, vNum33, k)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Appends cell k to the one-column table vMass unless it is there already. Index 300 is the
+    ''' last one of the table.
+    ''' </summary>
+    Private Sub fAddCell(ByRef vMass() As Integer, ByRef vNum As Integer, ByVal k As Integer)
+        If vNum <= 300 AndAlso Array.IndexOf(vMass, k, 0, vNum) < 0 Then
+            vMass(vNum) = k
+            vNum = vNum + 1
+        End If
+    End Sub
 
     ''' <summary>
     ''' Adds to the lines of cell k those of the first vNum rows of vMass that start at k, and
