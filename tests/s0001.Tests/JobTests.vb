@@ -25,6 +25,11 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub OpensWithTheBookMove()
+        Assert.Equal("=112", Play(Board(15), "+"c))
+    End Sub
+
+    <Fact>
     Public Sub BlankRowLeavesTheFileAlone()
         Dim vRows() As String = Board(15, 7, 7, "+")
         vRows(5) = ""
