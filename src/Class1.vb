@@ -179,6 +179,7 @@ Public Class myFunction
         Do While u <> 0
             u = 0
             For i = s To p Step st
+                If i + 1 >= mas.GetLength(0) Then Continue For
                 If mas(i, g) < mas(i + 1, g) And bm = 2 Then
                     For j = 0 To mas.GetLength(1) - 1
                         temp = mas(i + 1, j)
@@ -341,6 +342,9 @@ L0:
 
         vFlagKoef = 0
         If vSymbol = "-" Then
+            If vLenNumZnach = 1 Then
+                Return False
+            End If
             vFlagKoef = 1
         End If
 
@@ -361,15 +365,16 @@ L0:
             Dim Port As Integer = vPort_1
             Dim EndPoint As IPEndPoint = New System.Net.IPEndPoint(IP_address, Port)
 
-            Dim socket As System.Net.Sockets.Socket = New System.Net.Sockets.Socket(EndPoint.AddressFamily, System.Net.Sockets.SocketType.Stream, System.Net.Sockets.ProtocolType.Tcp)
-            socket.Connect(EndPoint)
+            Using socket As System.Net.Sockets.Socket = New System.Net.Sockets.Socket(EndPoint.AddressFamily, System.Net.Sockets.SocketType.Stream, System.Net.Sockets.ProtocolType.Tcp)
+                socket.Connect(EndPoint)
 
-            Dim bFlag As Boolean = socket.Connected
-            socket.Disconnect(False)
+                Dim bFlag As Boolean = socket.Connected
+                socket.Disconnect(False)
 
-            If bFlag Then
-                Return False
-            End If
+                If bFlag Then
+                    Return False
+                End If
+            End Using
         Catch ex As Exception
             Return True
         End Try
@@ -581,7 +586,7 @@ L0:
     Public Sub fSignal(ByVal vIP As String, ByVal vPort As Integer, ByVal vStr As String)
         Try
             ' Указываем куда мы хотим подсоедениться
-            Dim PService As TcpClient = New TcpClient(vIP, vPort)
+            Using PService As TcpClient = New TcpClient(vIP, vPort)
 
             ' Для чтения и записи используем поточный ввод/вывод
             Dim OutputStream As NetworkStream = PService.GetStream()
@@ -595,6 +600,7 @@ L0:
             binWriter.Write(b)
 
             binWriter.Close()
+            End Using
 
         Catch e_1 As Exception
         End Try
