@@ -42,14 +42,12 @@ Partial Public Class myPriv1
                         h0 = 1
                     End If
                 End If
-                h0 = 0
                 If h0 = 0 Then
                     If myGlobalData.f2.fPosRoundPos(i10, i16) Then
                         i22 = i16
                         h0 = 1
                     End If
                 End If
-                h0 = 0
                 If h0 = 0 Then
                     If myGlobalData.f2.fPosRoundPos(i10, i19) Then
                         i22 = i19
