@@ -513,7 +513,7 @@ Partial Public Class myPriv1
                                                 ' row.
                                                 If vNom1_0 = vNom3_3 Or vNom1_0 = vNom3_4 Then 'идет 4z
 
-                                                    If Not myGlobalData.f2.fAdvantage_loss(vNom3_3) And Not myGlobalData.f2.fAdvantage_loss(vNom3_3) Then
+                                                    If Not myGlobalData.f2.fAdvantage_loss(vNom3_3) And Not myGlobalData.f2.fAdvantage_loss(vNom3_4) Then
                                                         For i4 As Integer = 0 To myGlobalData.vNumPozicIgrok24 - 1
                                                             Dim vvNom4 As Integer = myGlobalData.vPozicIgrok24(i4, 0)
                                                             ' One more link, to a row keyed by column 1 of the
@@ -600,7 +600,7 @@ Partial Public Class myPriv1
                                             If vNom3_1 = vNom2_1 And vNom3_2 = vNom2_2 Or vNom3_2 = vNom2_1 And vNom3_1 = vNom2_2 Then
                                                 If vNom1_0 = vNom3_3 Or vNom1_0 = vNom3_4 Then 'идет 4z
 
-                                                    If Not myGlobalData.f2.fAdvantage_prize_4Z(vNom3_3) And Not myGlobalData.f2.fAdvantage_prize_4Z(vNom3_3) Then
+                                                    If Not myGlobalData.f2.fAdvantage_prize_4Z(vNom3_3) And Not myGlobalData.f2.fAdvantage_prize_4Z(vNom3_4) Then
                                                         For i4 As Integer = 0 To myGlobalData.vNumPozicProtivnik24 - 1
                                                             Dim vvNom4 As Integer = myGlobalData.vPozicProtivnik24(i4, 0)
                                                             If vvNom4 = vN3 Then
