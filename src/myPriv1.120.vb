@@ -322,7 +322,7 @@ Partial Public Class myPriv1
                             'выигрыш
                             qCheck3 = vPozicProtivnik15(w, 3)
                             'Институт проверки
-                            vCheck1 = vPozicProtivnik15(w, 0)
+                            vCheck1 = vPozicProtivnik15(w, 8)
 
                             ' Same grouping as the n = 2 block: Protivnik = "0" Or (Protivnik =
                             ' "+" And vCheck1 = 0). Both f2.fAdvantage_prize_4Z calls run whatever
