@@ -84,7 +84,7 @@ Partial Public Class myPriv1
                                     If t = i1 Then
                                         xi2 = i2
                                         q = i3
-                                        q = j1
+                                        q2 = j1
                                         xi1 = 1
                                     End If
                                 End If
@@ -93,7 +93,7 @@ Partial Public Class myPriv1
                                     If t = i2 Then
                                         xi2 = i1
                                         q = i3
-                                        q = j1
+                                        q2 = j1
 
                                         xi1 = 1
                                     End If
@@ -103,7 +103,7 @@ Partial Public Class myPriv1
                                     If t = i3 Then
                                         xi2 = i1
                                         q = i2
-                                        q = j1
+                                        q2 = j1
 
                                         xi1 = 1
                                     End If
@@ -113,7 +113,7 @@ Partial Public Class myPriv1
                                     If t = j1 Then
                                         xi2 = i1
                                         q = i2
-                                        q = i3
+                                        q2 = i3
 
                                         xi1 = 1
                                     End If
@@ -454,7 +454,7 @@ Partial Public Class myPriv1
                                     If t = i1 Then
                                         xi2 = i2
                                         q = i3
-                                        q = j1
+                                        q2 = j1
                                         xi1 = 1
                                     End If
                                 End If
@@ -463,7 +463,7 @@ Partial Public Class myPriv1
                                     If t = i2 Then
                                         xi2 = i1
                                         q = i3
-                                        q = j1
+                                        q2 = j1
 
                                         xi1 = 1
                                     End If
@@ -473,7 +473,7 @@ Partial Public Class myPriv1
                                     If t = i3 Then
                                         xi2 = i1
                                         q = i2
-                                        q = j1
+                                        q2 = j1
 
                                         xi1 = 1
                                     End If
@@ -483,7 +483,7 @@ Partial Public Class myPriv1
                                     If t = j1 Then
                                         xi2 = i1
                                         q = i2
-                                        q = i3
+                                        q2 = i3
 
                                         xi1 = 1
                                     End If
