@@ -414,7 +414,7 @@ Partial Public Class myPriv1
                         ' differs from the fAdvantage_prize_4Z used in fCombo73 and fCombo74.
                         vPos5 = vPozicProtivnik20(k1_2, 1) : vPos7 = vPozicProtivnik20(k1_2, 0) : vPos8 = vPozicProtivnik20(k1_2, 3) : vPos9 = vPozicProtivnik20(k1_2, 4) : vPos10 = vPozicProtivnik20(k1_2, 5)
 
-                        If (Not f2.fAdvantage_prize_4Z_2(vPos5)) And ((f2.fPosRoundPos(vPos5, vPos7) And f2.fPosRoundPos(vPos8, vPos9) And f2.fPosRoundPos(vPos9, vPos10)) Or ((Not f2.fPosRoundPos(vPos5, vPos7)) And (Not f2.fPosRoundPos(vPos3, vPos9) Or Not f2.fPosRoundPos(vPos9, vPos10)))) Then
+                        If (Not f2.fAdvantage_prize_4Z_2(vPos5)) And ((f2.fPosRoundPos(vPos5, vPos7) And f2.fPosRoundPos(vPos8, vPos9) And f2.fPosRoundPos(vPos9, vPos10)) Or ((Not f2.fPosRoundPos(vPos5, vPos7)) And (Not f2.fPosRoundPos(vPos8, vPos9) Or Not f2.fPosRoundPos(vPos9, vPos10)))) Then
 
                             ' The table-27 row for the same anchor supplies a pair (columns 1 and
                             ' 2) and two values (columns 3 and 4) that column 3 of the table-15
