@@ -14,8 +14,8 @@ Partial Public Class myPriv1
                 ' vPozicProtivnik30. Rows without such a match are dropped later, after the
                 ' vPozicProtivnik20 scan has run.
                 For i3 = 0 To vNumPozicProtivnik30 - 1
-                    vPos1_1 = vPozicProtivnik30(i3, 0)
-                    Select Case vPos1_1
+                    vNumPozic4 = vPozicProtivnik30(i3, 0)
+                    Select Case vNumPozic4
                         Case vPos4_1
                             Flag = 1 : Exit For
                     End Select
