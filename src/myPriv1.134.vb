@@ -442,7 +442,7 @@ Partial Public Class myPriv1
                                                                                             ' columns 3 and 5 swapped, columns 3 and 4 swapped.
                                                                                             ' Example: j12 = 3, o14 = 5, t13 = 7 matches a row
                                                                                             ' holding 3, 7, 5 in columns 3, 4, 5.
-                                                                                            If (Not f2.fPosRoundPos(x10, y10)) And ((a10 = j12) And (b10 = o14) And (c10 = t13)) Or ((a10 = j12) And (c10 = o14) And (b10 = t13)) Or ((c10 = j12) And (b10 = o14) And (a10 = t13)) Or ((a10 = o14) And (b10 = j12) And (c10 = t13)) Then
+                                                                                            If (Not f2.fPosRoundPos(x10, y10)) And (((a10 = j12) And (b10 = o14) And (c10 = t13)) Or ((a10 = j12) And (c10 = o14) And (b10 = t13)) Or ((c10 = j12) And (b10 = o14) And (a10 = t13)) Or ((a10 = o14) And (b10 = j12) And (c10 = t13))) Then
                                                                                                 Call fIf23_50(y10, 1)
 
                                                                                             End If
@@ -461,7 +461,7 @@ Partial Public Class myPriv1
                                                                                             a10 = vPozicIgrok20(j20, 3)
                                                                                             b10 = vPozicIgrok20(j20, 4)
                                                                                             c10 = vPozicIgrok20(j20, 5)
-                                                                                            If (f2.fPosRoundPos(x10, y10)) And ((a10 = j12) And (b10 = o14) And (c10 = t13)) Or ((a10 = j12) And (c10 = o14) And (b10 = t13)) Or ((c10 = j12) And (b10 = o14) And (a10 = t13)) Or ((a10 = o14) And (b10 = j12) And (c10 = t13)) Then
+                                                                                            If (f2.fPosRoundPos(x10, y10)) And (((a10 = j12) And (b10 = o14) And (c10 = t13)) Or ((a10 = j12) And (c10 = o14) And (b10 = t13)) Or ((c10 = j12) And (b10 = o14) And (a10 = t13)) Or ((a10 = o14) And (b10 = j12) And (c10 = t13))) Then
                                                                                                 Call fIf23_50(y10, 1)
                                                                                             End If
                                                                                     End Select
@@ -571,7 +571,7 @@ Partial Public Class myPriv1
                                                                                             c10 = vPozicProtivnik20(j20, 5)
                                                                                             ' Same four orderings of the column 3 to 5 triple as
                                                                                             ' on the Igrok side.
-                                                                                            If (Not f2.fPosRoundPos(x10, y10)) And ((a10 = j12) And (b10 = o14) And (c10 = t13)) Or ((a10 = j12) And (c10 = o14) And (b10 = t13)) Or ((c10 = j12) And (b10 = o14) And (a10 = t13)) Or ((a10 = o14) And (b10 = j12) And (c10 = t13)) Then
+                                                                                            If (Not f2.fPosRoundPos(x10, y10)) And (((a10 = j12) And (b10 = o14) And (c10 = t13)) Or ((a10 = j12) And (c10 = o14) And (b10 = t13)) Or ((c10 = j12) And (b10 = o14) And (a10 = t13)) Or ((a10 = o14) And (b10 = j12) And (c10 = t13))) Then
                                                                                                 Call fIf23_50(y10, 2)
 
                                                                                             End If
@@ -590,7 +590,7 @@ Partial Public Class myPriv1
                                                                                             a10 = vPozicProtivnik20(j20, 3)
                                                                                             b10 = vPozicProtivnik20(j20, 4)
                                                                                             c10 = vPozicProtivnik20(j20, 5)
-                                                                                            If (f2.fPosRoundPos(x10, y10)) And ((a10 = j12) And (b10 = o14) And (c10 = t13)) Or ((a10 = j12) And (c10 = o14) And (b10 = t13)) Or ((c10 = j12) And (b10 = o14) And (a10 = t13)) Or ((a10 = o14) And (b10 = j12) And (c10 = t13)) Then
+                                                                                            If (f2.fPosRoundPos(x10, y10)) And (((a10 = j12) And (b10 = o14) And (c10 = t13)) Or ((a10 = j12) And (c10 = o14) And (b10 = t13)) Or ((c10 = j12) And (b10 = o14) And (a10 = t13)) Or ((a10 = o14) And (b10 = j12) And (c10 = t13))) Then
                                                                                                 Call fIf23_50(y10, 2)
                                                                                             End If
                                                                                     End Select
