@@ -402,8 +402,8 @@ Partial Public Class myPriv1
                                                     If Not f2.fAdvantage_loss(j) And _
                                                         Not f2.fAdvantage_loss(J0) And _
                                                         Not f2.fAdvantage_loss(J4) Then
-                                                        Call fIf23_50(g_5, 2)
-                                                        Call fIf23_50(d_5, 2)
+                                                        Call fIf23_50(g_5, 1)
+                                                        Call fIf23_50(d_5, 1)
                                                     End If
                                                 End If
                                             Next p_1
