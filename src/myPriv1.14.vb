@@ -253,7 +253,7 @@ Partial Public Class myPriv1
                                                                                                                                                     End If
                                                                                                                                                 End If
                                                                                                                                                 If y18 = 1 Then
-                                                                                                                                                    If f2.fAdvantage_prize_4Z(y30) = False Then
+                                                                                                                                                    If f2.fAdvantage_prize_4Z(y28) = False And f2.fAdvantage_prize_4Z(y38) = False Then
                                                                                                                                                         ' Table 15 is matched on column 0 against y17, the
                                                                                                                                                         ' square of the inner table-20 row.
                                                                                                                                                         For iCnt8 = 0 To vNumPozicProtivnik15 - 1
