@@ -182,7 +182,7 @@ Partial Public Class myPriv1
                             ppi1 = myGlobalData.vPozicProtivnik27(i1, 3)
                             r = myGlobalData.vPozicProtivnik27(i1, 4)
                             If Not f2.fAdvantage_prize_4Z(pp3) And Not f2.fAdvantage_prize_4Z(ppi2) Then
-                                fMass53(pp3, ppi2, 9, 2, ppi10)
+                                fMass53(pp3, ppi2, 9, 1, ppi10)
                             End If
                         End If
                     Next i1
