@@ -77,12 +77,11 @@ Partial Public Class myPriv1
                                                                 vFlag = 1
                                                         End Select
                                                     End If
-                                                    ' This compares row three's column 2 with row two's
-                                                    ' column 2, not row three's key. So when the key
-                                                    ' matched column 2, a match is only taken if row
-                                                    ' three also lists that position second.
+                                                    ' This compares row three's key with row two's
+                                                    ' column 2 and takes row two's column 1 as the
+                                                    ' leftover position when they match.
                                                     If (vFlag = 0) Then
-                                                        Select Case t_vPos4_Minus_2
+                                                        Select Case vPos3_IgrokMinus_
                                                             Case t_vPos12_Minus_2
                                                                 vCourseOfPos1 = t_vPos12_Minus_1
                                                                 vFlag = 1
@@ -175,7 +174,7 @@ Partial Public Class myPriv1
                                                         End Select
                                                     End If
                                                     If (vFlag = 0) Then
-                                                        Select Case t_vPos4_Minus_2
+                                                        Select Case vPos3_IgrokMinus_
                                                             Case t_vPos12_Minus_2
                                                                 vCourseOfPos1 = t_vPos12_Minus_1
                                                                 vFlag = 1
