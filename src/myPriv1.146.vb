@@ -312,7 +312,7 @@ Partial Public Class myPriv1
                                                                                                         ' vZ41 = 8.
                                                                                                         vZ33 = 0
                                                                                                         If (vZ33 = 0) Then
-                                                                                                            ' Shared through vZ103. This case and the next three
+                                                                                                            ' Shared through vZ103. This case and the other five
                                                                                                             ' also keep the shared value in vZ41, which the last
                                                                                                             ' stage looks for in columns 6 and 7 of the final
                                                                                                             ' vPozicIgrok15 row.
@@ -363,6 +363,7 @@ Partial Public Class myPriv1
                                                                                                                 vZ34 = vZ110
                                                                                                                 vZ35 = vZ103
                                                                                                                 vZ36 = vZ108
+                                                                                                                vZ41 = vZ101
                                                                                                                 vZ33 = 1
                                                                                                             End If
                                                                                                         End If
@@ -372,6 +373,7 @@ Partial Public Class myPriv1
                                                                                                                 vZ34 = vZ110
                                                                                                                 vZ35 = vZ103
                                                                                                                 vZ36 = vZ101
+                                                                                                                vZ41 = vZ108
                                                                                                                 vZ33 = 1
                                                                                                             End If
                                                                                                         End If
@@ -857,7 +859,7 @@ metka1:
                                                                                                         ' vZ34, vZ35 and vZ36.
                                                                                                         vZ33 = 0
                                                                                                         If (vZ33 = 0) Then
-                                                                                                            ' This case and the next three also keep the shared
+                                                                                                            ' This case and the other five also keep the shared
                                                                                                             ' value in vZ41 for the final stage.
                                                                                                             If (vZ103 = vZ101) Then
                                                                                                                 vZ34 = vZ110
@@ -903,6 +905,7 @@ metka1:
                                                                                                                 vZ34 = vZ110
                                                                                                                 vZ35 = vZ103
                                                                                                                 vZ36 = vZ108
+                                                                                                                vZ41 = vZ101
                                                                                                                 vZ33 = 1
                                                                                                             End If
                                                                                                         End If
@@ -912,6 +915,7 @@ metka1:
                                                                                                                 vZ34 = vZ110
                                                                                                                 vZ35 = vZ103
                                                                                                                 vZ36 = vZ101
+                                                                                                                vZ41 = vZ108
                                                                                                                 vZ33 = 1
                                                                                                             End If
                                                                                                         End If
