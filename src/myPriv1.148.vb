@@ -32,7 +32,7 @@ Partial Public Class myPriv1
 				pos24Col3 = vPozicIgrok24(idx24, 3)
 				pos24Key = vPozicIgrok24(idx24, 0)
 				
-				If (Not (f2.fAdvantage_loss(firstKey) Or f2.fAdvantage_loss(firstCol1) Or f2.fAdvantage_loss(firstCol2))) Then
+				If (Not (f2.fAdvantage_loss(pos24Col1) Or f2.fAdvantage_loss(pos24Col4) Or f2.fAdvantage_loss(pos24Col5))) Then
 					
 					For idxFirst = 0 To vNumPozicIgrok15 - 1
 						
@@ -315,7 +315,7 @@ Partial Public Class myPriv1
 				pos24Col3 = vPozicProtivnik24(idx24, 3)
 				pos24Key = vPozicProtivnik24(idx24, 0)
 				
-				If (Not (f2.fAdvantage_prize_4Z(firstKey) Or f2.fAdvantage_prize_4Z(firstCol1) Or f2.fAdvantage_prize_4Z(firstCol2))) Then
+				If (Not (f2.fAdvantage_prize_4Z(pos24Col1) Or f2.fAdvantage_prize_4Z(pos24Col4) Or f2.fAdvantage_prize_4Z(pos24Col5))) Then
 					
 					For idxFirst = 0 To vNumPozicProtivnik15 - 1
 						
