@@ -399,9 +399,9 @@ Partial Public Class myPriv1
                                                     ' 24's landing pairs by fCheck_4Z with one position
                                                     ' of the first 24, and the other two must not lose
                                                     ' advantage.
-                                                    ex2 = f2.fCheck_4Z(vPos1_4_2, vPos1_4) And f2.fAdvantage_loss(vPos4_4) = False And f2.fAdvantage_loss(vPos5_4) = False _
+                                                    ex2 = (f2.fCheck_4Z(vPos1_4_2, vPos1_4) And f2.fAdvantage_loss(vPos4_4) = False And f2.fAdvantage_loss(vPos5_4) = False _
                                                           Or f2.fCheck_4Z(vPos1_4_2, vPos4_4) And f2.fAdvantage_loss(vPos1_4) = False And f2.fAdvantage_loss(vPos5_4) = False _
-                                                          Or f2.fCheck_4Z(vPos1_4_2, vPos5_4) And f2.fAdvantage_loss(vPos1_4) = False And f2.fAdvantage_loss(vPos4_4) = False _
+                                                          Or f2.fCheck_4Z(vPos1_4_2, vPos5_4) And f2.fAdvantage_loss(vPos1_4) = False And f2.fAdvantage_loss(vPos4_4) = False) _
                                                           And f2.fCourseIsResolved_2(vPos0_3, p) _
                                                           And (Igrok = "0" Or Igrok = "+" And f2.fCheck_Mass33Dagger(vPosCenter_4_2) = False)
                                                     'Заселяем, если слева от 27 лежит 24-ка, на которую только что получили приз
@@ -517,9 +517,9 @@ Partial Public Class myPriv1
                                                         Exit Sub
                                                     End If
 
-                                                    In7_x = f2.fCheck_4ZIgrok(vPos1_4_2, vPos1_4) And f2.fAdvantage_prize_4Z(vPos4_4) = False And f2.fAdvantage_prize_4Z(vPos5_4) = False _
+                                                    In7_x = (f2.fCheck_4ZIgrok(vPos1_4_2, vPos1_4) And f2.fAdvantage_prize_4Z(vPos4_4) = False And f2.fAdvantage_prize_4Z(vPos5_4) = False _
                                                             Or f2.fCheck_4ZIgrok(vPos1_4_2, vPos4_4) And f2.fAdvantage_prize_4Z(vPos1_4) = False And f2.fAdvantage_prize_4Z(vPos5_4) = False _
-                                                            Or f2.fCheck_4ZIgrok(vPos1_4_2, vPos5_4) And f2.fAdvantage_prize_4Z(vPos1_4) = False And f2.fAdvantage_prize_4Z(vPos4_4) = False _
+                                                            Or f2.fCheck_4ZIgrok(vPos1_4_2, vPos5_4) And f2.fAdvantage_prize_4Z(vPos1_4) = False And f2.fAdvantage_prize_4Z(vPos4_4) = False) _
                                                             And f2.fCourseIsResolved_2(vPos0_3, p) _
                                                             And (Protivnik = "0" Or Protivnik = "+" And f2.fCheck_Mass33Dagger(vPosCenter_4_2) = False)
                                                     'Заселяем, если слева от 27 лежит 24-ка, на которую только что получили приз
