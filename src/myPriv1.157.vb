@@ -255,12 +255,12 @@ Partial Public Class myPriv1
                                                                                         Exit Sub
 
                                                                                     ElseIf (f2.fCheck_3Igrok(j8) _
-                                                                                          And (f2.fCheck_4ZIgrok(m7, n14) And Not f2.fAdvantage_prize_4Z(k4) _
+                                                                                          And ((f2.fCheck_4ZIgrok(m7, n14) And Not f2.fAdvantage_prize_4Z(k4) _
                                                                                           And Not f2.fAdvantage_prize_4Z(n13)) _
                                                                                           Or (f2.fCheck_4ZIgrok(m7, n13) _
                                                                                           And Not f2.fAdvantage_prize_4Z(k4) And Not f2.fAdvantage_prize_4Z(n14)) _
                                                                                           Or (f2.fCheck_4ZIgrok(m7, k4) _
-                                                                                          And Not f2.fAdvantage_prize_4Z(n14) And Not f2.fAdvantage_prize_4Z(n13))) Then
+                                                                                          And Not f2.fAdvantage_prize_4Z(n14) And Not f2.fAdvantage_prize_4Z(n13)))) Then
 
                                                                                         ' The ElseIf branch commits only when Protivnik is
                                                                                         ' "0"; for any other value scanning goes on with the
@@ -292,12 +292,12 @@ Partial Public Class myPriv1
                                                                                         Exit Sub
 
                                                                                     ElseIf (f2.fPosRoundPos(m6, j8) _
-                                                                                          And (f2.fCheck_4ZIgrok(m7, n14) And Not f2.fAdvantage_prize_4Z(k4) _
+                                                                                          And ((f2.fCheck_4ZIgrok(m7, n14) And Not f2.fAdvantage_prize_4Z(k4) _
                                                                                           And Not f2.fAdvantage_prize_4Z(n13)) _
                                                                                           Or (f2.fCheck_4ZIgrok(m7, n13) _
                                                                                           And Not f2.fAdvantage_prize_4Z(k4) And Not f2.fAdvantage_prize_4Z(n14)) _
                                                                                           Or (f2.fCheck_4ZIgrok(m7, k4) _
-                                                                                          And Not f2.fAdvantage_prize_4Z(n14) And Not f2.fAdvantage_prize_4Z(n13))) Then
+                                                                                          And Not f2.fAdvantage_prize_4Z(n14) And Not f2.fAdvantage_prize_4Z(n13)))) Then
 
                                                                                         If Protivnik = "0" Then
                                                                                             vPozicIgrok = j8
