@@ -484,8 +484,8 @@ Partial Public Class myPriv1
                                                                                                 End If
                                                                                             End If
                                                                                             If e = 0 Then
-                                                                                                If vv5 = v14 Then
-                                                                                                    v8 = vv1 : v9 = v12 : e = 1
+                                                                                                If vv5 = v12 Then
+                                                                                                    v8 = vv1 : v9 = v14 : e = 1
                                                                                                 End If
                                                                                             End If
 
@@ -664,8 +664,8 @@ Partial Public Class myPriv1
                                                                                                 End If
                                                                                             End If
                                                                                             If e = 0 Then
-                                                                                                If vv5 = v14 Then
-                                                                                                    v8 = vv1 : v9 = v12 : e = 1
+                                                                                                If vv5 = v12 Then
+                                                                                                    v8 = vv1 : v9 = v14 : e = 1
                                                                                                 End If
                                                                                             End If
 
