@@ -599,11 +599,11 @@ Partial Public Class myPriv1
                                                         ' differ and fPosRoundPos returns False for them.
                                                         ' Its column 1 equals neither u0IT1 nor v0IT1. When
                                                         ' the outer row is type 1, its column 1 differs from
-                                                        ' the outer row's column 3.
+                                                        ' the outer row's columns 3 and 4.
                                                         If (Not (w1IT2 = w0IT1) And Not (z1IT2 = w0IT1)) And _
                                                                ((Not (t = u)) Or (t = u And Not (y1IT2 = z2IT1) And Not (f2.fPosRoundPos(y1IT2, z2IT1)))) And _
                                                                Not (u0IT1 = y1IT2) And Not (v0IT1 = y1IT2) And _
-                                                               ((Not (t = 1)) Or (t = 1 And Not (y1IT2 = w2IT1))) Then
+                                                               ((Not (t = 1)) Or (t = 1 And Not (y1IT2 = w2IT1) And Not (y1IT2 = u2IT1))) Then
                                                             ' vFlag1 always becomes 1 here, because the filter
                                                             ' on column 0 above guarantees one of the two
                                                             ' matches.
