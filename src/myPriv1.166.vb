@@ -335,7 +335,9 @@ Partial Public Class myPriv1
                         Exit Sub
                     End If
                 End If
-                ' If both fallbacks hold, k7 ends as a1 because it is assigned second.
+                ' If both fallbacks hold, k7 ends as a1 because it is assigned second. If neither
+                ' holds, k7 stays -1 and matches no row below.
+                k7 = -1
                 If c1 = 0 Then
                     If f2.fNotToLoseAdvantage(a1, h7, -1, 1) Then k7 = y
                 End If
