@@ -639,7 +639,6 @@ Partial Public Class myPriv1
                                             'присутствие 2Х  Условий 
                                             If vY3 = vY4 Then a = 1
                                         End If
-                                        a = 0
                                         If a = 0 Then
                                             If vVid1 = vY4 Then a = 1
                                         End If
