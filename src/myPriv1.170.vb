@@ -153,7 +153,7 @@ Partial Public Class myPriv1
                                                             If i20_1 = 1 And i24_1 = 1 Then
                                                             Else
                                                                 If myGlobalData.f2.fCourseIsResolved(myGlobalData.vPos1_1, n) = True And myGlobalData.f2.fAdvantage_prize_4Z(d24) = False And myGlobalData.f2.fAdvantage_prize_4Z(i24) = False And myGlobalData.f2.fAdvantage_prize_4Z(pos24) = False Then
-                                                                    myGlobalData.vPozicIgrok = myGlobalData.vPos2_1
+                                                                    myGlobalData.vPozicIgrok = myGlobalData.vPos1_1
                                                                     vFlag3 = 1
                                                                     Exit Sub
                                                                 End If
