@@ -312,7 +312,7 @@ Partial Public Class myPriv1
                                     Dim p1_1, p1_2, p2_1, p2_2, p3_1, p3_2, p4_1, p4_2 As Integer
                                     Dim k5_1, k5_2, k6_1, k6_2, k7_1, k7_2, k8_1 As Integer
 
-                                    flag = 0
+                                    flag = 0 : flag2 = 0
                                     p1_1 = -1 : p1_2 = -1 : p2_1 = -1 : p2_2 = -1 : p3_1 = -1 : p3_2 = -1 : p4_1 = -1 : p4_2 = -1
                                     ' k5_1, k5_2 and k6_1 are assigned on every probe pass, so
                                     ' they need no reset here.
