@@ -265,7 +265,7 @@ x22:
                 ' When more opponent pieces surround x1, the move goes to vPosOveri. On a tie,
                 ' such as 4 and 4, the Else branch picks x1.
                 If x > y Then
-                    If f2.fNotToLoseAdvantage(x1, y1, -1, 1) And Not f2.fCheck_DangerousCagesAtDagger(x1) And f2.fCourseIsResolved(vPosOveri, 2) Then
+                    If f2.fNotToLoseAdvantage(x1, y1, -1, 1) And Not f2.fCheck_DangerousCagesAtDagger(vPosOveri) And f2.fCourseIsResolved(vPosOveri, 2) Then
                         vPozicIgrok = vPosOveri
                         vFlag3 = 1
                         Exit Sub 'выходим из функции
