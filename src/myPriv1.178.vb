@@ -99,6 +99,7 @@ Partial Public Class myPriv1
                                                         vPoz19rule1 = vPozicIgrok24(i4, 2) 'исключить сюда попадание
                                                         vPoz20rule1 = vPozicIgrok24(i4, 3) 'исключить сюда попадание
                                                         vPoz21rule1 = vPozicIgrok24(i4, 0) 'центральная клетка
+                                                        vPoz22rule1 = If(vPos1_1 = vPoz24rule1, vPoz25rule1, vPoz24rule1)
 
                                                         ' Both exception cells, vPoz12rule1 and vPoz28rule1,
                                                         ' must avoid both column 2 and column 3 cells of
@@ -231,6 +232,7 @@ Partial Public Class myPriv1
                                                         vPoz19rule1 = vPozicProtivnik24(i4, 2) 'исключить сюда попадание
                                                         vPoz20rule1 = vPozicProtivnik24(i4, 3) 'исключить сюда попадание
                                                         vPoz21rule1 = vPozicProtivnik24(i4, 0) 'центральная клетка
+                                                        vPoz22rule1 = If(vPos1_1 = vPoz24rule1, vPoz25rule1, vPoz24rule1)
 
                                                         If (vPoz12rule1 <> vPoz19rule1) And (vPoz12rule1 <> vPoz20rule1) And (vPoz28rule1 <> vPoz19rule1) And (vPoz28rule1 <> vPoz20rule1) And (vPoz4rule1 <> vPoz19rule1) And (vPoz5rule1 <> vPoz19rule1) And (f2.fAdvantage_prize_4Z(vPoz16rule1) = False) And (f2.fAdvantage_prize_4Z(vPoz17rule1) = False) And (f2.fAdvantage_prize_4Z(vPoz18rule1) = False) And (f2.fAdvantage_prize(vPoz15rule1, -1, -1, 0) = False) And (f2.fAdvantage_prize(vPoz22rule1, -1, -1, 0) = False) Then
 
