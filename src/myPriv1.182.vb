@@ -427,7 +427,7 @@ Partial Public Class myPriv1
                                                             Case pq4, pq4_9_12, pq4_5, pq4_6
                                                                 q2 = vPozicProtivnik20(x, 0)
                                                                 q9_12 = vPozicProtivnik20(x, 1)
-                                                                If f2.fAdvantage_prize(q9_12, -1, -1, 0) = False Then
+                                                                If q2 <> pq4 And f2.fAdvantage_prize(q9_12, -1, -1, 0) = False Then
                                                                     l = 1
                                                                     Exit For
                                                                 End If
