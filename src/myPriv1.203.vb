@@ -644,7 +644,7 @@ Partial Public Class myPriv1
                     Select Case myGlobalData.vPos1_1
                         Case myGlobalData.vPos1, myGlobalData.vPos2, myGlobalData.vPos3
                             vPoz10 = myGlobalData.vPozicProtivnik20(vi7, 1)
-                            If Not (myGlobalData.f2.fAdvantage_loss(vPoz10)) Then
+                            If Not (myGlobalData.f2.fAdvantage_prize_4Z(vPoz10)) Then
 
                                 myGlobalData.vPos2_1 = myGlobalData.vPos1_1
 
