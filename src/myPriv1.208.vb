@@ -428,7 +428,7 @@ m_1x:
                                         If vCycle_2_3 = -1 Then
                                             Select Case vPos1_6
                                                 Case vPos2_2
-                                                    vCycle_2_3 = vPos1_2
+                                                    vCycle_2_3 = vPos2_2
                                             End Select
                                         End If
                                     End If
@@ -493,7 +493,7 @@ m_1y:
                                         If vCycle_2_3 = -1 Then
                                             Select Case vPos1_6
                                                 Case vPos2_2
-                                                    vCycle_2_3 = vPos1_2
+                                                    vCycle_2_3 = vPos2_2
                                             End Select
                                         End If
                                     End If
