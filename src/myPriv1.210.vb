@@ -448,6 +448,7 @@ Partial Public Class myPriv1
                                 If f2.fCourseIsResolved(pivot, 1) _
                                 And f2.fCourseIsResolved(partner, 1) _
                                 And f2.fCourseIsResolved(markB, 1) _
+                                And (Not f2.fAdvantage_prize(pivot, -1, -1, 1)) _
                                 And (Protivnik = "0" And (Not f2.fCheck_ClosingCagesPlugDagger(pivot)) _
                                 Or (Protivnik = "+") And blocked = 0) Then
                                     If True Then fMass46_Mass47(markA, 1, -1, -1, pivot, -1, source, end2, -1)
