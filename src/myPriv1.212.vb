@@ -94,6 +94,7 @@ Partial Public Class myPriv1
                         ProtivnikPos = myGlobalData.vPozicProtivnik15(km, 3)     'Позиция
                         ProtivnikFlagOpredeleno = myGlobalData.vPozicProtivnik15(km, 8)     'Флаг определенности
                         If myGlobalData.f2.fCourseIsResolved(ProtivnikPos15, 1) = True And myGlobalData.vPozicProtivnik15(km, 3) <> myGlobalData.vPozicProtivnik20(j, 3) And myGlobalData.vPozicProtivnik15(km, 3) <> myGlobalData.vPozicProtivnik20(j, 4) And myGlobalData.vPozicProtivnik15(km, 3) <> myGlobalData.vPozicProtivnik20(j, 5) And _
+                               myGlobalData.f2.fAdvantage_prize(ProtivnikPos15, -1, -1, 1) = False And _
                                ((myGlobalData.Protivnik = "0" And myGlobalData.f2.fCheck_ClosingCagesPlugDagger(ProtivnikPos15) = False) Or (myGlobalData.Protivnik = "+" And ProtivnikFlagOpredeleno = 0)) = True Then
                             ' Swapped pair of tests as on the player side, so both can record for
                             ' one 1.5 row.
