@@ -364,14 +364,14 @@ Partial Public Class myPriv1
                                                                                                             ' same cell once for each matching chain.
                                                                                                             fMass3_Mass26(u, -1, 10, 1, -1, -1, -1, -1)
                                                                                                         End If
-                                                                                                        ' The fAdvantage_prize test here is on i4, the same
-                                                                                                        ' cell as in the record for u above. So both
-                                                                                                        ' opponent records depend on i4 alone for that test,
-                                                                                                        ' not on the partner cell.
+                                                                                                        ' The fAdvantage_prize test here is on u, the partner
+                                                                                                        ' cell, as on the player side. So each opponent
+                                                                                                        ' record depends on the other cell of row k for that
+                                                                                                        ' test.
                                                                                                         If f2.fCourseIsResolved_2(i4, n) = True _
                                                                                                         And f2.fCourseIsResolved_2(i4, 2) = True _
                                                                                                         And ((Igrok = "+" And Not f2.fCheck_DangerousCagesAtDagger(i4)) Or (Igrok = "0")) _
-                                                                                                        And Not f2.fAdvantage_prize(i4, -1, -1, 0) Then
+                                                                                                        And Not f2.fAdvantage_prize(u, -1, -1, 0) Then
                                                                                                             fMass3_Mass26(i4, -1, 10, 1, -1, -1, -1, -1)
                                                                                                         End If
                                                                                                     End If
