@@ -239,7 +239,7 @@ Partial Public Class myPriv1
             If vFlag3 = 1 Then
                 Exit Sub
             End If
-            fToCleanMass2D(vPozicProtivnik11, vNumPozicProtivnik11)
+            fToCleanMass2D(vPozicIgrok11, vNumPozicIgrok11)
         End If
 
         f33_K3_2_Without_advantage_loss()
