@@ -394,7 +394,7 @@ a3:
             'Устанавливаем
             For i = 0 To myGlobalData.vNumPozicProtivnik30 - 1
                 'Сортировка по length
-                If vRN1Km = myGlobalData.vPozicProtivnik6(i, 1) Then
+                If vRN1Km = myGlobalData.vPozicProtivnik6(i, 1) And myGlobalData.vPozicProtivnik6(i, 0) >= 0 Then
                     ' Tie-break among rows whose count equals vRN1Km: the opponent's symbols
                     ' within radius 2. When no row was valid, vRN1Km stays -1, no row matches and
                     ' vIs stays -1.
@@ -480,7 +480,7 @@ a3:
                 'Устанавливаем
                 For i = 0 To myGlobalData.vNumPozicProtivnik30 * 2 - 1
                     'Сортировка по length
-                    If vRN1Km = myGlobalData.vPozicProtivnik6(i, 1) Then
+                    If vRN1Km = myGlobalData.vPozicProtivnik6(i, 1) And myGlobalData.vPozicProtivnik6(i, 0) >= 0 Then
                         VR1 = myGlobalData.f2.fCountSymbolsInRadius(myGlobalData.vPozicProtivnik6(i, 0), 2, vNewHodSTR)
 
                         'Лучший в радиусе
@@ -576,7 +576,7 @@ a3:
                     'Устанавливаем
                     For i = 0 To myGlobalData.vNumPozicProtivnik30 * 2 - 1
                         'Сортировка по length
-                        If vRN1Km = myGlobalData.vPozicProtivnik6(i, 1) Then
+                        If vRN1Km = myGlobalData.vPozicProtivnik6(i, 1) And myGlobalData.vPozicProtivnik6(i, 0) >= 0 Then
                             VR1 = myGlobalData.f2.fCountSymbolsInRadius(myGlobalData.vPozicProtivnik6(i, 0), 2, vNewHodSTR)
 
                             'Лучший в радиусе
