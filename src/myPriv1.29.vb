@@ -544,7 +544,7 @@ Partial Public Class myPriv1
 													k13 = myGlobalData.vPozicProtivnik20(i26, 4)
 													k14 = myGlobalData.vPozicProtivnik20(i26, 5)
 
-													If k9 = posp And k9 = pos2p Or k9 = pos2p And k9 = posp Then
+													If k9 = posp And k10 = pos2p Or k9 = pos2p And k10 = posp Then
 													Else
 														If myGlobalData.f2.fPosRoundPos(k9, k10) And Not myGlobalData.f2.fAdvantage_prize_4Z(k10) Then
 															d = 0
