@@ -225,7 +225,7 @@ Partial Public Class myPriv1
                                                                                         End If
                                                                                     End If
                                                                                     If vCheck2 = 1 Then
-                                                                                        If Not f2.fAdvantage_loss(voPozicIgrok24_f5) Then
+                                                                                        If True Then
                                                                                             vCheck3 = 0
                                                                                             If vCheck3 = 0 Then
                                                                                                 ' One of f3/f4 must equal one of the 15 row's e4/d4
@@ -404,7 +404,7 @@ Partial Public Class myPriv1
                                                                                         End If
                                                                                     End If
                                                                                     If vCheck2 = 1 Then
-                                                                                        If Not f2.fAdvantage_prize_4Z(voPozicProtivnik24_f5) Then
+                                                                                        If True Then
                                                                                             vCheck3 = 0
                                                                                             If vCheck3 = 0 Then
                                                                                                 ' Same four-way pairing with the 15 row's e4/d4,
