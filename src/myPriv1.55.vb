@@ -155,7 +155,7 @@ Partial Public Class myPriv1
                                                                                         ' passed over.
                                                                                         If (vC13 = vA13 And vC14 = vA14) Or (vC13 = vA14 And vC14 = vA13) Then
                                                                                             'нельзя трогать 4,7 - 8
-                                                                                        ElseIf vC2 = vA2 And vC2 <> vD10 And vC2 <> vD11 And vC2 <> vB2 And vC2 <> vV13 And vC2 <> vV14 And myGlobalData.f2.fAdvantage_loss(vC13) = False And myGlobalData.f2.fAdvantage_loss(vC14) = False Then
+                                                                                        ElseIf vC2 <> vA2 And vC2 <> vD10 And vC2 <> vD11 And vC2 <> vB2 And vC2 <> vV13 And vC2 <> vV14 And myGlobalData.f2.fAdvantage_loss(vC13) = False And myGlobalData.f2.fAdvantage_loss(vC14) = False Then
                                                                                             'проверить 17 силу со спины - 22 - пятерка
 
                                                                                             '7,8
@@ -405,7 +405,7 @@ Partial Public Class myPriv1
                                                                                         ' passed over.
                                                                                         If (vC13 = vA13 And vC14 = vA14) Or (vC13 = vA14 And vC14 = vA13) Then
                                                                                             'нельзя трогать 4,7 - 8
-                                                                                        ElseIf vC2 = vA2 And vC2 <> vD10 And vC2 <> vD11 And vC2 <> vB2 And vC2 <> vV13 And vC2 <> vV14 And myGlobalData.f2.fAdvantage_prize_4Z(vC13) = False And myGlobalData.f2.fAdvantage_prize_4Z(vC14) = False Then
+                                                                                        ElseIf vC2 <> vA2 And vC2 <> vD10 And vC2 <> vD11 And vC2 <> vB2 And vC2 <> vV13 And vC2 <> vV14 And myGlobalData.f2.fAdvantage_prize_4Z(vC13) = False And myGlobalData.f2.fAdvantage_prize_4Z(vC14) = False Then
                                                                                             'проверить 17 силу со спины - 22 - пятерка
 
                                                                                             '7,8
