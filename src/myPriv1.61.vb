@@ -376,8 +376,8 @@ Partial Public Class myPriv1
                                                                         Else
                                                                             ' The m3 row must carry the same pair as the table
                                                                             ' 27 row, in either order.
-                                                                            If (vP26 = vP30) And (vR26 = vR30) Or _
-                                                                            (vP26 = vR30) And (vR26 = vP30) And Not f2.fAdvantage_loss(vP24) Then
+                                                                            If ((vP26 = vP30) And (vR26 = vR30) Or _
+                                                                            (vP26 = vR30) And (vR26 = vP30)) And Not f2.fAdvantage_loss(vP24) Then
                                                                                 ' vO31a is whichever of vO30 and vO31 did not key
                                                                                 ' the m3 row.
                                                                                 vFlag1 = 0
@@ -528,8 +528,8 @@ Partial Public Class myPriv1
                                                                         Else
                                                                             ' The m3 row must carry the same pair as the table
                                                                             ' 27 row, in either order.
-                                                                            If (vP26 = vP30) And (vR26 = vR30) Or _
-                                                                            (vP26 = vR30) And (vR26 = vP30) And _
+                                                                            If ((vP26 = vP30) And (vR26 = vR30) Or _
+                                                                            (vP26 = vR30) And (vR26 = vP30)) And _
                                                                             Not f2.fAdvantage_prize_4Z(vP24) Then
                                                                                 ' vO31a is whichever of vO30 and vO31 did not key
                                                                                 ' the m3 row.
