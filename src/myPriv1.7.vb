@@ -533,7 +533,7 @@ Partial Public Class myPriv1
                                                                             End If
                                                                             If i3 = 1 Then
 
-                                                                                If True Then
+                                                                                If myGlobalData.f2.fAdvantage_prize_4Z(vI3) = False Then
                                                                                     ' These are the table 15 rows keyed by vI1. If vI1
                                                                                     ' equals vD3, the row vE came from is among them,
                                                                                     ' but then vL5 equals vE8 and the test below rejects
