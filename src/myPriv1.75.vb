@@ -443,7 +443,7 @@ Partial Public Class myPriv1
                                                         End If
                                                     End If
                                                     If j0 = 1 Then
-                                                        If Not myGlobalData.f2.fAdvantage_loss(z) Then
+                                                        If Not (myGlobalData.f2.fAdvantage_loss(x) And myGlobalData.f2.fAdvantage_loss(y)) Then
                                                             For kk24 = 0 To myGlobalData.vNumPozicIgrok24 - 1
                                                                 pz = myGlobalData.vPozicIgrok24(kk24, 0)
                                                                 Select Case pz
@@ -573,7 +573,7 @@ Partial Public Class myPriv1
                                                         End If
                                                     End If
                                                     If j0 = 1 Then
-                                                        If Not myGlobalData.f2.fAdvantage_prize_4Z(z) Then
+                                                        If Not (myGlobalData.f2.fAdvantage_prize_4Z(x) And myGlobalData.f2.fAdvantage_prize_4Z(y)) Then
                                                             For kk24 = 0 To myGlobalData.vNumPozicProtivnik24 - 1
                                                                 pz = myGlobalData.vPozicProtivnik24(kk24, 0)
                                                                 Select Case pz
