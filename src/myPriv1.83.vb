@@ -284,8 +284,8 @@ Partial Public Class myPriv1
 
                                                                         ' The second row must hold the first row's column 2
                                                                         ' and 3 cells in one of the two orders.
-                                                                        If (v24_z = v24x) And (v24_t = v24y) _
-                                                                        Or (v24_z = v24y) And (v24_t = v24x) _
+                                                                        If ((v24_z = v24x) And (v24_t = v24y) _
+                                                                        Or (v24_z = v24y) And (v24_t = v24x)) _
                                                                         And (Not f2.fAdvantage_loss(vMemo30_x)) _
                                                                         And (Not f2.fAdvantage_loss(vMemo31_x)) Then
 
@@ -858,8 +858,8 @@ Partial Public Class myPriv1
 
                                                                         ' The second row must hold the first row's column 2
                                                                         ' and 3 cells in one of the two orders.
-                                                                        If (v24_z = v24x) And (v24_t = v24y) _
-                                                                        Or (v24_z = v24y) And (v24_t = v24x) _
+                                                                        If ((v24_z = v24x) And (v24_t = v24y) _
+                                                                        Or (v24_z = v24y) And (v24_t = v24x)) _
                                                                         And (Not f2.fAdvantage_prize_4Z(vMemo30_x)) _
                                                                         And (Not f2.fAdvantage_prize_4Z(vMemo31_x)) Then
 
