@@ -568,7 +568,7 @@ sljedeldad39:
 
                                                                                                                         If mkf11 = 0 Then
 
-                                                                                                                            If f2.fAdvantage_loss(kbn11) = False And f2.fAdvantage_loss(kbn12) = False Then
+                                                                                                                            If f2.fAdvantage_prize_4Z(kbn11) = False And f2.fAdvantage_prize_4Z(kbn12) = False Then
 
                                                                                                                                 ' Besides passing fCourseIsResolved_2 for side 1, kk
                                                                                                                                 ' must also pass it for side 2 in this branch before
