@@ -383,11 +383,10 @@ Partial Public Class myPriv1
                                                                                                     ' Same precedence rule as the n = 2 branch. Here
                                                                                                     ' fCourseIsResolved_2 must pass with both n (always
                                                                                                     ' 1 in this branch) and 2. The square tested and
-                                                                                                    ' stored is vNewPozic2, the partner found through
-                                                                                                    ' the second table-24 row, not the table-20 key
-                                                                                                    ' rPozic101 that the n = 2 branch stores.
-                                                                                                    If f2.fCourseIsResolved_2(vNewPozic2, n) And f2.fCourseIsResolved_2(vNewPozic2, 2) And (Igrok = "+" And Not (f2.fCheck_DangerousCagesAtDagger(vNewPozic2)) Or Igrok = "0") Then
-                                                                                                        vPozicIgrok = vNewPozic2
+                                                                                                    ' stored is the table-20 key rPozic101, as in the
+                                                                                                    ' n = 2 branch.
+                                                                                                    If f2.fCourseIsResolved_2(rPozic101, n) And f2.fCourseIsResolved_2(rPozic101, 2) And (Igrok = "+" And Not (f2.fCheck_DangerousCagesAtDagger(rPozic101)) Or Igrok = "0") Then
+                                                                                                        vPozicIgrok = rPozic101
                                                                                                         vFlag3 = 1
                                                                                                         Exit Sub
                                                                                                     End If
