@@ -232,7 +232,7 @@ Partial Public Class myPriv1
                                                                                             End If
 
                                                                                             If vFlag_gr13 = 1 Then
-                                                                                                If Not myGlobalData.f2.fAdvantage_loss(vP8_) Then
+                                                                                                If Not myGlobalData.f2.fAdvantage_loss(vP8_3_gr8) Then
 
                                                                                                     vFlagGr8 = 0
                                                                                                     ' Column 1 or column 2 of the second table-27 row
@@ -527,7 +527,7 @@ Partial Public Class myPriv1
                                                                                             End If
 
                                                                                             If vFlag_gr13 = 1 Then
-                                                                                                If Not myGlobalData.f2.fAdvantage_prize_4Z(vP8_) Then
+                                                                                                If Not myGlobalData.f2.fAdvantage_prize_4Z(vP8_3_gr8) Then
 
                                                                                                     vFlagGr8 = 0
                                                                                                     ' vP8_ gets the role not matched by the second row's
