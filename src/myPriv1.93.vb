@@ -84,10 +84,9 @@ Partial Public Class myPriv1
                                                         End If
                                                     End If
                                                     If n0 = 1 Then
-                                                        ' i34 is only assigned deeper in this walk. Here it
-                                                        ' holds whatever the last assignment left, or 0
-                                                        ' before any.
-                                                        If Not f2.fAdvantage_loss(i34) Then
+                                                        ' i34 is only assigned deeper in this walk, so it
+                                                        ' is tested there, after the join, and not here.
+                                                        If True Then
                                                             For i12 = 0 To vNumPozicIgrok20 - 1
                                                                 i17 = vPozicIgrok20(i12, 0)
                                                                 Select Case i17
@@ -298,9 +297,9 @@ Partial Public Class myPriv1
                                                         End If
                                                     End If
                                                     If n0 = 1 Then
-                                                        ' As in the player branch, i34 here still holds the
-                                                        ' value from the last full join, or 0 before any.
-                                                        If Not f2.fAdvantage_prize_4Z(i34) Then
+                                                        ' As in the player branch, i34 is tested only after
+                                                        ' the join that assigns it.
+                                                        If True Then
                                                             For i12 = 0 To vNumPozicProtivnik20 - 1
                                                                 i17 = vPozicProtivnik20(i12, 0)
                                                                 Select Case i17
