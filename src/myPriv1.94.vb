@@ -400,12 +400,12 @@ Partial Public Class myPriv1
                                                                                                                         If e1 = 0 Then : If f15 = f7 Then : e2 = e7 : e1 = 1 : End If : End If
                                                                                                                         If e1 = 1 Then
                                                                                                                             If Not f2.fAdvantage_prize_4Z(e2) Then
-                                                                                                                                ' Unlike the player branch, j here is whichever of
-                                                                                                                                ' v12 and v27 (columns 4 and 5 of the L0 row) is not
-                                                                                                                                ' v3, column 1 of that same row. If neither equals
-                                                                                                                                ' v3, the candidate is dropped.
-                                                                                                                                i2 = 0 : If i2 = 0 Then : If v12 = v3 Then : j = v27 : i2 = 1 : End If : End If
-                                                                                                                                If i2 = 0 Then : If v27 = v3 Then : j = v12 : i2 = 1 : End If : End If
+                                                                                                                                ' As in the player branch, j here is whichever of
+                                                                                                                                ' v11b and v11d (columns 4 and 5 of the L1 row) is not
+                                                                                                                                ' the table 27 key v27b. If neither equals v27b, the
+                                                                                                                                ' candidate is dropped.
+                                                                                                                                i2 = 0 : If i2 = 0 Then : If v11b = v27b Then : j = v11d : i2 = 1 : End If : End If
+                                                                                                                                If i2 = 0 Then : If v11d = v27b Then : j = v11b : i2 = 1 : End If : End If
                                                                                                                                 If i2 = 1 Then
                                                                                                                                     If Not f2.fAdvantage_prize_4Z(j) Then
                                                                                                                                         ' VB And binds tighter than Or, so this reads as
