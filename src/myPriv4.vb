@@ -521,6 +521,7 @@ Public Class myPriv4
         s = Nothing
         v1 = -1
         v2 = -1
+        v3 = -1
 
         For z = 0 To 6
             vvL = vvG + (z - vPosSymbolInLine2) * vFStep
@@ -536,13 +537,15 @@ Public Class myPriv4
                 If vWorkChar = "." Or (vWorkChar = "+" Or vWorkChar = "0") Then vKol += 1
                 If z >= 0 And z <= 6 Then '----------------------------
                     If vWorkChar = "." And vWorkChar2 = "B" Then v1 = vvL
+                    If z = 1 Then v3 = vvL
+                    If z = 5 Then v2 = vvL
                 End If '=======================================
 
             End If
             If vKol = 0 Then Exit For
         Next '=====================================================
-        ' Both records use the same v1 under the same condition. v2 is -1 on this path, so fIf4
-        ' stores -1 in table-30 column 2.
+        ' Both records use the same v1 under the same condition. fIf4 stores the empties at z = 5
+        ' and z = 1 as v2 and v3 in table 30.
         If vKol = 7 And v1 >= 0 Then
             If f2.fCourseIsResolved(v1, n) Then
                 fIf4(n, v1)
