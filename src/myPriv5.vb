@@ -14,7 +14,7 @@ Public Class myPriv5
         'Сбрасываем что нет четвёрок на линии ни одной из фигур
         vFlag = 0
         ' These flags are reset here because the scan only ever sets them to 1.
-        vFlag1 = 0 : vFlag2 = 0 : vFlag3 = 0
+        vFlag1 = 0 : vFlag2 = 0 : vFlag3 = 0 : vFlag4 = 0
 
         'Проходим по всему массиву, чтобы найти четвёрки
         fPriv5_M()
