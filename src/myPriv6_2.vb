@@ -31,6 +31,7 @@ Public Class myPriv6_2
         Dim vVar1 As Boolean
         Dim vVar2 As Boolean
         vFlagError = 0
+        vFlagError2 = 0
         myGlobalData.vKol = 0
         myGlobalData.s = Chr(0)
         myGlobalData.v1 = -1
