@@ -235,7 +235,7 @@ Public Class myCombo_2
         ' produced the move.
         vPozicProtivnik = -1 : vPozicIgrok = -1 : vPozicProtivnikZ = -1
         vFlagProtection = 0 : vFlagProtection2 = 0 : vPos44 = -1
-        For z = 0 To 300
+        For z = 0 To BLOCK_SIZE
             vPozicProtivnik1(z) = -1
             vPozicIgrok1(z) = -1
             vPozicProtivnik2(z) = -1

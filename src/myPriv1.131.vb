@@ -5,11 +5,11 @@ Partial Public Class myPriv1
     ''' </summary>
     Private Sub fIfMass_56(ByVal k1 As Integer, ByVal n As Integer)
         '   n=1 Protivniki
-        If vNumPozicIgrok56 > 300 Then GoTo 10
+        If vNumPozicIgrok56 > BLOCK_SIZE Then GoTo 10
         ' Once either count passes 300, nothing more is recorded on either side, not just on the
         ' full one. The test runs before the write, so a count of exactly 300 still writes index
         ' 300 and becomes 301. Each list therefore holds at most 301 entries.
-        If vNumPozicProtivnik56 > 300 Then GoTo 10
+        If vNumPozicProtivnik56 > BLOCK_SIZE Then GoTo 10
         If n = 1 Then
             vPozicProtivnik56(vNumPozicProtivnik56) = k1
             vNumPozicProtivnik56 = vNumPozicProtivnik56 + 1

@@ -683,10 +683,10 @@ Partial Public Class myPriv1
         ' Both lists share one cap. Once either count is past 300, nothing is appended to either
         ' list. A count of exactly 300 still writes index 300 and becomes 301, so each array needs
         ' at least 301 entries.
-        If (vNumPozicIgrok25 > 300) Then Exit Function
+        If (vNumPozicIgrok25 > BLOCK_SIZE) Then Exit Function
         ' f23Z fills the player list first, so a player list that has passed 300 also blocks every
         ' opponent entry that comes after it.
-        If (vNumPozicProtivnik25 > 300) Then Exit Function
+        If (vNumPozicProtivnik25 > BLOCK_SIZE) Then Exit Function
         If n = 1 Then
             ' The entry is written at the old count and the count is raised afterwards, so the
             ' count always equals the number of filled entries.

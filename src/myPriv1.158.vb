@@ -567,8 +567,8 @@ Partial Public Class myPriv1
         ' The cap is checked on both 52 lists, so once either count passes 300 neither list grows
         ' and further entries are dropped without notice. A count of 300 still writes row 300, so
         ' each array needs at least 301 rows.
-        If vNumPozicIgrok52 > 300 Then Exit Sub
-        If vNumPozicProtivnik52 > 300 Then Exit Sub
+        If vNumPozicIgrok52 > BLOCK_SIZE Then Exit Sub
+        If vNumPozicProtivnik52 > BLOCK_SIZE Then Exit Sub
         ' n = 1 writes the opponent list and n = 2 the player list; any other n writes nothing but
         ' still passes the cap test.
         If n = 1 Then

@@ -211,8 +211,8 @@ Partial Public Class myPriv1
         ' Both limits are checked whatever n is, so once either list has grown past 300 entries
         ' neither list accepts new cells. A count of exactly 300 still passes: the value goes to
         ' index 300 and the count becomes 301, so each array needs room for 301 entries.
-        If vNumPozicIgrok50 > 300 Then Exit Sub
-        If vNumPozicProtivnik50 > 300 Then Exit Sub
+        If vNumPozicIgrok50 > BLOCK_SIZE Then Exit Sub
+        If vNumPozicProtivnik50 > BLOCK_SIZE Then Exit Sub
         If n = 1 Then
             vPozicProtivnik50(vNumPozicProtivnik50) = k1
             vNumPozicProtivnik50 = vNumPozicProtivnik50 + 1

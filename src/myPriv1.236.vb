@@ -43,8 +43,8 @@ Partial Public Class myPriv1
     ''' protection flags.
     ''' </summary>
     Private Sub fIf1BBBPlusB(ByVal n As Integer)
-        If myGlobalData.vNumPozicIgrok28 > 300 Then Exit Sub
-        If myGlobalData.vNumPozicProtivnik28 > 300 Then Exit Sub
+        If myGlobalData.vNumPozicIgrok28 > myGlobalData.BLOCK_SIZE Then Exit Sub
+        If myGlobalData.vNumPozicProtivnik28 > myGlobalData.BLOCK_SIZE Then Exit Sub
         If n = 1 Then
             myGlobalData.vPozicProtivnik28(myGlobalData.vNumPozicProtivnik28, 0) = myGlobalData.v5
             myGlobalData.vPozicProtivnik28(myGlobalData.vNumPozicProtivnik28, 1) = myGlobalData.v9

@@ -419,10 +419,10 @@ Public Class myPriv2
     'Процедура-шаблон для 2D
     Private Sub dShablon2D(simvol As Char, n As Integer)
         ' These are entry checks only; each record routine checks its own limits again.
-        If vNumPozicIgrok5 > 300 Then
+        If vNumPozicIgrok5 > BLOCK_SIZE Then
             Exit Sub
         End If
-        If vNumPozicProtivnik5 > 300 Then
+        If vNumPozicProtivnik5 > BLOCK_SIZE Then
             Exit Sub
         End If
         For vvj = 0 To vSizePole2 - 1
@@ -700,16 +700,16 @@ Public Class myPriv2
     ''' index 300, so at most 301 entries are stored.
     ''' </summary>
     Private Function fIf2(ByVal n As Integer, ByVal k As Integer) As Integer
-        If vNumPozicIgrok5 > 300 Then
+        If vNumPozicIgrok5 > BLOCK_SIZE Then
             Exit Function
         End If
-        If vNumPozicProtivnik5 > 300 Then
+        If vNumPozicProtivnik5 > BLOCK_SIZE Then
             Exit Function
         End If
-        If vNumPozicIgrok15 > 300 Then
+        If vNumPozicIgrok15 > BLOCK_SIZE Then
             Exit Function
         End If
-        If vNumPozicProtivnik15 > 300 Then
+        If vNumPozicProtivnik15 > BLOCK_SIZE Then
             Exit Function
         End If
         If n = 1 Then
@@ -750,10 +750,10 @@ Public Class myPriv2
     ''' fAddElMass37 and sets vFlagProtection and vFlagProtection2.
     ''' </summary>
     Private Function fIf2BBPlusB(n As Integer) As Integer
-        If vNumPozicIgrok19 > 300 Then
+        If vNumPozicIgrok19 > BLOCK_SIZE Then
             Exit Function
         End If
-        If vNumPozicProtivnik19 > 300 Then
+        If vNumPozicProtivnik19 > BLOCK_SIZE Then
             Exit Function
         End If
         If n = 1 Then
@@ -800,10 +800,10 @@ Public Class myPriv2
     ''' The last write is at index 300.
     ''' </summary>
     Private Function fIf2SL(n As Integer, k As Integer) As Integer
-        If vNumPozicIgrok18 > 300 Then
+        If vNumPozicIgrok18 > BLOCK_SIZE Then
             Exit Function
         End If
-        If vNumPozicProtivnik18 > 300 Then
+        If vNumPozicProtivnik18 > BLOCK_SIZE Then
             Exit Function
         End If
         If n = 1 Then
@@ -826,10 +826,10 @@ Public Class myPriv2
     Private Function fIf2_4Z(n As Integer, k As Integer, k2 As Integer) As Integer
         ' The list 10 row has six columns; unlike the other record routines, this one leaves
         ' vFlag1 and vFlag2 unchanged.
-        If vNumPozicIgrok10 > 300 Then
+        If vNumPozicIgrok10 > BLOCK_SIZE Then
             Exit Function
         End If
-        If vNumPozicProtivnik10 > 300 Then
+        If vNumPozicProtivnik10 > BLOCK_SIZE Then
             Exit Function
         End If
         If n = 1 Then

@@ -317,8 +317,8 @@ Public Class myPriv3
     ''' fCombination3D along the current vFStep.
     ''' </summary>
     Private Sub dShablon3D(ByVal simvol As Char, ByVal n As Integer)
-        If myGlobalData.vNumPozicIgrok2 > 300 Then Exit Sub
-        If myGlobalData.vNumPozicProtivnik2 > 300 Then Exit Sub
+        If myGlobalData.vNumPozicIgrok2 > myGlobalData.BLOCK_SIZE Then Exit Sub
+        If myGlobalData.vNumPozicProtivnik2 > myGlobalData.BLOCK_SIZE Then Exit Sub
         For myGlobalData.vvj = 0 To myGlobalData.vSizePole2 - 1
             For myGlobalData.vvi = 0 To myGlobalData.vSizePole2 - 1
                 ' Linear index of the start cell; with vSizePole2 = 15, vvj = 2 and vvi = 3 give
@@ -766,8 +766,8 @@ m1:
     Private Function fIf3(ByVal n As Integer, ByVal k As Integer) As Integer
         ' Nothing is recorded once either side's *2 count exceeds 300; both counts are checked, so
         ' one full side stops both.
-        If myGlobalData.vNumPozicIgrok2 > 300 Then Exit Function
-        If myGlobalData.vNumPozicProtivnik2 > 300 Then Exit Function
+        If myGlobalData.vNumPozicIgrok2 > myGlobalData.BLOCK_SIZE Then Exit Function
+        If myGlobalData.vNumPozicProtivnik2 > myGlobalData.BLOCK_SIZE Then Exit Function
 
         If n = 1 Then
             myGlobalData.f.fRez_N(myGlobalData.vSizePole2, myGlobalData.v3)
@@ -848,8 +848,8 @@ m1:
     ''' Row layout: 0 the B cell, 1 and 2 the end cells, 3 the first stone, 4 the plain gap.
     ''' </summary>
     Private Function fIf3_34(ByVal n As Integer, ByVal k As Integer) As Integer
-        If myGlobalData.vNumPozicIgrok34 > 300 Then Exit Function
-        If myGlobalData.vNumPozicProtivnik34 > 300 Then Exit Function
+        If myGlobalData.vNumPozicIgrok34 > myGlobalData.BLOCK_SIZE Then Exit Function
+        If myGlobalData.vNumPozicProtivnik34 > myGlobalData.BLOCK_SIZE Then Exit Function
 
         If n = 1 Then
             myGlobalData.vPozicProtivnik34(myGlobalData.vNumPozicProtivnik34, 0) = k
@@ -876,8 +876,8 @@ m1:
     ''' Row layout: 0 k, 1 v5, 2 the 3_Z group number read from vpole7 at v5.
     ''' </summary>
     Private Function fIf3NL(ByVal n As Integer, ByVal k As Integer) As Integer
-        If myGlobalData.vNumPozicIgrok17 > 300 Then Exit Function
-        If myGlobalData.vNumPozicProtivnik17 > 300 Then Exit Function
+        If myGlobalData.vNumPozicIgrok17 > myGlobalData.BLOCK_SIZE Then Exit Function
+        If myGlobalData.vNumPozicProtivnik17 > myGlobalData.BLOCK_SIZE Then Exit Function
 
         If n = 1 Then
             myGlobalData.vPozicProtivnik17(myGlobalData.vNumPozicProtivnik17, 0) = k
@@ -909,8 +909,8 @@ m1:
     ''' to the *9 list.
     ''' </summary>
     Private Function fIf3_9(ByVal n As Integer, ByVal k As Integer) As Integer
-        If myGlobalData.vNumPozicIgrok9 > 300 Then Exit Function
-        If myGlobalData.vNumPozicProtivnik9 > 300 Then Exit Function
+        If myGlobalData.vNumPozicIgrok9 > myGlobalData.BLOCK_SIZE Then Exit Function
+        If myGlobalData.vNumPozicProtivnik9 > myGlobalData.BLOCK_SIZE Then Exit Function
 
         If n = 1 Then
             myGlobalData.f.fRez_N(myGlobalData.vSizePole2, k)
@@ -933,8 +933,8 @@ m1:
     ''' Appends k only when the 3D pass has marked it "B" in vpole3.
     ''' </summary>
     Private Function fIf3Z_8(ByVal n As Integer, ByVal k As Integer) As Integer
-        If myGlobalData.vNumPozicIgrok8 > 300 Then Exit Function
-        If myGlobalData.vNumPozicProtivnik8 > 300 Then Exit Function
+        If myGlobalData.vNumPozicIgrok8 > myGlobalData.BLOCK_SIZE Then Exit Function
+        If myGlobalData.vNumPozicProtivnik8 > myGlobalData.BLOCK_SIZE Then Exit Function
 
         If n = 1 Then
             myGlobalData.f.fRez_N(myGlobalData.vSizePole2, k)
@@ -958,8 +958,8 @@ m1:
     Private Function fIf3Z_22(ByVal n As Integer, ByVal k As Integer) As Integer
         ' Each accepted call appends k and up to two of v5 and v6, so the list can grow by three
         ' per call.
-        If myGlobalData.vNumPozicIgrok22 - 2 > 300 Then Exit Function
-        If myGlobalData.vNumPozicProtivnik22 - 2 > 300 Then Exit Function
+        If myGlobalData.vNumPozicIgrok22 - 2 > myGlobalData.BLOCK_SIZE Then Exit Function
+        If myGlobalData.vNumPozicProtivnik22 - 2 > myGlobalData.BLOCK_SIZE Then Exit Function
         If n = 1 Then
             If myGlobalData.f2.fCheck_4Z(k, myGlobalData.v5) = False And myGlobalData.f2.fCheck_4Z(k, myGlobalData.v6) = False Then
                 myGlobalData.vPozicProtivnik22(myGlobalData.vNumPozicProtivnik22) = k
@@ -996,8 +996,8 @@ m1:
     ''' marked in vpole4).
     ''' </summary>
     Private Function fIf3Z_23(ByVal n As Integer, ByVal k As Integer) As Integer
-        If myGlobalData.vNumPozicIgrok23 > 300 Then Exit Function
-        If myGlobalData.vNumPozicProtivnik23 > 300 Then Exit Function
+        If myGlobalData.vNumPozicIgrok23 > myGlobalData.BLOCK_SIZE Then Exit Function
+        If myGlobalData.vNumPozicProtivnik23 > myGlobalData.BLOCK_SIZE Then Exit Function
         If n = 1 Then
             myGlobalData.vPozicProtivnik23(myGlobalData.vNumPozicProtivnik23, 0) = k
             myGlobalData.vPozicProtivnik23(myGlobalData.vNumPozicProtivnik23, 1) = myGlobalData.v5 'индекс в строке тройки B
@@ -1021,8 +1021,8 @@ m1:
     ''' 3 and 4 the stones.
     ''' </summary>
     Private Sub fIf3Z(ByVal n As Integer, ByVal k1 As Integer)
-        If myGlobalData.vNumPozicIgrok7 > 300 Then Exit Sub
-        If myGlobalData.vNumPozicProtivnik7 > 300 Then Exit Sub
+        If myGlobalData.vNumPozicIgrok7 > myGlobalData.BLOCK_SIZE Then Exit Sub
+        If myGlobalData.vNumPozicProtivnik7 > myGlobalData.BLOCK_SIZE Then Exit Sub
         If n = 1 Then
             myGlobalData.vPozicProtivnik7(myGlobalData.vNumPozicProtivnik7) = k1
             myGlobalData.vNumPozicProtivnik7 = myGlobalData.vNumPozicProtivnik7 + 1

@@ -806,8 +806,8 @@ Public Class myPriv4
     Private Sub fIf4_7(ByVal n As Integer, ByVal k As Integer)
         ' Both counts are checked, so once either side passes 300 neither side is recorded. A
         ' count of exactly 300 still writes index 300, so the table needs 301 rows.
-        If vNumPozicIgrok39 > 300 Then Exit Sub
-        If vNumPozicProtivnik39 > 300 Then Exit Sub
+        If vNumPozicIgrok39 > BLOCK_SIZE Then Exit Sub
+        If vNumPozicProtivnik39 > BLOCK_SIZE Then Exit Sub
         If n = 1 Then
             vPozicProtivnik = k
             vFlag1 = 1 'поиск привилегии красные
@@ -955,8 +955,8 @@ Public Class myPriv4
     Private Sub fIf4_40(ByVal n As Integer, ByVal k As Integer, ByVal k2 As Integer)
         ' Same cap as fIf4_7: either count above 300 stops both sides, and at most 301 rows are
         ' written.
-        If vNumPozicIgrok40 > 300 Then Exit Sub
-        If vNumPozicProtivnik40 > 300 Then Exit Sub
+        If vNumPozicIgrok40 > BLOCK_SIZE Then Exit Sub
+        If vNumPozicProtivnik40 > BLOCK_SIZE Then Exit Sub
         If n = 1 Then
             vPozicProtivnik40(vNumPozicProtivnik40, 0) = k
             vPozicProtivnik40(vNumPozicProtivnik40, 1) = k2
@@ -973,8 +973,8 @@ Public Class myPriv4
     Private Sub fIf4_43(ByVal n As Integer, ByVal k As Integer, ByVal k2 As Integer)
         ' Same cap as fIf4_7: either count above 300 stops both sides, and at most 301 rows are
         ' written.
-        If vNumPozicIgrok43 > 300 Then Exit Sub
-        If vNumPozicProtivnik43 > 300 Then Exit Sub
+        If vNumPozicIgrok43 > BLOCK_SIZE Then Exit Sub
+        If vNumPozicProtivnik43 > BLOCK_SIZE Then Exit Sub
         If n = 1 Then
             vPozicProtivnik43(vNumPozicProtivnik43, 0) = k
             vPozicProtivnik43(vNumPozicProtivnik43, 1) = k2

@@ -537,8 +537,8 @@ Public Class myPrivF6
     ''' so up to 301 rows exist.
     ''' </summary>
     Private Sub fIfF6(ByVal n As Integer)
-        If (myGlobalData.vNumPozicProtivnik41 > 300) Then Exit Sub
-        If (myGlobalData.vNumPozicIgrok41 > 300) Then Exit Sub
+        If (myGlobalData.vNumPozicProtivnik41 > myGlobalData.BLOCK_SIZE) Then Exit Sub
+        If (myGlobalData.vNumPozicIgrok41 > myGlobalData.BLOCK_SIZE) Then Exit Sub
         If (n = 1) Then
             myGlobalData.vPozicProtivnik41(myGlobalData.vNumPozicProtivnik41, 0) = myGlobalData.v1
             myGlobalData.vPozicProtivnik41(myGlobalData.vNumPozicProtivnik41, 1) = myGlobalData.v2
@@ -560,8 +560,8 @@ Public Class myPrivF6
     ''' Same limit rule as fIfF6. Stores the "B" slot and the two "." slots.
     ''' </summary>
     Private Sub fIf2F6(ByVal n As Integer)
-        If (myGlobalData.vNumPozicProtivnik51 > 300) Then Exit Sub
-        If (myGlobalData.vNumPozicIgrok51 > 300) Then Exit Sub
+        If (myGlobalData.vNumPozicProtivnik51 > myGlobalData.BLOCK_SIZE) Then Exit Sub
+        If (myGlobalData.vNumPozicIgrok51 > myGlobalData.BLOCK_SIZE) Then Exit Sub
         If (n = 1) Then
             myGlobalData.vPozicProtivnik51(myGlobalData.vNumPozicProtivnik51, 0) = myGlobalData.v1
             myGlobalData.vPozicProtivnik51(myGlobalData.vNumPozicProtivnik51, 1) = myGlobalData.v2
@@ -581,8 +581,8 @@ Public Class myPrivF6
     ''' row are left as they were.
     ''' </summary>
     Private Sub fIf6Z(ByVal k As Integer, ByVal n As Integer)
-        If (myGlobalData.vNumPozicProtivnik48 > 300) Then Exit Sub
-        If (myGlobalData.vNumPozicIgrok48 > 300) Then Exit Sub
+        If (myGlobalData.vNumPozicProtivnik48 > myGlobalData.BLOCK_SIZE) Then Exit Sub
+        If (myGlobalData.vNumPozicIgrok48 > myGlobalData.BLOCK_SIZE) Then Exit Sub
         If (n = 1) Then
             myGlobalData.vPozicProtivnik48(myGlobalData.vNumPozicProtivnik48, 0) = k
             myGlobalData.vPozicProtivnik48(myGlobalData.vNumPozicProtivnik48, 6) = myGlobalData.v6
@@ -604,8 +604,8 @@ Public Class myPrivF6
     ''' 1..4 the stones.
     ''' </summary>
     Private Sub fIf5(ByVal n As Integer, ByVal k As Integer)
-        If (myGlobalData.vNumPozicProtivnik49 > 300) Then Exit Sub
-        If (myGlobalData.vNumPozicIgrok49 > 300) Then Exit Sub
+        If (myGlobalData.vNumPozicProtivnik49 > myGlobalData.BLOCK_SIZE) Then Exit Sub
+        If (myGlobalData.vNumPozicIgrok49 > myGlobalData.BLOCK_SIZE) Then Exit Sub
         If (n = 1) Then
             myGlobalData.vPozicProtivnik49(myGlobalData.vNumPozicProtivnik49, 0) = k
             myGlobalData.vPozicProtivnik49(myGlobalData.vNumPozicProtivnik49, 1) = myGlobalData.v2

@@ -68,7 +68,7 @@ Public Class myShablons_1
                 vFlag1 = 1
                 ' Column 3 is a stone. Index 300 is kept for the closing -1.
                 For c As Integer = 0 To 4
-                    If c <> 3 And myGlobalData.vPozicProtivnik34(r, c) >= 0 And myGlobalData.vNumPozicProtivnik4 < 300 Then
+                    If c <> 3 And myGlobalData.vPozicProtivnik34(r, c) >= 0 And myGlobalData.vNumPozicProtivnik4 < myGlobalData.BLOCK_SIZE Then
                         myGlobalData.vPozicProtivnik4(myGlobalData.vNumPozicProtivnik4) = myGlobalData.vPozicProtivnik34(r, c)
                         myGlobalData.vNumPozicProtivnik4 = myGlobalData.vNumPozicProtivnik4 + 1
                     End If
@@ -150,7 +150,7 @@ Public Class myShablons_1
     ''' last one of the table.
     ''' </summary>
     Private Sub fAddCell(ByRef vMass() As Integer, ByRef vNum As Integer, ByVal k As Integer)
-        If vNum <= 300 AndAlso Array.IndexOf(vMass, k, 0, vNum) < 0 Then
+        If vNum <= myGlobalData.BLOCK_SIZE AndAlso Array.IndexOf(vMass, k, 0, vNum) < 0 Then
             vMass(vNum) = k
             vNum = vNum + 1
         End If
