@@ -478,7 +478,7 @@ Public Class myCombo_2
             vPozicProtivnik58(z, 1) = -1
             vPozicIgrok58(z, 1) = -1
         Next z
-        For z = 0 To 1000
+        For z = 0 To BLOCK_SIZE3
             vPozicProtivnik13(z, 0) = -1
             vPozicIgrok13(z, 0) = -1
             vPozicProtivnik13(z, 1) = -1

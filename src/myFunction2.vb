@@ -2270,7 +2270,7 @@ maz4567:
 
         ' Rows 0 to 1000 of the shared vPozicSort are reset. Without this, rows left from an
         ' earlier call would be sorted with the new ones.
-        For vvj = 0 To 1000
+        For vvj = 0 To BLOCK_SIZE3
             vPozicSort(vvj, 0) = -1
             vPozicSort(vvj, 1) = -1
         Next
@@ -2294,7 +2294,7 @@ maz4567:
                 If vPozic = vPozic1 Then
                     ' Matches after row 1000 are dropped, keeping writes inside the rows reset
                     ' above.
-                    If vvNom > 1000 Then Continue For
+                    If vvNom > BLOCK_SIZE3 Then Continue For
 
                     ' Column 1 gets the count of equal values following the first match, one less
                     ' than the run length. Example: vMas2 {5, 5, 5, 7, -1} and vMas1 entry 5 give

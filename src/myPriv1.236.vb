@@ -72,8 +72,8 @@ Partial Public Class myPriv1
     ''' Same capped append with a limit of 1000 and 11 columns. k and k2 come first, then v2.
     ''' </summary>
     Private Function fIf1_4Z(ByVal n As Integer, ByVal k As Integer, ByVal k2 As Integer) As Integer
-        If myGlobalData.vNumPozicIgrok13 > 1000 Then Exit Function
-        If myGlobalData.vNumPozicProtivnik13 > 1000 Then Exit Function
+        If myGlobalData.vNumPozicIgrok13 > myGlobalData.BLOCK_SIZE3 Then Exit Function
+        If myGlobalData.vNumPozicProtivnik13 > myGlobalData.BLOCK_SIZE3 Then Exit Function
         If n = 1 Then
             myGlobalData.vPozicProtivnik13(myGlobalData.vNumPozicProtivnik13, 0) = k
             myGlobalData.vPozicProtivnik13(myGlobalData.vNumPozicProtivnik13, 1) = k2
