@@ -515,7 +515,7 @@ Public Class myCombo_2
             vPozicProtivnik45(z, 3) = -1
             vPozicIgrok45(z, 3) = -1
         Next z
-        For z = 0 To 20000
+        For z = 0 To BLOCK_SIZE5
             vPozicProtivnik3(z) = -1
             vPozicIgrok3(z) = -1
             vPozicProtivnik11(z) = -1

@@ -2146,7 +2146,7 @@ maz4567:
     ''' fCourseIsResolved rejects for side 1 is left out.
     ''' </summary>
     Public Sub fAddElMass37(ByVal vPos1 As Int32, ByVal vType As Int32)
-        If vNumPozicProtivnik37 > 20000 Then Exit Sub
+        If vNumPozicProtivnik37 > BLOCK_SIZE5 Then Exit Sub
         If Igrok = "0" Then
             If Not fCourseIsResolved(vPos1, 1) Then Exit Sub
         End If

@@ -266,8 +266,8 @@ Partial Public Class myPriv1
            , ByVal k2 As Integer, ByVal k As Integer) As Integer
         ' n =1 Противник n=2 Игрок
 
-        If myGlobalData.vNumPozicIgrok59 > 20000 Then Exit Function
-        If myGlobalData.vNumPozicProtivnik59 > 20000 Then Exit Function
+        If myGlobalData.vNumPozicIgrok59 > myGlobalData.BLOCK_SIZE5 Then Exit Function
+        If myGlobalData.vNumPozicProtivnik59 > myGlobalData.BLOCK_SIZE5 Then Exit Function
 
         ' Only n = 1 (opponent) and n = 2 (player) store anything; any other n returns with no
         ' effect. The return value is never assigned, so it is always 0.

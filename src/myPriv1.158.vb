@@ -588,8 +588,8 @@ Partial Public Class myPriv1
     Private Sub fIf23_55(ByVal k1 As Integer, ByVal n As Integer)
         ' Same rule as fIf23_52 with a cap of 20000: both lists stop when either count passes it,
         ' and index 20000 is still written, so each array needs at least 20001 elements.
-        If vNumPozicIgrok55 > 20000 Then Exit Sub
-        If vNumPozicProtivnik55 > 20000 Then Exit Sub
+        If vNumPozicIgrok55 > BLOCK_SIZE5 Then Exit Sub
+        If vNumPozicProtivnik55 > BLOCK_SIZE5 Then Exit Sub
         If n = 1 Then
             If k1 = 168 Then v1 = v1
             vPozicProtivnik55(vNumPozicProtivnik55) = k1

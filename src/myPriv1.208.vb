@@ -521,8 +521,8 @@ m_2y:
         ' Both caps are checked whatever n is, so once either list passes 20000 entries neither
         ' side gets new positions. A count of exactly 20000 still passes, so indexes 0 to 20000
         ' can be written and each array needs room for 20001 values.
-        If vNumPozicIgrok57 > 20000 Then Exit Sub
-        If vNumPozicProtivnik57 > 20000 Then Exit Sub
+        If vNumPozicIgrok57 > BLOCK_SIZE5 Then Exit Sub
+        If vNumPozicProtivnik57 > BLOCK_SIZE5 Then Exit Sub
         ' Negative positions are dropped; -1 is the "none" marker in the searches above.
         If vPos1 < 0 Then Exit Sub
         ' Any n other than 1 or 2 adds nothing. Duplicates are not filtered.

@@ -508,8 +508,8 @@ f2.fCourseIsResolved(vPos101, 1) = True And vPozicProtivnik27(i, 3) <> vPozicPro
         ' table needs room for 20001 entries. The 47 counters are not checked here. In this method
         ' they move in step with the 46 counters, so the check bounds them only while each pair
         ' starts equal.
-        If vNumPozicIgrok46 > 20000 Then Exit Sub
-        If vNumPozicProtivnik46 > 20000 Then Exit Sub
+        If vNumPozicIgrok46 > BLOCK_SIZE5 Then Exit Sub
+        If vNumPozicProtivnik46 > BLOCK_SIZE5 Then Exit Sub
         ' Negative cell codes are dropped before anything is stored.
         If vPos1 < 0 Then Exit Sub
 

@@ -424,8 +424,8 @@ Partial Public Class myPriv1
         ' Both counters are checked whichever side n names, so once either list passes 20000
         ' entries nothing is recorded for the other side either. With a count of exactly 20000 the
         ' write still happens, so a list can reach 20001 entries.
-        If vNumPozicIgrok3 > 20000 Then Exit Sub
-        If vNumPozicProtivnik3 > 20000 Then Exit Sub
+        If vNumPozicIgrok3 > BLOCK_SIZE5 Then Exit Sub
+        If vNumPozicProtivnik3 > BLOCK_SIZE5 Then Exit Sub
 
         ' Types outside 1 to 14 are dropped without notice, as is a negative vPos1. vPos2 to vPos6
         ' are stored as given, so -1 there passes through.

@@ -42,7 +42,7 @@ Partial Public Class myPriv1
                                 If Not (vvP8 = -1) Then
                                     ' The count check guards only vPozicIgrok44. The step and the
                                     ' vPozicIgrok45 record below still run when it fails.
-                                    If myGlobalData.vNumPozicIgrok44 <= 20000 Then
+                                    If myGlobalData.vNumPozicIgrok44 <= myGlobalData.BLOCK_SIZE5 Then
                                         myGlobalData.vPozicIgrok44(myGlobalData.vNumPozicIgrok44) = vvP8
                                         myGlobalData.vNumPozicIgrok44 = myGlobalData.vNumPozicIgrok44 + 1
                                     End If
@@ -61,7 +61,7 @@ Partial Public Class myPriv1
                                     End If
                                 End If
                                 If Not (vvP9 = -1) Then
-                                    If myGlobalData.vNumPozicIgrok44 <= 20000 Then
+                                    If myGlobalData.vNumPozicIgrok44 <= myGlobalData.BLOCK_SIZE5 Then
                                         myGlobalData.vPozicIgrok44(myGlobalData.vNumPozicIgrok44) = vvP9
                                         myGlobalData.vNumPozicIgrok44 = myGlobalData.vNumPozicIgrok44 + 1
                                     End If
@@ -79,7 +79,7 @@ Partial Public Class myPriv1
                             ' The count is checked once on entry, yet up to three rows follow.
                             ' There are two for columns 4 and 5 when Igrok is "+", and the column
                             ' 1 row is always added.
-                            If myGlobalData.vNumPozicIgrok29 <= 20000 Then
+                            If myGlobalData.vNumPozicIgrok29 <= myGlobalData.BLOCK_SIZE5 Then
                                 If vvP5 = 139 Or vvP6 = 139 Or vvPA = 139 Then
                                     myGlobalData.v1 = myGlobalData.v1
                                 End If
@@ -100,7 +100,7 @@ Partial Public Class myPriv1
                             End If
                             ' The count is checked once on entry, and two rows follow: one for
                             ' column 4 and one for column 5. Both carry vvP0 and columns 2 and 3.
-                            If myGlobalData.vNumPozicIgrok32 <= 20000 Then
+                            If myGlobalData.vNumPozicIgrok32 <= myGlobalData.BLOCK_SIZE5 Then
                                 myGlobalData.vPozicIgrok32(myGlobalData.vNumPozicIgrok32, 0) = vvP5
                                 myGlobalData.vPozicIgrok32(myGlobalData.vNumPozicIgrok32, 1) = myGlobalData.vPos1_1
                                 myGlobalData.vPozicIgrok32(myGlobalData.vNumPozicIgrok32, 2) = myGlobalData.vPozicIgrok24(i, 2)
@@ -138,7 +138,7 @@ Partial Public Class myPriv1
                         If Not (myGlobalData.f2.fAdvantage_prize_4Z(vvP0)) Then
                             If myGlobalData.Protivnik = "+" Then
                                 If Not (vvP8 = -1) Then
-                                    If myGlobalData.vNumPozicProtivnik44 <= 20000 Then
+                                    If myGlobalData.vNumPozicProtivnik44 <= myGlobalData.BLOCK_SIZE5 Then
                                         myGlobalData.vPozicProtivnik44(myGlobalData.vNumPozicProtivnik44) = vvP8
                                         myGlobalData.vNumPozicProtivnik44 = myGlobalData.vNumPozicProtivnik44 + 1
                                     End If
@@ -153,7 +153,7 @@ Partial Public Class myPriv1
                                     End If
                                 End If
                                 If Not (vvP9 = -1) Then
-                                    If myGlobalData.vNumPozicProtivnik44 <= 20000 Then
+                                    If myGlobalData.vNumPozicProtivnik44 <= myGlobalData.BLOCK_SIZE5 Then
                                         myGlobalData.vPozicProtivnik44(myGlobalData.vNumPozicProtivnik44) = vvP9
                                         myGlobalData.vNumPozicProtivnik44 = myGlobalData.vNumPozicProtivnik44 + 1
                                     End If
@@ -168,7 +168,7 @@ Partial Public Class myPriv1
                                     End If
                                 End If
                             End If
-                            If myGlobalData.vNumPozicProtivnik29 <= 20000 Then
+                            If myGlobalData.vNumPozicProtivnik29 <= myGlobalData.BLOCK_SIZE5 Then
                                 If vvP5 = 54 Or vvP6 = 54 Or vvPA = 54 Then
                                     myGlobalData.v1 = myGlobalData.v1
                                 End If
@@ -187,7 +187,7 @@ Partial Public Class myPriv1
                                 myGlobalData.vPozicProtivnik29(myGlobalData.vNumPozicProtivnik29, 2) = vvP0
                                 myGlobalData.vNumPozicProtivnik29 = myGlobalData.vNumPozicProtivnik29 + 1
                             End If
-                            If myGlobalData.vNumPozicProtivnik32 <= 20000 Then
+                            If myGlobalData.vNumPozicProtivnik32 <= myGlobalData.BLOCK_SIZE5 Then
                                 myGlobalData.vPozicProtivnik32(myGlobalData.vNumPozicProtivnik32, 0) = vvP5
                                 myGlobalData.vPozicProtivnik32(myGlobalData.vNumPozicProtivnik32, 1) = myGlobalData.vPos1_1
                                 myGlobalData.vPozicProtivnik32(myGlobalData.vNumPozicProtivnik32, 2) = myGlobalData.vPozicProtivnik24(i, 2)

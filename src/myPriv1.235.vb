@@ -373,8 +373,8 @@ Partial Public Class myPriv1
 
     Private Sub dShablon1D(ByVal simvol As Char, ByVal n As Integer)
         ' Once either list count exceeds 20000 the scan is skipped entirely.
-        If myGlobalData.vNumPozicIgrok12 > 20000 Then Exit Sub
-        If myGlobalData.vNumPozicProtivnik12 > 20000 Then Exit Sub
+        If myGlobalData.vNumPozicIgrok12 > myGlobalData.BLOCK_SIZE5 Then Exit Sub
+        If myGlobalData.vNumPozicProtivnik12 > myGlobalData.BLOCK_SIZE5 Then Exit Sub
         For myGlobalData.vvj = 0 To myGlobalData.vSizePole2 - 1
             For myGlobalData.vvi = 0 To myGlobalData.vSizePole2 - 1
                 ' Row 2, column 3 on a 15-wide field gives 33.

@@ -7,8 +7,8 @@ Partial Public Class myPriv1
     ''' </summary>
     Private Function fIf1(ByVal n As Integer, ByVal k As Integer) As Integer
         ' Once either count exceeds 20000, neither side records, even if the other table has room.
-        If myGlobalData.vNumPozicIgrok12 > 20000 Then Exit Function
-        If myGlobalData.vNumPozicProtivnik12 > 20000 Then Exit Function
+        If myGlobalData.vNumPozicIgrok12 > myGlobalData.BLOCK_SIZE5 Then Exit Function
+        If myGlobalData.vNumPozicProtivnik12 > myGlobalData.BLOCK_SIZE5 Then Exit Function
         If n = 1 Then
             ' The column order (k, v6, v7, v8, v3, v4, v11, v12, vFlagClose) must match whatever
             ' reads this table.

@@ -612,10 +612,10 @@ Public Class myPriv2
     'Процедура-шаблон для 2_Z
     Private Sub dShablon2_Z(simvol As Char, n As Integer)
 
-        If vNumPozicIgrok31 > 20000 Then
+        If vNumPozicIgrok31 > BLOCK_SIZE5 Then
             Exit Sub
         End If
-        If vNumPozicProtivnik31 > 20000 Then
+        If vNumPozicProtivnik31 > BLOCK_SIZE5 Then
             Exit Sub
         End If
         For vvj = 0 To vSizePole2 - 1
@@ -857,10 +857,10 @@ Public Class myPriv2
     Private Sub fIf2Z(n As Integer, k1 As Integer)
         ' The list 31 row is the B cell, the three empty cells v2 to v4 and the stone v5. The
         ' last write is at index 20000.
-        If vNumPozicIgrok31 > 20000 Then
+        If vNumPozicIgrok31 > BLOCK_SIZE5 Then
             Exit Sub
         End If
-        If vNumPozicProtivnik31 > 20000 Then
+        If vNumPozicProtivnik31 > BLOCK_SIZE5 Then
             Exit Sub
         End If
         If n = 1 Then
