@@ -17,7 +17,7 @@ Public Class myPriv4_2
     ''' vNumZ and resizes vData1 to the window length (7, then 5).
     ''' </summary>
     Sub fPriv4_Main(ByRef vpole12(,) As Char)
-        For z = 0 To 1000
+        For z = 0 To BLOCK_SIZE2
             vPozicCross2(z) = -1
         Next
 
@@ -393,7 +393,7 @@ Public Class myPriv4_2
     ''' </summary>
     Private Sub fIf4Z(ByVal k1 As Integer)
         'vNumPozicCross2 - Количество ячеек в которых можно поставить крестики в центре
-        If vNumPozicCross2 > 1000 Then Exit Sub
+        If vNumPozicCross2 > BLOCK_SIZE2 Then Exit Sub
 
         vPozicCross2(vNumPozicCross2) = k1
         vNumPozicCross2 += 1
@@ -410,7 +410,7 @@ Public Class myPriv4_2
         'vSizePole2_2 - Размер поля где мы сначала ставим один крестик, а потом смотрим можно ли выиграть при помощи 2-ух крестиков
 
         'vNumPozicClosedCages - Количество ячеек в которых можно поставить крестики
-        If vNumPozicClosedCages > 1000 Then Exit Sub
+        If vNumPozicClosedCages > BLOCK_SIZE2 Then Exit Sub
 
         'Функция вычисляет значения и заполняет массив в котором будут лежать номера ячеек
         'в которых можно поставить крестики для похищения шаров

@@ -10,7 +10,7 @@ Public Class myPriv5_2
         'Крестики в центре
 
         'Сбрасываем массив для записи номеров ячеек сорных шаров
-        For z = 0 To 1000
+        For z = 0 To BLOCK_SIZE2
             vPozicCross3(z) = -1
         Next
 
@@ -68,7 +68,7 @@ Public Class myPriv5_2
 
     Private Sub fIf5Z(ByVal k As Integer)
 
-        If vNumPozicCross3 > 1000 Then Exit Sub
+        If vNumPozicCross3 > BLOCK_SIZE2 Then Exit Sub
 
         vPozicCross3(vNumPozicCross3) = k
         vNumPozicCross3 += 1

@@ -317,7 +317,7 @@ Public Class myPriv6_2
         ' The check comes before the write, so indices 0 to 1000 are written and the array needs
         ' at least 1001 rows. Once the count is past 1000, further finds are dropped without
         ' notice.
-        If myGlobal2.vNumPozicF6 > 1000 Then Exit Sub
+        If myGlobal2.vNumPozicF6 > myGlobal2.BLOCK_SIZE2 Then Exit Sub
         myGlobal2.vPozicF6(myGlobal2.vNumPozicF6, 0) = k
         myGlobal2.vPozicF6(myGlobal2.vNumPozicF6, 1) = myGlobalData.v2
         myGlobal2.vNumPozicF6 = myGlobal2.vNumPozicF6 + 1
@@ -327,7 +327,7 @@ Public Class myPriv6_2
 
         ' Same 1001-entry limit as vPozicF6. The position is recorded even when vpole12 is
         ' Nothing.
-        If myGlobal2.vNumPozicClosedCages > 1000 Then Exit Sub
+        If myGlobal2.vNumPozicClosedCages > myGlobal2.BLOCK_SIZE2 Then Exit Sub
         myGlobal2.vPozicClosedCages(myGlobal2.vNumPozicClosedCages) = k
         myGlobal2.vNumPozicClosedCages = myGlobal2.vNumPozicClosedCages + 1
         myGlobalData.f.fRez_N(myGlobal2.vSizePole2_2, k)
@@ -343,7 +343,7 @@ Public Class myPriv6_2
     ''' </summary>
     Private Sub fIf5(ByVal k As Integer, ByRef vpole12(,) As Char)
 
-        If myGlobal2.vNumPozic5Z > 1000 Then Exit Sub
+        If myGlobal2.vNumPozic5Z > myGlobal2.BLOCK_SIZE2 Then Exit Sub
         myGlobal2.vPozic5Z(myGlobal2.vNumPozic5Z, 0) = k
         myGlobal2.vPozic5Z(myGlobal2.vNumPozic5Z, 1) = myGlobalData.v2
         myGlobal2.vPozic5Z(myGlobal2.vNumPozic5Z, 2) = myGlobalData.v3

@@ -94,7 +94,7 @@ Public Class myShablons_1_2
     ''' mark is skipped then.
     ''' </summary>
     Private Sub fIfClosed(ByVal k1 As Integer, ByVal vMark As Char, ByRef vpole12(,) As Char)
-        If vNumPozicClosedCages > 1000 Then Exit Sub
+        If vNumPozicClosedCages > BLOCK_SIZE2 Then Exit Sub
 
         vPozicClosedCages(vNumPozicClosedCages) = k1
         vNumPozicClosedCages += 1
