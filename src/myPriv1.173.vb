@@ -39,7 +39,7 @@ Partial Public Class myPriv1
 
         ' The patterns are read again on every call. Each resource's text goes through a temp file
         ' so it can be read line by line, and the file is deleted once read.
-        For i1 = 0 To 3
+        For i1 = 0 To NumLine - 1
             Name_file = System.IO.Path.GetTempFileName()
             out_ = System.IO.File.CreateText(Name_file)
             If i1 = 0 Then out_.WriteLine(My.Resources._3_S1.ToString)
@@ -127,7 +127,7 @@ Partial Public Class myPriv1
                                     u1 = f.i : v1 = f.j
                                     'конец вычислений стартового поля
 
-                                    For vvj = 0 To 3
+                                    For vvj = 0 To NumLine - 1
                                         Dim o As Integer
                                         o = 0
                                         ' vvj picks the pattern row of Shablon. It is used only
@@ -151,7 +151,7 @@ Partial Public Class myPriv1
                                             p1_1 = -1 : p1_2 = -1 : p2_1 = -1 : p2_2 = -1 : p3_1 = -1 : p3_2 = -1 : p4_1 = -1 : p4_2 = -1
                                             k5_1 = -1 : k5_2 = -1 : k6_1 = -1 : k6_2 = -1 : k7_1 = -1 : k7_2 = -1 : k8_1 = -1
 
-                                            For u = 0 To 14 'проверяем наличие фигур на линии
+                                            For u = 0 To NumShablon - 1 'проверяем наличие фигур на линии
                                                 ' The probe position is the start cell plus the slot
                                                 ' offset. The edge margins above are what keep it
                                                 ' inside the board.
@@ -298,7 +298,7 @@ Partial Public Class myPriv1
                             u1 = f.i : v1 = f.j
                             'конец вычислений стартового поля
 
-                            For vvj = 0 To 3
+                            For vvj = 0 To NumLine - 1
                                 Dim o As Integer
                                 o = 0
                                 If vvj = 0 And u1 >= 2 And u1 <= vSizePole2 - 3 And v1 >= 3 And v1 <= vSizePole2 - 3 Then : o = 1 : flag_1_2 = 0 : End If
@@ -318,7 +318,7 @@ Partial Public Class myPriv1
                                     ' they need no reset here.
                                     k6_2 = -1 : k7_1 = -1 : k7_2 = -1 : k8_1 = -1
 
-                                    For u = 0 To 14 'проверяем наличие фигур на линии
+                                    For u = 0 To NumShablon - 1 'проверяем наличие фигур на линии
                                         k4 = Shablon(flag_1_2, u) + NewPosic
                                         f.fRez_N(vSizePole2, k4) : X = vpole2(f.j, f.i)
                                         If u = 0 Then If X = Protivnik Then p1_1 = k4 Else p1_1 = -1
