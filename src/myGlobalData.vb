@@ -595,7 +595,7 @@ Module myGlobalData
 
         ' Results below 0 or past the last cell (N^2 - 1) are replaced by a random empty cell.
         If (vBest < 0 Or vBest >= vSizePole1 ^ 2) Then
-            vBest = (fRend2())
+            vBest = fRend2()
         End If
         nom += 1
 
