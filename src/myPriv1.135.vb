@@ -15,7 +15,7 @@ Partial Public Class myPriv1
         Dim Grad_3, Grad_4, Grad_7, p_w, Dr_5, t_p1 As Integer
         ' The test is on the text form of Igrok, so only a value whose CStr is exactly "0" enters
         ' this pass.
-        If "0" = CStr(Igrok) Then
+        If "0" = Igrok Then
             'р játékos R2 klefkei támadási szint + P + T
             For p2 = 0 To vNumPozicIgrok15 - 1
                 ' Grad_x in column 0 is the join key for both Protivnik15 and Protivnik24 below.
@@ -50,7 +50,7 @@ Partial Public Class myPriv1
                             t_p2 = vPozicProtivnik15(p_B, 8)
 
                             'J1 medve + P + T
-                            If "0" = CStr(Protivnik) Or "+" = CStr(Protivnik) And t_p2 = 0 Then
+                            If "0" = Protivnik Or "+" = Protivnik And t_p2 = 0 Then
                                 'R2 közbeni tegezık
                                 For p_r = 0 To vNumPozicProtivnik24 - 1
                                     ' Protivnik24 is keyed on the same Grad_x, not on the matched
@@ -181,7 +181,7 @@ Partial Public Class myPriv1
 
 
         'p1_Trade
-        If "0" = CStr(Protivnik) Then
+        If "0" = Protivnik Then
             '1 játékos R2 közbeni tegezık
             For p2 = 0 To vNumPozicProtivnik15 - 1
                 ' The second pass mirrors the first: Protivnik15 drives, the Igrok tables answer,
@@ -212,7 +212,7 @@ Partial Public Class myPriv1
                             t_p2 = vPozicIgrok15(p_B, 8)
 
                             'J1 medve + P + T
-                            If "0" = CStr(Igrok) Or "+" = CStr(Igrok) And t_p2 = 0 Then
+                            If "0" = Igrok Or "+" = Igrok And t_p2 = 0 Then
                                 'R2 közbeni tegezık
                                 For p_r = 0 To vNumPozicIgrok24 - 1
                                     d1 = vPozicIgrok24(p_r, 0)
@@ -341,7 +341,7 @@ Partial Public Class myPriv1
         Dim p_j, p1, Grad_2, g_0, d2, p_6, p_7, Dr_0 As Integer
         Dim p_5, b1, g_5, d_5, p_u, p_p, d_1 As Integer
         Dim p_1, j, J0, J4, p_2, Dr_2, t_p, jG As Integer
-        If "0" = CStr(Igrok) Then
+        If "0" = Igrok Then
             ' R2 4 lapjának és az azt követı R3 vagy R2 vagy R4 közbeni tegezık (! R1 medvék)
             For p2 = 0 To vNumPozicIgrok20 - 1
                 Grad_N = vPozicIgrok20(p2, 0)
@@ -442,7 +442,7 @@ Partial Public Class myPriv1
 
         'p1_Trade
 
-        If "0" = CStr(Protivnik) Then
+        If "0" = Protivnik Then
             ' R2 4 lapjának és az azt követı R3 vagy R2 vagy R4 közbeni tegezık (! R1 medvék)
             For p2 = 0 To vNumPozicProtivnik20 - 1
                 ' The second pass swaps the tables and uses fAdvantage_prize_4Z in place of
@@ -544,7 +544,7 @@ Partial Public Class myPriv1
     Private Sub fDangerousCagesAtDagger4()
         Dim p2, Grad_2, p_N, p_j, p1, Grad_N, p_5, j1, b1, g_5 As Integer
         Dim p_1, j, J0, J4, p_2, Dr_2, t_p, p_3, Grad_j As Integer
-        If "0" = CStr(Igrok) Then
+        If "0" = Igrok Then
             'R1 lapjain (+ T)
             For p2 = 0 To vNumPozicProtivnik43 - 1
                 ' Column 1 of the 43 row, not column 0, is the key used for every later lookup.
@@ -625,7 +625,7 @@ Partial Public Class myPriv1
 
 
         'p1_Trade
-        If "0" = CStr(Protivnik) Then
+        If "0" = Protivnik Then
             'R1 lapjain (+ T)
             For p2 = 0 To vNumPozicIgrok43 - 1
                 ' The mirror pass takes its starting rows from Igrok43 and its answering tables

@@ -928,7 +928,7 @@ Partial Public Class myPriv1
             d = myGlobalData.vPozicIgrok24(iTekPoz, 6)
 
             'VETKA PROTIVORECHIJA
-            If (myGlobalData.f2.fCourseIsResolved(uStrongest11, 2) And ((CStr(myGlobalData.Igrok) = "0") Or (CStr(myGlobalData.Igrok) = "+") And (myGlobalData.f2.fCheck_DangerousCagesAtDagger(uStrongest11) = False) And (d = 0)) And myGlobalData.f2.fNotToLoseAdvantage(uStrongest11R40, uStrongest11R30, -1, 1) And myGlobalData.f2.fNotToLoseAdvantage(uStrongest11Z40, uStrongest11R30, -1, 1) And myGlobalData.f2.fNotToLoseAdvantage(uStrongest11R41, uStrongest11R30, -1, 1)) Then
+            If (myGlobalData.f2.fCourseIsResolved(uStrongest11, 2) And ((myGlobalData.Igrok = "0") Or (myGlobalData.Igrok = "+") And (myGlobalData.f2.fCheck_DangerousCagesAtDagger(uStrongest11) = False) And (d = 0)) And myGlobalData.f2.fNotToLoseAdvantage(uStrongest11R40, uStrongest11R30, -1, 1) And myGlobalData.f2.fNotToLoseAdvantage(uStrongest11Z40, uStrongest11R30, -1, 1) And myGlobalData.f2.fNotToLoseAdvantage(uStrongest11R41, uStrongest11R30, -1, 1)) Then
 
                 ' Reached only when the table 24 row passes every test above. Every table 15 row
                 ' whose column 0 equals uStrongest11 is tried.

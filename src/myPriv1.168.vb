@@ -514,7 +514,7 @@ Partial Public Class myPriv1
                             ' This counts the opponent's symbols within radius 1 of the candidate.
                             ' If several 15 rows match, the same square may be counted more than
                             ' once, but the result is unchanged.
-                            s = myGlobalData.f2.fCountSymbolsInRadius(vkl7, 1, CStr(myGlobalData.Protivnik))
+                            s = myGlobalData.f2.fCountSymbolsInRadius(vkl7, 1, myGlobalData.Protivnik)
                             ' This routine does not stop at the first match. It keeps the
                             ' candidate with the largest count. e starts at 0 and the test is <=,
                             ' so a count of 0 still qualifies and equal counts go to the later

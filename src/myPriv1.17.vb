@@ -18,7 +18,7 @@ Partial Public Class myPriv1
 
         If n = 2 Then
 
-            If CStr(Igrok) = "0" Then '###################################################################    
+            If Igrok = "0" Then '###################################################################    
 
                 For IndexIgrok20 = 0 To vNumPozicIgrok20 - 1
 
@@ -172,7 +172,7 @@ Partial Public Class myPriv1
                                                                                             ' f2 calls still run, since And and Or do not
                                                                                             ' short-circuit.
                                                                                             If (f2.fCourseIsResolved_2(DoskaX, n) And _
-                                                                                                (CStr(Igrok) = "+" And Not (f2.fCheck_DangerousCagesAtDagger(DoskaX)) Or CStr(Igrok) = "0")) Then
+                                                                                                (Igrok = "+" And Not (f2.fCheck_DangerousCagesAtDagger(DoskaX)) Or Igrok = "0")) Then
                                                                                                 ' Exit Sub makes the first match in table order the
                                                                                                 ' result. Changing the row order of any of the four
                                                                                                 ' tables can change the chosen cell.
@@ -220,7 +220,7 @@ Partial Public Class myPriv1
 
             ' The gate tests Protivnik, but the final condition below still tests Igrok. So Igrok
             ' can be "+" here, and then the danger check at the end takes effect.
-            If CStr(Protivnik) = "0" Then '###################################################################    
+            If Protivnik = "0" Then '###################################################################    
 
                 For IndexIgrok20 = 0 To vNumPozicProtivnik20 - 1
 
@@ -342,7 +342,7 @@ Partial Public Class myPriv1
 
                                                                                             If (f2.fCourseIsResolved_2(DoskaX, n) And _
                                                                                                 f2.fCourseIsResolved_2(DoskaX, 2) And _
-                                                                                                (CStr(Igrok) = "+" And Not (f2.fCheck_DangerousCagesAtDagger(DoskaX)) Or CStr(Igrok) = "0")) Then
+                                                                                                (Igrok = "+" And Not (f2.fCheck_DangerousCagesAtDagger(DoskaX)) Or Igrok = "0")) Then
 
                                                                                                 ' The first passing combination wins. The result is
                                                                                                 ' written to vPozicIgrok even though the search ran

@@ -238,7 +238,7 @@ Partial Public Class myPriv1
                                                     iFull2 = myGlobalData.vPozicIgrok15(i15, 8)
 
                                                     'если 20только kk,то нужно включить в перебор только +
-                                                    If i15_n8 <> i24_n8 And myGlobalData.f2.fNotToLoseAdvantage(pos9, -1, -1, 0) = True And myGlobalData.f2.fNotToLoseAdvantage(pos8, -1, -1, 0) = True And (CStr(myGlobalData.Igrok) = "0" Or CStr(myGlobalData.Igrok) = "+" And (iFull1 = 1 Or iFull2 = 1)) Then ' пришли в обычную или (обычную с полной)
+                                                    If i15_n8 <> i24_n8 And myGlobalData.f2.fNotToLoseAdvantage(pos9, -1, -1, 0) = True And myGlobalData.f2.fNotToLoseAdvantage(pos8, -1, -1, 0) = True And (myGlobalData.Igrok = "0" Or myGlobalData.Igrok = "+" And (iFull1 = 1 Or iFull2 = 1)) Then ' пришли в обычную или (обычную с полной)
 
                                                         ' i15_sv1 is the second row's card that did not lead
                                                         ' to the third row. With i24_n5 = 7, i24_n7 = 12 and
@@ -355,7 +355,7 @@ Partial Public Class myPriv1
                                                     iFull2 = myGlobalData.vPozicProtivnik15(i15, 8)
 
                                                     'если 20только kk,то нужно включить в перебор только +
-                                                    If i15_n8 <> i24_n8 And myGlobalData.f2.fAdvantage_prize(pos9, -1, -1, 0) = False And myGlobalData.f2.fAdvantage_prize(pos8, -1, -1, 0) = False And (CStr(myGlobalData.Protivnik) = "0" Or CStr(myGlobalData.Protivnik) = "+" And (iFull1 = 1 Or iFull2 = 1)) Then ' пришли в обычную или (обычную с полной)
+                                                    If i15_n8 <> i24_n8 And myGlobalData.f2.fAdvantage_prize(pos9, -1, -1, 0) = False And myGlobalData.f2.fAdvantage_prize(pos8, -1, -1, 0) = False And (myGlobalData.Protivnik = "0" Or myGlobalData.Protivnik = "+" And (iFull1 = 1 Or iFull2 = 1)) Then ' пришли в обычную или (обычную с полной)
 
                                                         ixat4 = 0
                                                         If ixat4 = 0 Then

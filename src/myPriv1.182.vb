@@ -300,7 +300,7 @@ Partial Public Class myPriv1
                                         ' Records whether the unshifted cell holds a stone. A
                                         ' shifted cell for which fZonaPole returns True drops this
                                         ' variant only in that case.
-                                        izn1 = CStr(vpole2(f.j, f.i))
+                                        izn1 = vpole2(f.j, f.i)
                                         If izn1 = "+" Or izn1 = "0" Then
                                             iFlagIznNest = 1
                                         End If
@@ -328,7 +328,7 @@ Partial Public Class myPriv1
                                                 GoTo 2
                                             End If
                                             f.fRez_N(vSizePole2, iiz)
-                                            izn1 = CStr(vpole2(f.j, f.i))
+                                            izn1 = vpole2(f.j, f.i)
                                             If izn1 = "+" Then
                                                 '4izn -1+0
                                                 FlagIzn1 = 1
@@ -348,7 +348,7 @@ Partial Public Class myPriv1
                                                 GoTo 2
                                             End If
                                             f.fRez_N(vSizePole2, iiz)
-                                            izn1 = CStr(vpole2(f.j, f.i))
+                                            izn1 = vpole2(f.j, f.i)
                                             If izn1 = "0" Then
                                                 '4izn -1+0
                                                 FlagIzn1 = 0

@@ -174,7 +174,7 @@ Partial Public Class myPriv1
                                                                             ' vPozicIgrok15 are ignored. With "+" at least one
                                                                             ' of them must equal 1. With any other value the row
                                                                             ' never passes.
-                                                                            If n_point2 = 1 And n_4Z_3 = 1 And (CStr(Igrok) = "0" Or CStr(Igrok) = "+" And (pozic1_1_16_avant = 1 Or pozic1_1_16_avant_1 = 1)) Then
+                                                                            If n_point2 = 1 And n_4Z_3 = 1 And (Igrok = "0" Or Igrok = "+" And (pozic1_1_16_avant = 1 Or pozic1_1_16_avant_1 = 1)) Then
                                                                                 If Not (f2.fAdvantage_loss(pozic1_16_y1)) And Not (f2.fAdvantage_loss(pozic1_16_y2)) And Not (f2.fAdvantage_loss(pozic1_6_y)) And Not (f2.fAdvantage_loss(pozic1_6_y2)) Then
                                                                                     ' Keep the n_point3 cell before the n_point5 loop
                                                                                     ' assigns vPos1_1 again.
@@ -369,7 +369,7 @@ Partial Public Class myPriv1
 
                                                                             ' The same precedence as the n = 2 branch applies,
                                                                             ' with Protivnik in place of Igrok.
-                                                                            If n_point2 = 1 And n_4Z_3 = 1 And (CStr(Protivnik) = "0" Or CStr(Protivnik) = "+" And (pozic1_1_16_avant = 1 Or pozic1_1_16_avant_1 = 1)) Then
+                                                                            If n_point2 = 1 And n_4Z_3 = 1 And (Protivnik = "0" Or Protivnik = "+" And (pozic1_1_16_avant = 1 Or pozic1_1_16_avant_1 = 1)) Then
                                                                                 If Not (f2.fAdvantage_prize_4Z(pozic1_16_y1)) And Not (f2.fAdvantage_prize_4Z(pozic1_16_y2)) And Not (f2.fAdvantage_prize_4Z(pozic1_6_y)) And Not (f2.fAdvantage_prize_4Z(pozic1_6_y2)) Then
                                                                                     vPos3_1 = vPos1_1
 

@@ -144,12 +144,12 @@ Partial Public Class myPriv1
                                                                                         v = _
                                                                                             myGlobalData.f2.fCourseIsResolved_2(c, _
                                                                                                                            n) And _
-                                                                                            ((CStr(myGlobalData.Igrok) = "+" And _
+                                                                                            ((myGlobalData.Igrok = "+" And _
                                                                                               Not _
                                                                                               myGlobalData.f2. _
                                                                                                   fCheck_DangerousCagesAtDagger( _
                                                                                                                             c)) Or _
-                                                                                             CStr(myGlobalData.Igrok) = "0")
+                                                                                             myGlobalData.Igrok = "0")
                                                                                         If v Then
                                                                                             ' The chosen square goes to vPozicIgrok whichever
                                                                                             ' side is scanned. Exit Sub ends all loops at the
@@ -282,13 +282,13 @@ Partial Public Class myPriv1
                                                                                                 fCourseIsResolved_2(c, n) And _
                                                                                             myGlobalData.f2. _
                                                                                                 fCourseIsResolved_2(c, 2) And _
-                                                                                            ((CStr(myGlobalData.Igrok) = "+" _
+                                                                                            ((myGlobalData.Igrok = "+" _
                                                                                               And _
                                                                                               Not _
                                                                                               myGlobalData.f2. _
                                                                                                   fCheck_DangerousCagesAtDagger( _
                                                                                                                             c)) Or _
-                                                                                             CStr(myGlobalData.Igrok) = "0")
+                                                                                             myGlobalData.Igrok = "0")
                                                                                         If v Then
                                                                                             ' As in the other branch, c is stored and the search
                                                                                             ' stops at the first match.

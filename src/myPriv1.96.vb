@@ -130,7 +130,7 @@ Partial Public Class myPriv1
                                                                                             ' fCheck_DangerousCagesAtDagger runs even when Igrok
                                                                                             ' is "0". The cell played is vPoz20, where the chain
                                                                                             ' started, not a cell found deeper in it.
-                                                                                            If myGlobalData.f2.fCourseIsResolved_2(vPoz20, n) = True And (CStr(myGlobalData.Igrok) = "+" And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vPoz20) = False Or CStr(myGlobalData.Igrok) = "0") Then
+                                                                                            If myGlobalData.f2.fCourseIsResolved_2(vPoz20, n) = True And (myGlobalData.Igrok = "+" And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vPoz20) = False Or myGlobalData.Igrok = "0") Then
                                                                                                 ' The first qualifying chain wins, and Exit Sub ends
                                                                                                 ' the scan at once.
                                                                                                 myGlobalData.vPozicIgrok = vPoz20 : vFlag3 = 1 : Exit Sub
@@ -243,7 +243,7 @@ Partial Public Class myPriv1
                                                                                                     ' The cell must pass fCourseIsResolved_2 both for n,
                                                                                                     ' which is 1 here, and for 2. The Igrok part has the
                                                                                                     ' same precedence as in the n = 2 branch.
-                                                                                                    If myGlobalData.f2.fCourseIsResolved_2(vPoz24, n) = True And myGlobalData.f2.fCourseIsResolved_2(vPoz24, 2) = True And (CStr(myGlobalData.Igrok) = "+" And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vPoz24) = False Or CStr(myGlobalData.Igrok) = "0") And myGlobalData.f2.fCheck_FineTuning2_3_Protivnik(vPoz24) = True Then
+                                                                                                    If myGlobalData.f2.fCourseIsResolved_2(vPoz24, n) = True And myGlobalData.f2.fCourseIsResolved_2(vPoz24, 2) = True And (myGlobalData.Igrok = "+" And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vPoz24) = False Or myGlobalData.Igrok = "0") And myGlobalData.f2.fCheck_FineTuning2_3_Protivnik(vPoz24) = True Then
                                                                                                         ' Exit While leaves all the nested For loops and the
                                                                                                         ' While at once. No code follows the loop, so the
                                                                                                         ' method then returns.
@@ -257,7 +257,7 @@ Partial Public Class myPriv1
                                                                                                 ' changes between passes, so just one of them
                                                                                                 ' applies.
                                                                                                 If vFlag11 = 1 Then
-                                                                                                    If myGlobalData.f2.fCourseIsResolved_2(vPoz20, n) = True And myGlobalData.f2.fCourseIsResolved_2(vPoz20, 2) = True And (CStr(myGlobalData.Igrok) = "+" And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vPoz20) = False Or CStr(myGlobalData.Igrok) = "0") Then
+                                                                                                    If myGlobalData.f2.fCourseIsResolved_2(vPoz20, n) = True And myGlobalData.f2.fCourseIsResolved_2(vPoz20, 2) = True And (myGlobalData.Igrok = "+" And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vPoz20) = False Or myGlobalData.Igrok = "0") Then
                                                                                                         myGlobalData.vPozicIgrok = vPoz20 : vFlag3 = 1 : Exit While
                                                                                                     End If
                                                                                                 End If
@@ -448,7 +448,7 @@ Partial Public Class myPriv1
                                                                                                                 If myGlobalData.f2.fAdvantage_loss(vDPW1) = False And myGlobalData.f2.fAdvantage_loss(vDPW2) = False Then
                                                                                                                     ' Here n is 2, so fCourseIsResolved_2 is asked only
                                                                                                                     ' for 2. The n = 1 branch asks for both 1 and 2.
-                                                                                                                    If myGlobalData.f2.fCourseIsResolved_2(vPoz20, n) = True And (CStr(myGlobalData.Igrok) = "+" And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vPoz20) = False Or CStr(myGlobalData.Igrok) = "0") Then
+                                                                                                                    If myGlobalData.f2.fCourseIsResolved_2(vPoz20, n) = True And (myGlobalData.Igrok = "+" And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vPoz20) = False Or myGlobalData.Igrok = "0") Then
                                                                                                                         myGlobalData.vPozicIgrok = vPoz20 : vFlag3 = 1 : Exit Sub
                                                                                                                     End If
                                                                                                                 End If
@@ -593,7 +593,7 @@ Partial Public Class myPriv1
                                                                                                                     ' which is 1 here, and for 2. The Igrok part reads
                                                                                                                     ' as (Igrok is "+" And not dangerous) Or Igrok is
                                                                                                                     ' "0".
-                                                                                                                    If myGlobalData.f2.fCourseIsResolved_2(vPoz20, n) = True And myGlobalData.f2.fCourseIsResolved_2(vPoz20, 2) = True And (CStr(myGlobalData.Igrok) = "+" And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vPoz20) = False Or CStr(myGlobalData.Igrok) = "0") Then
+                                                                                                                    If myGlobalData.f2.fCourseIsResolved_2(vPoz20, n) = True And myGlobalData.f2.fCourseIsResolved_2(vPoz20, 2) = True And (myGlobalData.Igrok = "+" And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vPoz20) = False Or myGlobalData.Igrok = "0") Then
                                                                                                                         myGlobalData.vPozicIgrok = vPoz20 : vFlag3 = 1 : Exit Sub
                                                                                                                     End If
                                                                                                                 End If
