@@ -42,10 +42,10 @@ Partial Public Class myPriv1
         For i1 = 0 To NumLine - 1
             Name_file = System.IO.Path.GetTempFileName()
             out_ = System.IO.File.CreateText(Name_file)
-            If i1 = 0 Then out_.WriteLine(My.Resources._3_S1.ToString)
-            If i1 = 1 Then out_.WriteLine(My.Resources._3_S2.ToString)
-            If i1 = 2 Then out_.WriteLine(My.Resources._3_S3.ToString)
-            If i1 = 3 Then out_.WriteLine(My.Resources._3_S4.ToString)
+            If i1 = 0 Then out_.WriteLine(My.Resources._3_S1)
+            If i1 = 1 Then out_.WriteLine(My.Resources._3_S2)
+            If i1 = 2 Then out_.WriteLine(My.Resources._3_S3)
+            If i1 = 3 Then out_.WriteLine(My.Resources._3_S4)
             out_.Close()
 
             ' k2 is the column and k3 the line of the pattern character that sits on the start

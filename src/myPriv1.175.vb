@@ -51,31 +51,31 @@ Partial Public Class myPriv1
             MyStreamWriter = System.IO.File.CreateText(fileName)
 
             If (p = 0) Then
-                MyStreamWriter.WriteLine(My.Resources._2_S1.ToString)
+                MyStreamWriter.WriteLine(My.Resources._2_S1)
             End If
             If (p = 1) Then
-                MyStreamWriter.WriteLine(My.Resources._2_S2.ToString)
+                MyStreamWriter.WriteLine(My.Resources._2_S2)
             End If
 
             If (p = 2) Then
-                MyStreamWriter.WriteLine(My.Resources._2_S3.ToString)
+                MyStreamWriter.WriteLine(My.Resources._2_S3)
             End If
             If (p = 3) Then
-                MyStreamWriter.WriteLine(My.Resources._2_S4.ToString)
+                MyStreamWriter.WriteLine(My.Resources._2_S4)
             End If
 
             If (p = 4) Then
-                MyStreamWriter.WriteLine(My.Resources._2_S5.ToString)
+                MyStreamWriter.WriteLine(My.Resources._2_S5)
             End If
             If (p = 5) Then
-                MyStreamWriter.WriteLine(My.Resources._2_S6.ToString)
+                MyStreamWriter.WriteLine(My.Resources._2_S6)
             End If
 
             If (p = 6) Then
-                MyStreamWriter.WriteLine(My.Resources._2_S7.ToString)
+                MyStreamWriter.WriteLine(My.Resources._2_S7)
             End If
             If (p = 7) Then
-                MyStreamWriter.WriteLine(My.Resources._2_S8.ToString)
+                MyStreamWriter.WriteLine(My.Resources._2_S8)
             End If
 
             MyStreamWriter.Close()

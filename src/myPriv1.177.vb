@@ -38,35 +38,35 @@ Partial Public Class myPriv1
             rgx1 = System.IO.File.CreateText(file_Name)
             '========================================================================
             If jj = 0 Then
-                rgx1.WriteLine(My.Resources._2_S1.ToString)
+                rgx1.WriteLine(My.Resources._2_S1)
 
             End If
             If jj = 1 Then
-                rgx1.WriteLine(My.Resources._2_S2.ToString)
+                rgx1.WriteLine(My.Resources._2_S2)
 
             End If
             If jj = 2 Then
-                rgx1.WriteLine(My.Resources._2_S3.ToString)
+                rgx1.WriteLine(My.Resources._2_S3)
 
             End If
             If jj = 3 Then
-                rgx1.WriteLine(My.Resources._2_S4.ToString)
+                rgx1.WriteLine(My.Resources._2_S4)
 
             End If
             If jj = 4 Then
-                rgx1.WriteLine(My.Resources._2_S5.ToString)
+                rgx1.WriteLine(My.Resources._2_S5)
 
             End If
             If jj = 5 Then
-                rgx1.WriteLine(My.Resources._2_S6.ToString)
+                rgx1.WriteLine(My.Resources._2_S6)
 
             End If
             If jj = 6 Then
-                rgx1.WriteLine(My.Resources._2_S7.ToString)
+                rgx1.WriteLine(My.Resources._2_S7)
 
             End If
             If jj = 7 Then
-                rgx1.WriteLine(My.Resources._2_S8.ToString)
+                rgx1.WriteLine(My.Resources._2_S8)
 
             End If
 

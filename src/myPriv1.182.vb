@@ -180,7 +180,7 @@ Partial Public Class myPriv1
         ' it from the start with a new StreamReader. The file is deleted after the last pass.
         fNameHodTemp = System.IO.Path.GetTempFileName()
         sw = System.IO.File.CreateText(fNameHodTemp)
-        sw.WriteLine(My.Resources.Correct_courses.ToString)
+        sw.WriteLine(My.Resources.Correct_courses)
         sw.Close()
         ' Pass 0 uses only lines whose first field is exactly vNumHod + 1. Passes 1 and 2 also
         ' take lines with a larger first field, filtered by the "+" and "0" marks.

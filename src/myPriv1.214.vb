@@ -598,28 +598,28 @@ Partial Public Class myPriv1
             CreateTextFile = System.IO.File.CreateText(tempFile)
             '
             If Wt = 0 Then
-                CreateTextFile.WriteLine(My.Resources.S1.ToString)
+                CreateTextFile.WriteLine(My.Resources.S1)
             End If
             If Wt = 1 Then
-                CreateTextFile.WriteLine(My.Resources.S2.ToString)
+                CreateTextFile.WriteLine(My.Resources.S2)
             End If
             If Wt = 2 Then
-                CreateTextFile.WriteLine(My.Resources.S3.ToString)
+                CreateTextFile.WriteLine(My.Resources.S3)
             End If
             If Wt = 3 Then
-                CreateTextFile.WriteLine(My.Resources.S4.ToString)
+                CreateTextFile.WriteLine(My.Resources.S4)
             End If
             If Wt = 4 Then
-                CreateTextFile.WriteLine(My.Resources.S5.ToString)
+                CreateTextFile.WriteLine(My.Resources.S5)
             End If
             If Wt = 5 Then
-                CreateTextFile.WriteLine(My.Resources.S6.ToString)
+                CreateTextFile.WriteLine(My.Resources.S6)
             End If
             If Wt = 6 Then
-                CreateTextFile.WriteLine(My.Resources.S7.ToString)
+                CreateTextFile.WriteLine(My.Resources.S7)
             End If
             If Wt = 7 Then
-                CreateTextFile.WriteLine(My.Resources.S8.ToString)
+                CreateTextFile.WriteLine(My.Resources.S8)
             End If
             ' Close flushes the writer; it must come before OpenText, or the reader can see a
             ' partial or empty file.

@@ -18,14 +18,14 @@ Partial Public Class myPriv1
         For sh = 0 To 7
             tempFileName = Path.GetTempFileName
             wr = File.CreateText(tempFileName)
-            If sh = 0 Then wr.WriteLine(My.Resources._2_S1.ToString)
-            If sh = 1 Then wr.WriteLine(My.Resources._2_S2.ToString)
-            If sh = 2 Then wr.WriteLine(My.Resources._2_S3.ToString)
-            If sh = 3 Then wr.WriteLine(My.Resources._2_S4.ToString)
-            If sh = 4 Then wr.WriteLine(My.Resources._2_S5.ToString)
-            If sh = 5 Then wr.WriteLine(My.Resources._2_S6.ToString)
-            If sh = 6 Then wr.WriteLine(My.Resources._2_S7.ToString)
-            If sh = 7 Then wr.WriteLine(My.Resources._2_S8.ToString)
+            If sh = 0 Then wr.WriteLine(My.Resources._2_S1)
+            If sh = 1 Then wr.WriteLine(My.Resources._2_S2)
+            If sh = 2 Then wr.WriteLine(My.Resources._2_S3)
+            If sh = 3 Then wr.WriteLine(My.Resources._2_S4)
+            If sh = 4 Then wr.WriteLine(My.Resources._2_S5)
+            If sh = 5 Then wr.WriteLine(My.Resources._2_S6)
+            If sh = 6 Then wr.WriteLine(My.Resources._2_S7)
+            If sh = 7 Then wr.WriteLine(My.Resources._2_S8)
             wr.Close()
             If sh = 0 Then
                 VSMi = 3 : VSMc = 2
