@@ -37,7 +37,7 @@ Partial Public Class myPriv1
                                     ' the advantage test alone decides. VB And and Or do not
                                     ' short-circuit, so every f2 call here runs even once the
                                     ' result is known.
-                                    If myGlobalData.f2.fNotToLoseAdvantage(vPozicIgrok3, -1, -1, 1) And ((vPozicKletka = 1) And myGlobalData.Igrok = "0" And Not myGlobalData.f2.fCheck_2((vPozicKletka1), vPozicIgrok3, n) And Not myGlobalData.f2.fCheck_2((vPozicKletka2), vPozicIgrok3, n) And Not myGlobalData.f2.fCheck_2((vPozicKletka3), vPozicIgrok3, n) Or (myGlobalData.Igrok = "+" Or vPozicKletka <> 1)) Then
+                                    If myGlobalData.f2.fNotToLoseAdvantage(vPozicIgrok3, -1, -1, 1) And ((vPozicKletka = 1) And myGlobalData.Igrok = "0" And Not myGlobalData.f2.fCheck_2(vPozicKletka1, vPozicIgrok3, n) And Not myGlobalData.f2.fCheck_2(vPozicKletka2, vPozicIgrok3, n) And Not myGlobalData.f2.fCheck_2(vPozicKletka3, vPozicIgrok3, n) Or (myGlobalData.Igrok = "+" Or vPozicKletka <> 1)) Then
                                         ' The stored cell is column 0 of the matched row, which
                                         ' equals column 0 of the candidate row.
                                         myGlobalData.vPozicIgrok = vPozicIgrok
@@ -71,20 +71,20 @@ Partial Public Class myPriv1
                                     ' Once this test passes, the method always ends at this row.
                                     ' The three checks below only choose which cell to store, and
                                     ' the fallback stores vPozicProtivnik.
-                                    If Not myGlobalData.f2.fAdvantage_prize(vPozicProtivnik3, -1, -1, 1) And ((vPozicKletka = 1) And myGlobalData.Protivnik = "0" And Not myGlobalData.f2.fCheck_2((vPozicKletka1), vPozicProtivnik3, n) And Not myGlobalData.f2.fCheck_2((vPozicKletka2), vPozicProtivnik3, n) And Not myGlobalData.f2.fCheck_2((vPozicKletka3), vPozicProtivnik3, n) Or (myGlobalData.Protivnik = "+" Or vPozicKletka <> 1)) Then
+                                    If Not myGlobalData.f2.fAdvantage_prize(vPozicProtivnik3, -1, -1, 1) And ((vPozicKletka = 1) And myGlobalData.Protivnik = "0" And Not myGlobalData.f2.fCheck_2(vPozicKletka1, vPozicProtivnik3, n) And Not myGlobalData.f2.fCheck_2(vPozicKletka2, vPozicProtivnik3, n) And Not myGlobalData.f2.fCheck_2(vPozicKletka3, vPozicProtivnik3, n) Or (myGlobalData.Protivnik = "+" Or vPozicKletka <> 1)) Then
                                         ' Order matters. Column 1 of the 26 row is preferred
                                         ' first. Next comes the matched position if the Centre_2
                                         ' check accepts it, then column 1 again under the
                                         ' Protivnik check.
-                                        If myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_Igrok((vPozicKletka4)) Then
+                                        If myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_Igrok(vPozicKletka4) Then
                                             myGlobalData.vPozicIgrok = vPozicKletka4
                                             vFlag3 = 1
                                             Exit Sub
-                                        ElseIf myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_3_Protivnik_Centre_2(vPozicProtivnik, (vPozicKletka4)) Then
+                                        ElseIf myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_3_Protivnik_Centre_2(vPozicProtivnik, vPozicKletka4) Then
                                             myGlobalData.vPozicIgrok = vPozicProtivnik
                                             vFlag3 = 1
                                             Exit Sub
-                                        ElseIf myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_Protivnik((vPozicKletka4)) Then
+                                        ElseIf myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_Protivnik(vPozicKletka4) Then
                                             myGlobalData.vPozicIgrok = vPozicKletka4
                                             vFlag3 = 1
                                             Exit Sub
@@ -148,16 +148,16 @@ Partial Public Class myPriv1
                                                 ' The "0" side needs, for type 13 only,
                                                 ' fCourseIsResolved_2 with 1 on columns 4 and 5 of
                                                 ' the 24 row.
-                                                If myGlobalData.f2.fNotToLoseAdvantage(vPozicKletka1, vPozicKletka5, -1, 7) And myGlobalData.f2.fNotToLoseAdvantage(vPozicKletka2, vPozicKletka5, -1, 7) And myGlobalData.f2.fNotToLoseAdvantage(vPozicKletka3, vPozicKletka5, -1, 7) And ((myGlobalData.Igrok = "+" And vPozicKletka4 = 0 Or myGlobalData.Igrok = "0" And (vPozicKletka <> 13 Or vPozicKletka = 13 And myGlobalData.f2.fCourseIsResolved_2((vPozicKletka2), 1) And myGlobalData.f2.fCourseIsResolved_2((vPozicKletka3), 1)))) Then
+                                                If myGlobalData.f2.fNotToLoseAdvantage(vPozicKletka1, vPozicKletka5, -1, 7) And myGlobalData.f2.fNotToLoseAdvantage(vPozicKletka2, vPozicKletka5, -1, 7) And myGlobalData.f2.fNotToLoseAdvantage(vPozicKletka3, vPozicKletka5, -1, 7) And ((myGlobalData.Igrok = "+" And vPozicKletka4 = 0 Or myGlobalData.Igrok = "0" And (vPozicKletka <> 13 Or vPozicKletka = 13 And myGlobalData.f2.fCourseIsResolved_2(vPozicKletka2, 1) And myGlobalData.f2.fCourseIsResolved_2(vPozicKletka3, 1)))) Then
                                                     ' Column 1 of the 26 row is tried before the matched
                                                     ' position itself. Arguments wrapped in parentheses,
                                                     ' such as (vPozicIgrok), are passed as values, so a
                                                     ' ByRef parameter in f2 cannot change these locals.
-                                                    If myGlobalData.f2.fCourseIsResolved_2((vPozicIgrok), n) And myGlobalData.f2.fCheck_FineTuning_3_Protivnik(vPozicIgrok) Then
+                                                    If myGlobalData.f2.fCourseIsResolved_2(vPozicIgrok, n) And myGlobalData.f2.fCheck_FineTuning_3_Protivnik(vPozicIgrok) Then
                                                         myGlobalData.vPozicIgrok = vPozicIgrok
                                                         vFlag3 = 1
                                                         Exit Sub
-                                                    ElseIf myGlobalData.f2.fCourseIsResolved_2((vPozicIgrok3), n) And Not myGlobalData.f2.fCheck_FineTuning2_3_Protivnik((vPozicKletka1)) And Not myGlobalData.f2.fCheck_FineTuning2_3_Protivnik((vPozicKletka2)) And Not myGlobalData.f2.fCheck_FineTuning2_3_Protivnik((vPozicKletka3)) Then
+                                                    ElseIf myGlobalData.f2.fCourseIsResolved_2(vPozicIgrok3, n) And Not myGlobalData.f2.fCheck_FineTuning2_3_Protivnik(vPozicKletka1) And Not myGlobalData.f2.fCheck_FineTuning2_3_Protivnik(vPozicKletka2) And Not myGlobalData.f2.fCheck_FineTuning2_3_Protivnik(vPozicKletka3) Then
                                                         myGlobalData.vPozicIgrok = vPozicIgrok3
                                                         vFlag3 = 1
                                                         Exit Sub
@@ -206,17 +206,17 @@ Partial Public Class myPriv1
                                                     ' The Protivnik side negates fAdvantage_prize and
                                                     ' passes 2 to fCourseIsResolved_2, where the n = 2
                                                     ' branch passes 1.
-                                                    If Not myGlobalData.f2.fAdvantage_prize(vPozicKletka1, vPozicKletka5, -1, 7) And Not myGlobalData.f2.fAdvantage_prize(vPozicKletka2, vPozicKletka5, -1, 7) And Not myGlobalData.f2.fAdvantage_prize(vPozicKletka3, vPozicKletka5, -1, 7) And ((myGlobalData.Protivnik = "+" And vPozicKletka4 = 0 Or myGlobalData.Protivnik = "0" And (vPozicKletka <> 13 Or vPozicKletka = 13 And myGlobalData.f2.fCourseIsResolved_2((vPozicKletka2), 2) And myGlobalData.f2.fCourseIsResolved_2((vPozicKletka3), 2)))) Then
+                                                    If Not myGlobalData.f2.fAdvantage_prize(vPozicKletka1, vPozicKletka5, -1, 7) And Not myGlobalData.f2.fAdvantage_prize(vPozicKletka2, vPozicKletka5, -1, 7) And Not myGlobalData.f2.fAdvantage_prize(vPozicKletka3, vPozicKletka5, -1, 7) And ((myGlobalData.Protivnik = "+" And vPozicKletka4 = 0 Or myGlobalData.Protivnik = "0" And (vPozicKletka <> 13 Or vPozicKletka = 13 And myGlobalData.f2.fCourseIsResolved_2(vPozicKletka2, 2) And myGlobalData.f2.fCourseIsResolved_2(vPozicKletka3, 2)))) Then
                                                         If vVybPozic2 = 1 Then
-                                                            If myGlobalData.f2.fCourseIsResolved_2((vPozicProtivnik), 2) And myGlobalData.f2.fCheck_3Igrok((vPozicProtivnik)) Then
+                                                            If myGlobalData.f2.fCourseIsResolved_2(vPozicProtivnik, 2) And myGlobalData.f2.fCheck_3Igrok(vPozicProtivnik) Then
                                                                 myGlobalData.vPozicIgrok = vPozicProtivnik
                                                                 vFlag3 = 1
                                                                 Exit Sub
-                                                            ElseIf myGlobalData.f2.fCourseIsResolved_2((vPozicIgrok), n) And myGlobalData.f2.fCheck_FineTuning_3_Protivnik(vPozicIgrok) And (myGlobalData.Igrok = "0" Or myGlobalData.Igrok = "+" And Not myGlobalData.f2.fCheck_DangerousCagesAtDagger((vPozicIgrok))) Then
+                                                            ElseIf myGlobalData.f2.fCourseIsResolved_2(vPozicIgrok, n) And myGlobalData.f2.fCheck_FineTuning_3_Protivnik(vPozicIgrok) And (myGlobalData.Igrok = "0" Or myGlobalData.Igrok = "+" And Not myGlobalData.f2.fCheck_DangerousCagesAtDagger(vPozicIgrok)) Then
                                                                 myGlobalData.vPozicIgrok = vPozicIgrok
                                                                 vFlag3 = 1
                                                                 Exit Sub
-                                                            ElseIf myGlobalData.f2.fCourseIsResolved_2((vPozicProtivnik), n) And Not myGlobalData.f2.fCheck_FineTuning2_3_Igrok((vPozicKletka1)) And Not myGlobalData.f2.fCheck_FineTuning2_3_Igrok((vPozicKletka2)) And Not myGlobalData.f2.fCheck_FineTuning2_3_Igrok((vPozicKletka3)) Then
+                                                            ElseIf myGlobalData.f2.fCourseIsResolved_2(vPozicProtivnik, n) And Not myGlobalData.f2.fCheck_FineTuning2_3_Igrok(vPozicKletka1) And Not myGlobalData.f2.fCheck_FineTuning2_3_Igrok(vPozicKletka2) And Not myGlobalData.f2.fCheck_FineTuning2_3_Igrok(vPozicKletka3) Then
                                                                 myGlobalData.vPozicIgrok = vPozicProtivnik
                                                                 vFlag3 = 1
                                                                 Exit Sub
@@ -226,7 +226,7 @@ Partial Public Class myPriv1
                                                             ' A -1 in column 1 rejects the row, but And does not
                                                             ' short-circuit, so the f2 calls are still made with
                                                             ' -1.
-                                                            If (vPozicIgrok <> -1) And myGlobalData.f2.fCourseIsResolved_2((vPozicIgrok), n) And myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_3_Protivnik_Centre((vPozicIgrok), (vPozicProtivnik)) Then
+                                                            If (vPozicIgrok <> -1) And myGlobalData.f2.fCourseIsResolved_2(vPozicIgrok, n) And myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_3_Protivnik_Centre(vPozicIgrok, vPozicProtivnik) Then
                                                                 myGlobalData.vPozicIgrok = vPozicIgrok
                                                                 vFlag3 = 1
                                                                 Exit Sub
