@@ -40,10 +40,7 @@ Partial Public Class myPriv1
                                 Dim i9 As Integer = vPozicIgrok27(i8, 3)
                                 Dim i10 As Integer = vPozicIgrok27(i8, 4)
 
-                                ' CInt(True) is -1 in VB, so negating gives 1 and the If is taken
-                                ' exactly when both i9 and i10 differ from i7. When either one
-                                ' equals i7, the value is 0 and the row is dropped.
-                                If -CInt((i9 <> i7) And (i10 <> i7)) Then
+                                If (i9 <> i7) And (i10 <> i7) Then
                                     ' This is a second pass over the same table for another row
                                     ' keyed on i2. It is paired with row i8, and both pairs must
                                     ' avoid i7.
@@ -62,7 +59,7 @@ Partial Public Class myPriv1
                                             ' empty branch and are skipped.
                                             If (i12 = i9 And i13 = i10) Or (i12 = i10 And i13 = i9) Then
 
-                                            ElseIf -CInt((i12 <> i7) And (i13 <> i7)) Then
+                                            ElseIf (i12 <> i7) And (i13 <> i7) Then
                                                 For i14 As Integer = 0 To vNumPozicIgrok27 - 1
                                                     g1 = vPozicIgrok27(i14, 0)
 
@@ -81,7 +78,7 @@ Partial Public Class myPriv1
                                                         ' the result.
                                                         If (i15 = i9 And i16 = i10) Or (i15 = i10 And i16 = i9) Or (i15 = i12 And i16 = i13) Or (i15 = i13 And i16 = i12) Or (i15 = i12 And i16 = i13) Or (i15 = i13 And i16 = i12) Then
 
-                                                        ElseIf -CInt((i15 <> i7) And (i16 <> i7)) Then
+                                                        ElseIf (i15 <> i7) And (i16 <> i7) Then
 
                                                             a = 0
                                                             If a = 0 Then If g1 = i22 Then g2 = i23 : a = 1
@@ -227,7 +224,7 @@ Partial Public Class myPriv1
                                 Dim i9 As Integer = vPozicProtivnik27(i8, 3)
                                 Dim i10 As Integer = vPozicProtivnik27(i8, 4)
 
-                                If -CInt((i9 <> i7) And (i10 <> i7)) Then
+                                If (i9 <> i7) And (i10 <> i7) Then
                                     For i11 As Integer = 0 To vNumPozicProtivnik27 - 1
                                         g1 = vPozicProtivnik27(i11, 0)
 
@@ -240,7 +237,7 @@ Partial Public Class myPriv1
 
                                             If (i12 = i9 And i13 = i10) Or (i12 = i10 And i13 = i9) Then
 
-                                            ElseIf -CInt((i12 <> i7) And (i13 <> i7)) Then
+                                            ElseIf (i12 <> i7) And (i13 <> i7) Then
                                                 For i14 As Integer = 0 To vNumPozicProtivnik27 - 1
                                                     g1 = vPozicProtivnik27(i14, 0)
 
@@ -253,7 +250,7 @@ Partial Public Class myPriv1
 
                                                         If (i15 = i9 And i16 = i10) Or (i15 = i10 And i16 = i9) Or (i15 = i12 And i16 = i13) Or (i15 = i13 And i16 = i12) Or (i15 = i12 And i16 = i13) Or (i15 = i13 And i16 = i12) Then
 
-                                                        ElseIf -CInt((i15 <> i7) And (i16 <> i7)) Then
+                                                        ElseIf (i15 <> i7) And (i16 <> i7) Then
 
                                                             a = 0
                                                             If a = 0 Then If g1 = i22 Then g2 = i23 : a = 1
