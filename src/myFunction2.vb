@@ -455,15 +455,13 @@ Public Class myFunction2
     Public Function fCheck_FineTuning(ByVal vPos1 As Int32, ByVal vType1 As Int32, ByVal n As Int32) As Boolean
         ' Matches rows whose column 2 is vType1 and whose column 0 is vPos1. n 2 uses the player
         ' list and n 1 the opponent list.
-        Dim vvType1_2_igr As Int32, vvType2_2_igr As Int32, vvPos1_2_igr As Int32, vvPos2_2_igr As Int32
+        Dim vvType1_2_igr As Int32, vvPos1_2_igr As Int32, vvPos2_2_igr As Int32
         Dim vvType1_2_prot As Int32
-        Dim vvType2_2_prot As Int32
 
         If n = 2 Then
             For vvi = 0 To vNumPozicIgrok26 - 1
                 vvType1_2_igr = vPozicIgrok26(vvi, 2)
-                vvType2_2_igr = vvType1_2_igr
-                If vvType2_2_igr = vType1 Then
+                If vvType1_2_igr = vType1 Then
                     vvPos1_2_igr = vPozicIgrok26(vvi, 1)
                     vvPos2_2_igr = vPozicIgrok26(vvi, 0)
                     If vPos1 = vvPos2_2_igr Then Return True
@@ -474,8 +472,7 @@ Public Class myFunction2
         If n = 1 Then
             For vvi = 0 To vNumPozicProtivnik26 - 1
                 vvType1_2_prot = vPozicProtivnik26(vvi, 2)
-                vvType2_2_prot = vvType1_2_prot
-                If vvType2_2_prot = vType1 Then
+                If vvType1_2_prot = vType1 Then
                     vvPos1_2_igr = vPozicProtivnik26(vvi, 1)
                     vvPos2_2_igr = vPozicProtivnik26(vvi, 0)
                     If vPos1 = vvPos2_2_igr Then Return True
@@ -589,7 +586,7 @@ Public Class myFunction2
         Dim vType2_2 As Int32
         Dim vPos1_2 As Int32, vPos2_2 As Int32
         Dim i1 As Int32, i2 As Int32, i3 As Int32, i4 As Int32
-        Dim k1 As Int32, k2 As Int32, k3 As Int32
+        Dim k2 As Int32, k3 As Int32
 
 
         For vvi = 0 To vNumPozicProtivnik26 - 1
@@ -602,8 +599,7 @@ Public Class myFunction2
                     If vPos1 = vPos1_2 And vPos2 = vPos2_2 Then
                         For vvj = 0 To vNumPozicProtivnik24 - 1
                             i1 = vPozicProtivnik24(vvj, 0)
-                            k1 = i1
-                            If k1 = vPos2_2 Then
+                            If i1 = vPos2_2 Then
                                 If True Then
                                     i2 = vPozicProtivnik24(vvj, 1)
                                     i3 = vPozicProtivnik24(vvj, 4)
@@ -627,7 +623,7 @@ Public Class myFunction2
         Dim vType2_2 As Int32
         Dim vPos1_2 As Int32, vPos2_2 As Int32
         Dim i1 As Int32, i2 As Int32, i3 As Int32, i4 As Int32
-        Dim k1 As Int32, k2 As Int32, k3 As Int32
+        Dim k2 As Int32, k3 As Int32
 
 
         For vvi = 0 To vNumPozicProtivnik26 - 1
@@ -640,8 +636,7 @@ Public Class myFunction2
                     If vPos1 = vPos1_2 And vPos2 <> vPos2_2 Then
                         For vvj = 0 To vNumPozicProtivnik24 - 1
                             i1 = vPozicProtivnik24(vvj, 0)
-                            k1 = i1
-                            If k1 = vPos2_2 Then
+                            If i1 = vPos2_2 Then
                                 If True Then
                                     i2 = vPozicProtivnik24(vvj, 1)
                                     i3 = vPozicProtivnik24(vvj, 4)
@@ -2537,13 +2532,12 @@ maz4567:
         ' The j and i parts of vPos and of st·z are found separately and added. Each sum must stay
         ' within 0 to vSizePole - 1.
         Dim j1, j2, i1, i2, i3, j3 As Int32
-        Dim v1 As Int32, r1 As Int32
+        Dim r1 As Int32
 
         ' An off-board vPos is reported as outside.
         If vPos < 0 Or vPos >= (vSizePole ^ 2) Then Return True
 
-        v1 = vPos
-        f_2.fRez_N(vSizePole, v1)
+        f_2.fRez_N(vSizePole, vPos)
         i1 = f_2.i
         j1 = f_2.j
 

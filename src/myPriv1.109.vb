@@ -57,10 +57,9 @@ Partial Public Class myPriv1
                 If h0 = 1 Then
                     For i1 = 0 To myGlobalData.vNumPozicProtivnik30 - 1
                         i8 = myGlobalData.vPozicProtivnik30(i1, 0)
-                        Dim C8 As Integer = i8
                         ' Only rows of vPozicProtivnik30 that start at the same cell i10 go on to
                         ' the inner search.
-                        If C8 = i10 Then
+                        If i8 = i10 Then
                             For i2 = 0 To myGlobalData.vNumPozicProtivnik20 - 1
                                 ' i8 is reused here. From this point it holds column 3 of the
                                 ' inner row, not the vPozicProtivnik30 cell compared just above.
@@ -177,10 +176,9 @@ Partial Public Class myPriv1
                     Dim j0 As Integer = 0
                     For i1 = j0 To myGlobalData.vNumPozicIgrok15 - 1
                         i11 = myGlobalData.vPozicIgrok15(i1, 0)
-                        Dim j1j As Integer = i11
                         ' Only rows of the 15 table whose column 0 is the 27 row's cell i10
                         ' qualify as the first link.
-                        If j1j = i10 Then
+                        If i11 = i10 Then
                             i14 = myGlobalData.vPozicIgrok15(i1, 0)
                             i17 = myGlobalData.vPozicIgrok15(i1, 1)
                             i20 = myGlobalData.vPozicIgrok15(i1, 2)
@@ -233,8 +231,7 @@ Partial Public Class myPriv1
                                                         ' cell is the one finally returned as the move.
                                                         For i3 = j3 To myGlobalData.vNumPozicIgrok24 - 1
                                                             f1 = myGlobalData.vPozicIgrok24(i3, 0)
-                                                            Dim k3 As Integer = f1
-                                                            If k3 = i15 Then
+                                                            If f1 = i15 Then
                                                                 i9 = myGlobalData.vPozicIgrok24(i3, 1)
                                                                 i25 = myGlobalData.vPozicIgrok24(i3, 4)
                                                                 i29 = myGlobalData.vPozicIgrok24(i3, 5)
@@ -305,8 +302,7 @@ Partial Public Class myPriv1
                                                                                 Dim j6 As Integer = 0
                                                                                 For i6 = j6 To myGlobalData.vNumPozicIgrok24 - 1
                                                                                     f1 = myGlobalData.vPozicIgrok24(i6, 0)
-                                                                                    Dim k6 As Integer = f1
-                                                                                    If k6 = i15 Then
+                                                                                    If f1 = i15 Then
                                                                                         i27 = myGlobalData.vPozicIgrok24(i6, 1)
                                                                                         i31 = myGlobalData.vPozicIgrok24(i6, 4)
                                                                                         i34 = myGlobalData.vPozicIgrok24(i6, 5)
@@ -375,8 +371,7 @@ Partial Public Class myPriv1
                     Dim j8 As Integer = 0
                     For i1 = j8 To myGlobalData.vNumPozicProtivnik15 - 1
                         i11 = myGlobalData.vPozicProtivnik15(i1, 0)
-                        Dim k8 As Integer = i11
-                        If k8 = i10 Then
+                        If i11 = i10 Then
                             i14 = myGlobalData.vPozicProtivnik15(i1, 0)
                             i17 = myGlobalData.vPozicProtivnik15(i1, 1)
                             i20 = myGlobalData.vPozicProtivnik15(i1, 2)
@@ -421,10 +416,9 @@ Partial Public Class myPriv1
                                                         Dim j10 As Integer = 0
                                                         For i3 = j10 To myGlobalData.vNumPozicProtivnik24 - 1
                                                             f1 = myGlobalData.vPozicProtivnik24(i3, 0)
-                                                            Dim k10 As Integer = f1
                                                             ' The candidate 24 rows must start at i15, which is
                                                             ' the cell returned on success.
-                                                            If k10 = i15 Then
+                                                            If f1 = i15 Then
                                                                 i9 = myGlobalData.vPozicProtivnik24(i3, 1)
                                                                 i25 = myGlobalData.vPozicProtivnik24(i3, 4)
                                                                 i29 = myGlobalData.vPozicProtivnik24(i3, 5)
@@ -487,8 +481,7 @@ Partial Public Class myPriv1
                                                                                 Dim j12 As Integer = 0
                                                                                 For i6 = j12 To myGlobalData.vNumPozicProtivnik24 - 1
                                                                                     f1 = myGlobalData.vPozicProtivnik24(i6, 0)
-                                                                                    Dim k12 As Integer = f1
-                                                                                    If k12 = i15 Then
+                                                                                    If f1 = i15 Then
                                                                                         i27 = myGlobalData.vPozicProtivnik24(i6, 1)
                                                                                         i31 = myGlobalData.vPozicProtivnik24(i6, 4)
                                                                                         i34 = myGlobalData.vPozicProtivnik24(i6, 5)

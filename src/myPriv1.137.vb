@@ -756,9 +756,8 @@ Partial Public Class myPriv1
                     ' Overwrites the shared vPos1_1 on every row scanned, so after a miss it holds
                     ' the last table 30 value.
                     myGlobalData.vPos1_1 = myGlobalData.vPozicProtivnik30(c10, 0)
-                    Dim vPoz35 As Integer = myGlobalData.vPos1_1
 
-                    If vPoz35 = vPoz19 Then
+                    If myGlobalData.vPos1_1 = vPoz19 Then
                         vPozicIgrok = vPoz19
                         Me.vFlag3 = 1
                         Exit Sub

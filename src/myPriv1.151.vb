@@ -616,7 +616,7 @@ Partial Public Class myPriv1
     ''' </summary>
     Private Sub f3_Advantage_prize_18()
         Dim i, j As Integer
-        Dim k, l, m, n, o, o1, p1, q1, li, i1, i2 As Integer
+        Dim k, l, m, n, o, o1, p1, q1, li, i1 As Integer
         Dim j1, k1, k2, k3, k4, k5 As Integer
         For li = 0 To vNumPozicIgrok24 - 1
             j = vPozicIgrok24(li, 1)
@@ -633,10 +633,9 @@ Partial Public Class myPriv1
                 'fA2_Prize_9
                 For i1 = 0 To vNumPozicIgrok13 - 1
                     i = vPozicIgrok13(i1, 0)
-                    i2 = i
                     ' Only table-13 rows whose column 0 equals column 0 of the table-24 row take
                     ' part.
-                    If i2 = q1 Then
+                    If i = q1 Then
                         j1 = vPozicIgrok13(i1, 0)
                         k1 = vPozicIgrok13(i1, 3)
                         k2 = vPozicIgrok13(i1, 4)

@@ -9,10 +9,10 @@ Partial Public Class myPriv1
         ' 24-attack's. A 24-attack is tried only if fCourseIsResolved and the fNotToLoseAdvantage
         ' checks on its prize and forestall squares pass. The first such j1 in table order is
         ' written to vPozicIgrok and the routine returns.
-        Dim k5, ii2, ii3, n2, m4, j2, n3, m5, j3 As Integer
+        Dim k5, ii2, n2, m4, j2, n3, m5, j3 As Integer
         Dim k, j4, i1, n, k1 As Integer
         Dim jj, kk, m1, m2, ii, n4, m6, j5 As Integer
-        Dim jjj, kkk, m7, m8, jjjj, kkkk, m9, m10 As Integer
+        Dim kkk, m7, m8, jjjj, kkkk, m9, m10 As Integer
         Dim ka4, ii4, m11, j6 As Integer
         For ka4 = 0 To vNumPozicIgrok24 - 1 'пробегаем по всем 24-атакам Игрока
             ii1 = vPozicIgrok24(ka4, 1) '"призовая" фигура
@@ -31,8 +31,7 @@ Partial Public Class myPriv1
                 And f2.fNotToLoseAdvantage(i1, n1, -1, 1) Then
                 For k5 = 0 To vNumPozicIgrok15 - 1 'пробегаем по всем 15-атакам Игрока
                     j = vPozicIgrok15(k5, 0)
-                    ii3 = j
-                    If ii3 = j1 Then
+                    If j = j1 Then
                         ii2 = vPozicIgrok15(k5, 0)
                         m4 = vPozicIgrok15(k5, 1) '"призовая" фигура
                         j2 = vPozicIgrok15(k5, 2)
@@ -50,8 +49,7 @@ Partial Public Class myPriv1
                             ' order; the first k5 that has any valid partner decides the result.
                             For kk = 0 To vNumPozicIgrok15 - 1
                                 j = vPozicIgrok15(kk, 0)
-                                jjj = j
-                                If jjj = j1 Then
+                                If j = j1 Then
                                     ii = vPozicIgrok15(kk, 0)
                                     n4 = vPozicIgrok15(kk, 1) '"призовая" фигура
                                     m6 = vPozicIgrok15(kk, 2)
@@ -107,7 +105,7 @@ Partial Public Class myPriv1
         Dim ii As Integer
         Dim jjjj, n15, n16, ii1 As Integer
         Dim gg, mmm, m2, m3 As Integer
-        Dim ii3, jjj1, nn1 As Integer
+        Dim jjj1, nn1 As Integer
         'защита при проигрыше
         'функция (исходом является проигрыш):
         For gg = 0 To 1
@@ -120,8 +118,7 @@ Partial Public Class myPriv1
                 If 1 = 1 Then
                     For ii = 0 To vNumPozicProtivnik15 - 1 '15-протвника
                         m3 = vPozicProtivnik15(ii, 0)
-                        ii3 = m3
-                        If ii3 = mmm Then
+                        If m3 = mmm Then
                             j13 = vPozicProtivnik15(ii, 0)
                             m12 = vPozicProtivnik15(ii, 1) '"своя" фигура
                             j12 = vPozicProtivnik15(ii, 2)

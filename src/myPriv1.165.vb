@@ -406,7 +406,7 @@ z8_1:
         'Defend ourselves from the enemy crossing the closed cage counting position + 1 on our dagger.
         Dim vTemp1, vTemp2, vTemp3, vTemp4, vTemp5, vTemp6, vTemp8 As Integer
         Dim vCourseIgrok1, vCourseIgrok2, vCourseIgrok3, vCourseIgrok4, vCourseIgrok5, vPozicIgrok As Integer
-        Dim vCourseProtivnik1, vCourseProtivnik2, vCourseProtivnik3, vPozicProtivnik As Integer
+        Dim vCourseProtivnik1, vCourseProtivnik2, vCourseProtivnik3 As Integer
         Dim i1, i2, i3, i4 As Integer
         For i1 = 0 To myGlobalData.vNumPozicIgrok24 - 1
             vCourseIgrok1 = myGlobalData.vPozicIgrok24(i1, 1)
@@ -426,8 +426,7 @@ z8_1:
                 ' considered.
                 For i2 = 0 To myGlobalData.vNumPozicProtivnik26 - 1
                     vCourseProtivnik1 = myGlobalData.vPozicProtivnik26(i2, 0)
-                    vPozicProtivnik = vCourseProtivnik1
-                    If vPozicProtivnik = vTemp8 Then
+                    If vCourseProtivnik1 = vTemp8 Then
                         vCourseProtivnik2 = myGlobalData.vPozicProtivnik26(i2, 1)
                         vCourseProtivnik3 = myGlobalData.vPozicProtivnik26(i2, 2)
                         If myGlobalData.f2.fCourseIsResolved(vTemp8, 2) = True Then

@@ -111,15 +111,13 @@ Partial Public Class myPriv1
                                                                             ' 30, y3_2 = 7 gives i = 30, i1 = 7, o = 12. If y1_1
                                                                             ' and y1_2 both equal i, n stays 0 and nothing more
                                                                             ' is tried.
-                                                                            Dim a4_2 As Integer = y1_1
-                                                                            If Not a4_2 = i Then
+                                                                            If Not y1_1 = i Then
                                                                                 n = 1
                                                                                 o = y1_1
                                                                             End If
                                                                         End If
                                                                         If n = 0 Then
-                                                                            Dim a4_4 As Integer = y1_2
-                                                                            If Not a4_4 = i Then
+                                                                            If Not y1_2 = i Then
                                                                                 n = 1
                                                                                 o = y1_2
                                                                             End If

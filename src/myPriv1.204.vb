@@ -297,7 +297,7 @@ NextCikl1:
 		End If
 	End Sub
 	Private Sub fProtection_4_FineTuning()
-		Dim vPos0, vPos2 As Integer
+		Dim vPos0 As Integer
 		Dim I, J, K As Integer
 		
 		' Runs only when Igrok is "+"; otherwise no move is set.
@@ -308,8 +308,7 @@ NextCikl1:
 				vPos1 = vPozicProtivnik30(vvi, 0)
 				For vvj = 0 To vNumPozicProtivnik3 - 1
 					vPos1_1 = vPozicProtivnik3(vvj)
-					vPos2 = vPos1_1
-					If vPos2 = vPos1 Then 'Yes
+					If vPos1_1 = vPos1 Then 'Yes
 						If f2.fNotToLoseAdvantage(vPos1, -1, -1, 0) Then 'no one combination
 							vPozicIgrok = vPos1
 							vFlag3 = 1

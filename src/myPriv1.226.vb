@@ -571,7 +571,7 @@ Partial Public Class myPriv1
         '2-20
         Dim v1 As Integer
         Dim v3, v4, v5 As Integer
-        Dim v11, v44, v55 As Integer
+        Dim v11, v55 As Integer
         Dim vNumIgr20, vNumIgr24, vNumIgr52, vNumIgr37 As Integer
 
         ' Return 0 converts to False. Valid cells run from 0 to vSizePole2 squared minus 1, for
@@ -605,8 +605,7 @@ Partial Public Class myPriv1
 
         For vNumIgr24 = 0 To vNumPozicIgrok24 - 1
             vPos1_1 = vPozicIgrok24(vNumIgr24, 0)
-            v44 = vPos1_1
-            If v44 = vPos Then
+            If vPos1_1 = vPos Then
                 v1 = vPozicIgrok24(vNumIgr24, 1)
                 v4 = vPozicIgrok24(vNumIgr24, 0)
                 For vNumIgr52 = 0 To vNumPozicIgrok52 - 1
