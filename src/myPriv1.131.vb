@@ -661,15 +661,14 @@ na1:
         'Защита. F37(Type1).
         '4z-3Z+3z.Опасность "кошек" на d. Поставить "кошку"в выгодное поле.
         '================================================================================
-        Dim a, p, b, c, e, f, g, h, j, k, m, n, s, q, r As Integer
+        Dim a, p, b, c, e, f, g, h, j, k, m, n, q, r As Integer
         ' Runs only when Igrok is "+". Otherwise nothing is chosen.
         Select Case Igrok
             Case "+"
                 For a = 0 To vNumPozicProtivnik37 - 1
                     p = vPozicProtivnik37(a, 0)
                     q = vPozicProtivnik37(a, 1)
-                    s = q
-                    Select Case s
+                    Select Case q
                         Case 1
                             Select Case True
                                 Case f2.fCourseIsResolved(p, 2) And Not (f2.fCheck_DangerousCagesAtDagger(p))

@@ -15,8 +15,6 @@ Partial Public Class myPriv1
         Dim pos15, pos15c1, pos15c2, pos15c3, pos15c6, pos15c7 As Integer
         Dim pos12c1, pos12c2, pos12c3, pos12c4, pos12c5 As Integer
         Dim next13c3, next13c4, next13c5, next13c8, next13c9 As Integer
-        Dim sel1, sel2, sel3, sel4, sel5, sel6, sel7, sel8 As Integer
-        Dim sel9, sel10, sel11, sel12, sel13, sel14, sel15, sel16 As Integer
         ' f1 and f2 are reused at every nesting level, and deeper levels overwrite f1. Each value
         ' means something only directly after the Select Case that sets it.
         Dim f1, f2 As Boolean
@@ -85,8 +83,7 @@ Partial Public Class myPriv1
                                                 ' pos24c2 = 4, pos24c3 = 6, pos20 columns 3..5 = 4,
                                                 ' 6, 8 gives chosen24 = 4 and other24 = 6.
                                                 If found24 = 0 Then
-                                                    sel1 = pos24c2
-                                                    Select Case sel1
+                                                    Select Case pos24c2
                                                         Case pos20c3, pos20c4, pos20c5
                                                             f1 = True
                                                         Case Else
@@ -99,8 +96,7 @@ Partial Public Class myPriv1
                                                     End If
                                                 End If
                                                 If found24 = 0 Then
-                                                    sel2 = pos24c3
-                                                    Select Case sel2
+                                                    Select Case pos24c3
                                                         Case pos20c3, pos20c4, pos20c5
                                                             f1 = True
                                                         Case Else
@@ -152,8 +148,7 @@ Partial Public Class myPriv1
                                                                             ' first among columns 1..3 of the 12 row becomes
                                                                             ' chosen12.
                                                                             If found12 = 0 Then
-                                                                                sel3 = pos24c4
-                                                                                Select Case sel3
+                                                                                Select Case pos24c4
                                                                                     Case pos12c1, pos12c2, pos12c3
                                                                                         f1 = True
                                                                                     Case Else
@@ -165,8 +160,7 @@ Partial Public Class myPriv1
                                                                                 End If
                                                                             End If
                                                                             If found12 = 0 Then
-                                                                                sel4 = pos24c5
-                                                                                Select Case sel4
+                                                                                Select Case pos24c5
                                                                                     Case pos12c1, pos12c2, pos12c3
                                                                                         f1 = True
                                                                                     Case Else
@@ -189,8 +183,7 @@ Partial Public Class myPriv1
                                                                                         ' next 13 row must be a different position taken
                                                                                         ' from columns 1..3 of the 12 row.
                                                                                         If curPos <> chosen12 Then
-                                                                                            sel5 = curPos
-                                                                                            Select Case sel5
+                                                                                            Select Case curPos
                                                                                                 Case pos12c1, pos12c2, pos12c3
                                                                                                     f1 = True
                                                                                                 Case Else
@@ -208,8 +201,7 @@ Partial Public Class myPriv1
                                                                                                 ' left at 1.
                                                                                                 myGlobalData.vCountS = 0
                                                                                                 If myGlobalData.vCountS = 0 Then
-                                                                                                    sel6 = pos20
-                                                                                                    Select Case sel6
+                                                                                                    Select Case pos20
                                                                                                         Case next13c3, next13c4, next13c5
                                                                                                             f1 = True
                                                                                                         Case Else
@@ -233,8 +225,7 @@ Partial Public Class myPriv1
                                                                                                         ' pos15c2 = 9. Column 1 is skipped, pos15c2 matches,
                                                                                                         ' and the counter ends at 1.
                                                                                                         If pos15c1 <> pos20 Then
-                                                                                                            sel7 = pos15c1
-                                                                                                            Select Case sel7
+                                                                                                            Select Case pos15c1
                                                                                                                 Case next13c3, next13c4, next13c5
                                                                                                                     f1 = True
                                                                                                                 Case Else
@@ -250,8 +241,7 @@ Partial Public Class myPriv1
                                                                                                     ' test that follows is exact.
                                                                                                     If myGlobalData.vCountS = 0 Then
                                                                                                         If pos15c2 <> pos20 Then
-                                                                                                            sel8 = pos15c2
-                                                                                                            Select Case sel8
+                                                                                                            Select Case pos15c2
                                                                                                                 Case next13c3, next13c4, next13c5
                                                                                                                     f1 = True
                                                                                                                 Case Else
@@ -362,8 +352,7 @@ Partial Public Class myPriv1
                                                 ' appear among pos20c3..pos20c5. The unmatched
                                                 ' column becomes other24.
                                                 If found24 = 0 Then
-                                                    sel9 = pos24c2
-                                                    Select Case sel9
+                                                    Select Case pos24c2
                                                         Case pos20c3, pos20c4, pos20c5
                                                             f1 = True
                                                         Case Else
@@ -376,8 +365,7 @@ Partial Public Class myPriv1
                                                     End If
                                                 End If
                                                 If found24 = 0 Then
-                                                    sel10 = pos24c3
-                                                    Select Case sel10
+                                                    Select Case pos24c3
                                                         Case pos20c3, pos20c4, pos20c5
                                                             f1 = True
                                                         Case Else
@@ -422,8 +410,7 @@ Partial Public Class myPriv1
                                                                             ' pos24c4 is preferred over pos24c5 for chosen12
                                                                             ' when both appear among columns 1..3 of the 12 row.
                                                                             If found12 = 0 Then
-                                                                                sel11 = pos24c4
-                                                                                Select Case sel11
+                                                                                Select Case pos24c4
                                                                                     Case pos12c1, pos12c2, pos12c3
                                                                                         f1 = True
                                                                                     Case Else
@@ -435,8 +422,7 @@ Partial Public Class myPriv1
                                                                                 End If
                                                                             End If
                                                                             If found12 = 0 Then
-                                                                                sel12 = pos24c5
-                                                                                Select Case sel12
+                                                                                Select Case pos24c5
                                                                                     Case pos12c1, pos12c2, pos12c3
                                                                                         f1 = True
                                                                                     Case Else
@@ -458,8 +444,7 @@ Partial Public Class myPriv1
                                                                                         ' row must be a different position from columns 1..3
                                                                                         ' of the 12 row.
                                                                                         If curPos <> chosen12 Then
-                                                                                            sel13 = curPos
-                                                                                            Select Case sel13
+                                                                                            Select Case curPos
                                                                                                 Case pos12c1, pos12c2, pos12c3
                                                                                                     f1 = True
                                                                                                 Case Else
@@ -474,8 +459,7 @@ Partial Public Class myPriv1
                                                                                                 ' each test, and a successful return leaves it at 1.
                                                                                                 myGlobalData.vCountS = 0
                                                                                                 If myGlobalData.vCountS = 0 Then
-                                                                                                    sel14 = pos20
-                                                                                                    Select Case sel14
+                                                                                                    Select Case pos20
                                                                                                         Case next13c3, next13c4, next13c5
                                                                                                             f1 = True
                                                                                                         Case Else
@@ -492,8 +476,7 @@ Partial Public Class myPriv1
                                                                                                         ' position already counted in the first test cannot
                                                                                                         ' also satisfy this one.
                                                                                                         If pos15c1 <> pos20 Then
-                                                                                                            sel15 = pos15c1
-                                                                                                            Select Case sel15
+                                                                                                            Select Case pos15c1
                                                                                                                 Case next13c3, next13c4, next13c5
                                                                                                                     f1 = True
                                                                                                                 Case Else
@@ -508,8 +491,7 @@ Partial Public Class myPriv1
                                                                                                     ' which keeps the counter at 0 or 1.
                                                                                                     If myGlobalData.vCountS = 0 Then
                                                                                                         If pos15c2 <> pos20 Then
-                                                                                                            sel16 = pos15c2
-                                                                                                            Select Case sel16
+                                                                                                            Select Case pos15c2
                                                                                                                 Case next13c3, next13c4, next13c5
                                                                                                                     f1 = True
                                                                                                                 Case Else

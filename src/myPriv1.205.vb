@@ -273,7 +273,7 @@ jNext_a24:
     ''' and 71 is shared, so vPozicIgrok becomes 60.
     ''' </summary>
     Private Sub fCombo4(ByVal n As Integer)
-        Dim a, b, c, d, e, f, g, h, i, j, k, m, r, vPosition1, vPosition2, vPosition3, vPosition4, k1 As Integer
+        Dim a, b, c, d, e, f, g, h, i, j, k, m, r, vPosition1, vPosition2, vPosition3, vPosition4 As Integer
         Dim l, p, k2, vPlayer24_3, vPlayer27_3, vPlayer27_4, k3, s, vNumPozic2, vPlayer12_2, vPlayer12_3, t, k4 As Integer
         Dim v As Integer
         Dim vPlayer2, vPlayer3, vPlayer4, vPosition2_4_1, vPosition33_1_1, vPosition15_2, vPosition1_2, vPosition3_3, vPlayer15_3, vPlayer15_4 As Integer
@@ -308,8 +308,7 @@ jNext_a24:
                                     d = vPozicIgrok27(vPosition2_4_1, 0)
                                     ' The 27 row must sit on a different value from the 24 row.
                                     If d <> i Then
-                                        k1 = d
-                                        Select Case k1
+                                        Select Case d
                                             Case b, vPlayer2, vPlayer3, vPlayer4
                                                 k2 = vPozicIgrok24(c, 2)
                                                 vPlayer24_3 = vPozicIgrok27(vPosition2_4_1, 3)
