@@ -97,10 +97,8 @@ Partial Public Class myPriv1
                                 If Not f2.fAdvantage_loss_2(ПозицияШестьВПраво15) And Not f2.fAdvantage_loss_2(Kletka_2I_14_2) Then
 
                                     'первая часть
-                                    Dim uu As Boolean
-                                    uu = True
 
-                                    If uu Then
+                                    If True Then
 
                                         For PozRazd2 = 0 To vNumPozicIgrok24 - 1
 
@@ -164,12 +162,9 @@ Partial Public Class myPriv1
 
                                                                     Kletka15 = vPozicProtivnik24(PozRazd10, 0)
 
-                                                                    Dim pp As Boolean
-
                                                                     'второй блок проверок
-                                                                    pp = True
 
-                                                                    If pp Then
+                                                                    If True Then
                                                                         If True Then
                                                                             If True Then
 

@@ -524,7 +524,6 @@ Partial Public Class myPriv1
     v451PX, v4s51PX, v2PosXa3, v1PosXa3, vMass24, v4s52PX, v52PX, vMassProtivnik4, v51PX, _
     vPox, vPox1, vFlag, vFlag2, vMassProtivnik47, _
     vp1, vp2, vMassProtProtivnik15 As Integer
-    Dim vPosNotProtivnik47_4, vFlag1 As Boolean
 
     ' With 9 or more entries in the 35 table, the method does nothing.
     If myGlobalData.vNumPozicProtivnik35 >= 9 Then Exit Sub
@@ -578,11 +577,9 @@ Partial Public Class myPriv1
                                     vMassProtivnik47 = myGlobalData.vPozicProtivnik47(vXa5, 0)
                                     Select Case vMassProtivnik47
                                       Case v51PX, vMassProtivnik4
-                                        vPosNotProtivnik47_4 = True
-                                        If vPosNotProtivnik47_4 Then
+                                        If True Then
                                           vFlag2 = myGlobalData.vPozicProtivnik47(vXa5, 3)
-                                          vFlag1 = True
-                                          If vFlag1 Then
+                                          If True Then
                                             myGlobalData.vPozicIgrok = vp1 : vFlag3 = 1
                                             Exit Sub
                                           End If

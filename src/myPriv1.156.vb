@@ -304,9 +304,8 @@ Partial Public Class myPriv1
 
                 'Проверяем, есть ли приз с какой-либо 24еки двойки на 27 только что взятой. Определяем 24-ку, с
                 'которой установится приз на только что взятую 27-ку.
-                Dim em, n0, n1, n2, n3, ex, ex1, ex2 As Boolean
-                em = True 'условия пока не проверяем.
-                If em = True Then
+                Dim n0, n1, n2, n3, ex, ex1, ex2 As Boolean
+                If True Then 'условия пока не проверяем.
                     'ищем соседние с 27-ой постоянные 24ки
                     For i = 0 To vNumPozicIgrok24 - 1
                         vPos0_4 = vPozicIgrok24(i, 0)
@@ -441,9 +440,8 @@ Partial Public Class myPriv1
 
                 'Проверяем, есть ли приз с какой-либо 24еки двойки на 27 только что взятой. Определяем 24-ку, с
                 'которой установится приз на только что взятую 27-ку.
-                Dim m, In_x, In1_x, In2_x, In3_x, In4_x, In5_x, In6_x, In7_x As Boolean
-                m = True 'условия пока не проверяем.
-                If m = True Then
+                Dim In_x, In1_x, In2_x, In3_x, In4_x, In5_x, In6_x, In7_x As Boolean
+                If True Then 'условия пока не проверяем.
                     'ищем соседние с 27-ой постоянные 24ки
                     For i = 0 To vNumPozicProtivnik24 - 1
                         vPos0_4 = vPozicProtivnik24(i, 0)
@@ -581,10 +579,9 @@ Partial Public Class myPriv1
             vPos4_3 = vPozicProtivnik24(i, 2)
             vPos5_3 = vPozicProtivnik24(i, 3)
             vPos6_3 = vPozicProtivnik24(i, 0)
-            Dim g, l, m As Boolean
-            g = True 'пропустить проверку
+            Dim m As Boolean
 
-            If g = True Then
+            If True Then 'пропустить проверку
                 'Условия уже проверены.
                 For j = 0 To vNumPozicProtivnik15 - 1  'j - счетчик 15-ок.
                     vPos2_2_3_3 = vPozicProtivnik15(j, 0)
@@ -599,8 +596,7 @@ Partial Public Class myPriv1
                         vPos7_2_3_3 = vPozicProtivnik15(j, 7)
                         vPos8_3 = vPozicProtivnik15(j, 3)
 
-                        l = True 'пропустить проверку
-                        If l = True Then
+                        If True Then 'пропустить проверку
                             'Осуществляем рассадку игрока, чтобы защитить призовые курсы хищной.
                             For k = 0 To vNumPozicIgrok15 - 1 'k - счетчик 15-ок игрока
                                 vPos2_2_3_3 = vPozicIgrok15(k, 0)
