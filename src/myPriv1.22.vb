@@ -13,7 +13,6 @@ Partial Public Class myPriv1
     ''' </summary>
     Private Sub fProtection_14Z_14_12_Plus_12_13Z_23Z_Plus_23Z_22_Plus_13Z_22()
         Dim kz, zz, zk, zzk As Integer
-        Dim vsi As Integer = 0
         Dim iii, iik, vsk, skk As Integer
         Dim kkk, kii, iki, iji, iji2, ii3 As Integer
         Dim zzkk, kkkk, zszz, skkk, ii, kik, kiii As Integer
@@ -21,9 +20,9 @@ Partial Public Class myPriv1
         Dim kkz2, zszk2, skkz2, ik2, ikk2 As Integer
         Dim zzkzz, zszzk, skkzz, ii2, kii2, kiii2 As Integer
         Dim kkszk, kkszk2, kkszkz, kkszkk As Integer
-        ' vsi is 0, so every row of table 20 is tried in order. Earlier rows take priority because
+        ' Every row of table 20 is tried in order. Earlier rows take priority because
         ' the method exits on the first match.
-        For iii = vsi To myGlobalData.vNumPozicProtivnik20 - 1
+        For iii = 0 To myGlobalData.vNumPozicProtivnik20 - 1
             zz = myGlobalData.vPozicProtivnik20(iii, 0)
             zzk = myGlobalData.vPozicProtivnik20(iii, 1)
             kz = myGlobalData.vPozicProtivnik20(iii, 3)
@@ -230,7 +229,6 @@ Partial Public Class myPriv1
     Private Sub fProtection_14Z_14_12_22_Plus_12_24Z_Plus_22_34Z()
         '14Z.14.12_22+12.24Z+22.34Z
         Dim zk As Integer
-        Dim vsi As Integer = 0
         Dim iii, iik, vsk As Integer
         Dim kzz, zkz, zkk, kkk As Integer
         Dim kkki, zzkk, kzzkk, zkzkk As Integer
@@ -239,8 +237,8 @@ Partial Public Class myPriv1
         Dim kii2, zz2, kzz2, zkz2, zkk2, kkk2 As Integer
         Dim kii4, zz3, kzz3, zkz3, zkk3, kkk3 As Integer
         Dim kkszzz, kkszzksz As Integer
-        ' vsi is 0, so every row of table 20 is tried in order, and the earliest passing row wins.
-        For iii = vsi To myGlobalData.vNumPozicProtivnik20 - 1
+        ' Every row of table 20 is tried in order, and the earliest passing row wins.
+        For iii = 0 To myGlobalData.vNumPozicProtivnik20 - 1
             zk = myGlobalData.vPozicProtivnik20(iii, 0)
             kzz = myGlobalData.vPozicProtivnik20(iii, 1)
             zkz = myGlobalData.vPozicProtivnik20(iii, 3)
