@@ -31,7 +31,7 @@ Public Class myData1
     End Function
 
     'Очистка массива vSymbols - приведение его к начальному состоянию
-    Public Function fСlearArray(ByVal vNumRows1) As Boolean
+    Public Function fClearArray(ByVal vNumRows1) As Boolean
         If vNumRows <= 0 Then
             Return False
         End If

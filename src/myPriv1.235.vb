@@ -382,7 +382,7 @@ Partial Public Class myPriv1
                 For myGlobalData.vPosB = 0 To 1
                     For myGlobalData.vvk = 0 To myGlobalData.vNumCombinations1 - 1
                         myGlobalData.vFlagB = 0
-                        myGlobalData.vData1.fСlearArray(myGlobalData.vNumZ)
+                        myGlobalData.vData1.fClearArray(myGlobalData.vNumZ)
                         For myGlobalData.vvp = 1 To 4
                             myGlobalData.vFlagS = 1
                             ' vHalfNumPosInLine - 1 is 2, so only vPosB 0 and 1 pass, putting the

@@ -445,7 +445,7 @@ Public Class myPriv2
                         vFlagB = 0
                         vFlagP = 0
                         vFlagS3 = 0
-                        vData1.fСlearArray(vNumZ)
+                        vData1.fClearArray(vNumZ)
                         vvp = 1
 
                         'НАЧАЛО: ЦИКЛ, в котором записываем в массив комбинацию
@@ -630,7 +630,7 @@ Public Class myPriv2
                         'Сбрасываем основные переменные на начальные позиции
                         vFlagB = 0
                         vFlagS3 = 0
-                        vData1.fСlearArray(vNumZ)
+                        vData1.fClearArray(vNumZ)
                         vvp = 0
 
                         'НАЧАЛО: ЦИКЛ, в котором записываем в массив комбинацию

@@ -332,7 +332,7 @@ Public Class myPriv3
                     myGlobalData.vPosP = 0
                     For myGlobalData.vvk = 0 To myGlobalData.vNumCombinations1 - 1 '3 'что значит, что 0 позиция может быть занята 3 раза...
                         myGlobalData.vFlagB = 0 : myGlobalData.vFlagP = 0
-                        myGlobalData.vData1.fСlearArray(myGlobalData.vNumZ)
+                        myGlobalData.vData1.fClearArray(myGlobalData.vNumZ)
                         For myGlobalData.vvp = 1 To 4
                             myGlobalData.vFlagS = 1
                             ' B is placed only in cell 1 or 2, because vPosB < vHalfNumPosInLine -
@@ -642,7 +642,7 @@ m1:
                             myGlobalData.vFlagB = 0
                             myGlobalData.vFlagP3 = 0
                             myGlobalData.vFlagS3 = 0
-                            myGlobalData.vData1.fСlearArray(myGlobalData.vNumZ)
+                            myGlobalData.vData1.fClearArray(myGlobalData.vNumZ)
                             For myGlobalData.vvp = 0 To 4
                                 myGlobalData.vFlagS = 1
                                 If (myGlobalData.vPosB = myGlobalData.vvp) And (myGlobalData.vFlagB = 0) Then

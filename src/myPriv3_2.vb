@@ -347,7 +347,7 @@ ESCAPE_2:
                             vFlagB = 0
                             vFlagP = 0
 
-                            vData1.fСlearArray(vNumZ)
+                            vData1.fClearArray(vNumZ)
                             For vvp = 1 To 4
                                 vFlagS = 1
                                 If (vPosB < vHalfNumPosInLine - 1) And _

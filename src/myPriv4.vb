@@ -369,7 +369,7 @@ Public Class myPriv4
                                     If vPosP3 = vPosB Then vPosP3 = vPosP3 + 1 'ВТОРОЙ КОСТЫЛЬ
                                     If vPosP3 = 5 Then vPosP3 = vPosP3 + 1
                                 End If '-------------------------------------------------
-                                vData1.fСlearArray(vNumZ)
+                                vData1.fClearArray(vNumZ)
                                 For vvp = 0 To 6
                                     vFlagS = 1
                                     If vPosB = vvp And vFlagB = 1 And (vvp <> 1 And vvp <> 5) Then
@@ -474,7 +474,7 @@ Public Class myPriv4
                     If vPosB <> 0 And vPosB <> 1 And vPosB <> 3 And vPosB <> 5 And vPosB <> 6 Then
 
                         vFlagP = 0
-                        vData1.fСlearArray(vNumZ)
+                        vData1.fClearArray(vNumZ)
                         For vvp = 0 To 6
                             vFlagS = 1
                             If vPosB = vvp And vFlagB = 1 And (vvp = 2 Or vvp = 4) Then
@@ -571,7 +571,7 @@ Public Class myPriv4
                 For vPosB = 0 To 6
                     vFlagB = 1
                     If vPosB <> 1 And vPosB <> 5 Then
-                        vData1.fСlearArray(vNumZ)
+                        vData1.fClearArray(vNumZ)
                         For vvp = 0 To 6
                             vFlagS = 1
                             If vPosB = vvp And vFlagB = 1 And (vvp <> 1 And vvp <> 5) Then
@@ -731,7 +731,7 @@ Public Class myPriv4
                         vFlagP = 0 'новая линия 
                         vFlagB = 0 'новая линия
 
-                        vData1.fСlearArray(vNumZ)
+                        vData1.fClearArray(vNumZ)
                         For vvp = 0 To 4
                             vFlagS = 1 'флаг за DataZ(i)
                             ' vFlagB is reset for each combination, so exactly one slot gets the

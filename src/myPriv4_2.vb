@@ -156,7 +156,7 @@ Public Class myPriv4_2
                     ' mark.
                     If Not (vPosB = 1) And Not (vPosB = 5) Then
 
-                        vData1.fСlearArray(vNumZ)
+                        vData1.fClearArray(vNumZ)
 
                         For vvp = 0 To 6
 
@@ -333,7 +333,7 @@ Public Class myPriv4_2
 
                         vFlagP = 0
                         vFlagB = 0
-                        vData1.fСlearArray(vNumZ)
+                        vData1.fClearArray(vNumZ)
 
                         For vvp = 0 To 4
 

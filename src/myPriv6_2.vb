@@ -124,7 +124,7 @@ Public Class myPriv6_2
                             myGlobalData.vFlagP = 0
                             myGlobalData.vPosP = myGlobalData.vPosP + 1
                         Else
-                            myGlobalData.vData1.fСlearArray(myGlobalData.vNumZ)
+                            myGlobalData.vData1.fClearArray(myGlobalData.vNumZ)
                             ' Builds six slots: slot vPosB takes "." or "B", slot vPosP takes "."
                             ' only, and every other slot takes simvol. Slots 0 and 5 are always
                             ' simvol because vPosB and vPosP stay within 1 to 4. For example,

@@ -341,7 +341,7 @@ Public Class myPrivF6
                             myGlobalData.vFlagP = 0
                             myGlobalData.vPosP += 1
                         Else
-                            myGlobalData.vData1.fСlearArray(myGlobalData.vNumZ)
+                            myGlobalData.vData1.fClearArray(myGlobalData.vNumZ)
                             'заполняем данные
                             For myGlobalData.vvp = 0 To 5
                                 myGlobalData.vFlagS = 1
@@ -486,7 +486,7 @@ Public Class myPrivF6
                             myGlobalData.vFlagP = 0
                             myGlobalData.vPosP += 1
                         Else
-                            myGlobalData.vData1.fСlearArray(myGlobalData.vNumZ)
+                            myGlobalData.vData1.fClearArray(myGlobalData.vNumZ)
                             'заполняем данные
                             For myGlobalData.vvp = 0 To 5
                                 myGlobalData.vFlagS = 1
