@@ -433,7 +433,7 @@ Public Class myFunction2
     End Function
 
     'Опасные клетки фишки Е для дула 1-го уровня
-    Public Function fCheck_FineTuning_Type_С_F4_С_F5_Protivnik(ByVal vPos1 As Int32) As Boolean
+    Public Function fCheck_FineTuning_Type_C_F4_C_F5_Protivnik(ByVal vPos1 As Int32) As Boolean
         ' True when vPos1 is column 0 of a vPozicProtivnik26 row whose column 2 is 12. Without a
         ' range check, an off-board value just finds no row.
         Dim vType1_2 As Int32
@@ -485,7 +485,7 @@ Public Class myFunction2
     End Function
 
     'Опасные клетки фишки Е для дула 1-го уровня
-    Public Function fCheck_FineTuning_Type_С_F4_С_F5_Igrok(ByVal vPos1 As Int32) As Boolean
+    Public Function fCheck_FineTuning_Type_C_F4_C_F5_Igrok(ByVal vPos1 As Int32) As Boolean
         Dim vType1_2 As Int32
         Dim vPos1_2 As Int32, vPos2_2 As Int32
         For vvi = 0 To vNumPozicIgrok26 - 1
@@ -579,7 +579,7 @@ Public Class myFunction2
 
 
     'Опасные клетки фишки Е для дула 1-го уровня
-    Public Function fCheck_FineTuning_Type_С_F4_С_F5_3_Protivnik_Centre_2(ByVal vPos1 As Int32, ByVal vPos2 As Int32) As Boolean
+    Public Function fCheck_FineTuning_Type_C_F4_C_F5_3_Protivnik_Centre_2(ByVal vPos1 As Int32, ByVal vPos2 As Int32) As Boolean
         ' True when a vPozicProtivnik26 row with column 2 of 12 has column 1 equal to vPos1 and
         ' column 0 equal to vPos2. That column 0 cell must also start at least one
         ' vPozicProtivnik24 row.
@@ -618,7 +618,7 @@ Public Class myFunction2
     End Function
 
     'Опасные клетки фишки Е для дула 1-го уровня
-    Public Function fCheck_FineTuning_Type_С_F4_С_F5_3_Protivnik_Centre(ByVal vPos1 As Int32, ByVal vPos2 As Int32) As Boolean
+    Public Function fCheck_FineTuning_Type_C_F4_C_F5_3_Protivnik_Centre(ByVal vPos1 As Int32, ByVal vPos2 As Int32) As Boolean
         ' Like the function above, but the row's column 0 must differ from vPos2.
         Dim vType2_2 As Int32
         Dim vPos1_2 As Int32, vPos2_2 As Int32

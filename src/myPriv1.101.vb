@@ -454,7 +454,7 @@ Partial Public Class myPriv1
         End If
     End Sub
     '---------------------------------------------------------------------------------------
-    Private Sub fMass29_Mass26_Type_С_F4_С_F5(ByVal n As Integer)
+    Private Sub fMass29_Mass26_Type_C_F4_C_F5(ByVal n As Integer)
         ' n picks the table: 2 scans vPozicIgrok29, 1 scans vPozicProtivnik29, and any other n
         ' does nothing. A column-0 cell is played when fCourseIsResolved(cell, n) is True and
         ' fCheck_FineTuning(cell, 12, n) is True. With n = 1, the played cell comes from

@@ -505,7 +505,7 @@ Partial Public Class myPriv1
     ''' pass the extra check are therefore preferred over the first row in table order. With no
     ''' match, vPozicIgrok and vFlag3 are left unchanged.
     ''' </summary>
-    Private Sub fProtection_Mass37_Type2_Mass26_Type_С_F4_С_F5_Or_3KKProtection()
+    Private Sub fProtection_Mass37_Type2_Mass26_Type_C_F4_C_F5_Or_3KKProtection()
         'ЗАЩИТА от Курс3 Курс5
         Dim qCheck3 As Integer
         Dim qItem_4 As Integer

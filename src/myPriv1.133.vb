@@ -592,7 +592,7 @@ Partial Public Class myPriv1
     ''' myGlobalData.vPozicIgrok with vFlag3 = 1. Three nested passes over the same table make the
     ''' work cubic: 100 rows mean up to 1,000,000 inner-loop steps.
     ''' </summary>
-    Private Sub f12_22_32_Plus_12_4Z_Plus_22_4Z_CrossingСlosing()
+    Private Sub f12_22_32_Plus_12_4Z_Plus_22_4Z_CrossingClosing()
         'Позиция:
         'У нас (17-10-7) на 12,4,5z, а у соперника (13-17-12-6) и 4-5z-12-6.
         'Спаривание: ваши 17 7 на 12,4

@@ -275,7 +275,7 @@ L_test102:
     ''' 31-row at once. Column 3 of the 15-row and column 4 of the 31-row must each differ from
     ''' columns 2 and 3 of the 24-row, and from each other.
     ''' </summary>
-    Private Sub f3_2_2Z_CrossingСlosing()
+    Private Sub f3_2_2Z_CrossingClosing()
         Dim i12, i6, i7, i8, i15, i11, a2, a21, i, j23, jj31, ii, iii, j, i16, a5, a6, a7, a8, a9 As Integer
 
         For ii = 0 To myGlobalData.vNumPozicProtivnik24 - 1

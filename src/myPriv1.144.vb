@@ -309,7 +309,7 @@ Partial Public Class myPriv1
     ''' 5, and 15 rows keyed 40 with column 3 values 3, 7 and 9, the 3 row is rejected, the 7 and 9
     ''' rows pair up, and vPozicIgrok becomes 40.
     ''' </summary>
-    Private Sub f3_2_2_CrossingСlosing()
+    Private Sub f3_2_2_CrossingClosing()
         Dim vYaschZActiveProtv1, v2, v3 As Integer
         Dim vCourseOfPos1, vPos1_Plus_1, t_vPos1_Plus_2, t_vPos1_Plus_3, t_vPos1_Plus_4, t_vPos1_Plus_5 As Integer
         Dim vPos12_IgrokMinus_, t_vPos12_Minus_1, t_vPos12_Minus_2, t_vPos12_Minus_3, t_vPos12_Minus_4, t_vPos12_Minus_5 As Integer

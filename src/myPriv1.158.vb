@@ -453,7 +453,7 @@ Partial Public Class myPriv1
 
     '------------------------END Закрыть линии и диаг.для пересеченных фиг24
     'Центральные линии перекрестных фигур24 из 3х прозрачных фиг в центре.
-    Private Sub fClosingCagesPlugDagger_СentreCrossedPlug2Zero()
+    Private Sub fClosingCagesPlugDagger_CentreCrossedPlug2Zero()
         ' Works like fClosingCagesPlugDagger, but a square is stored only when the other side also
         ' has a 15 row on the same key whose columns 6 and 7 keep the advantage. That row's
         ' columns 1 and 2 go with each square into a 52 list. As in fCombo51, player rows are

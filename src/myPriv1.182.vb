@@ -104,7 +104,7 @@ Partial Public Class myPriv1
         End If
     End Sub
 
-    Private Sub fСorrectСoursesOnATextFile()
+    Private Sub fCorrectCoursesOnATextFile()
 
         Dim CourseText As String
         Dim charstr As Char

@@ -76,15 +76,15 @@ Partial Public Class myPriv1
                                         ' first. Next comes the matched position if the Centre_2
                                         ' check accepts it, then column 1 again under the
                                         ' Protivnik check.
-                                        If myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_Igrok(vPozicKletka4) Then
+                                        If myGlobalData.f2.fCheck_FineTuning_Type_C_F4_C_F5_Igrok(vPozicKletka4) Then
                                             myGlobalData.vPozicIgrok = vPozicKletka4
                                             vFlag3 = 1
                                             Exit Sub
-                                        ElseIf myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_3_Protivnik_Centre_2(vPozicProtivnik, vPozicKletka4) Then
+                                        ElseIf myGlobalData.f2.fCheck_FineTuning_Type_C_F4_C_F5_3_Protivnik_Centre_2(vPozicProtivnik, vPozicKletka4) Then
                                             myGlobalData.vPozicIgrok = vPozicProtivnik
                                             vFlag3 = 1
                                             Exit Sub
-                                        ElseIf myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_Protivnik(vPozicKletka4) Then
+                                        ElseIf myGlobalData.f2.fCheck_FineTuning_Type_C_F4_C_F5_Protivnik(vPozicKletka4) Then
                                             myGlobalData.vPozicIgrok = vPozicKletka4
                                             vFlag3 = 1
                                             Exit Sub
@@ -226,7 +226,7 @@ Partial Public Class myPriv1
                                                             ' A -1 in column 1 rejects the row, but And does not
                                                             ' short-circuit, so the f2 calls are still made with
                                                             ' -1.
-                                                            If (vPozicIgrok <> -1) And myGlobalData.f2.fCourseIsResolved_2(vPozicIgrok, n) And myGlobalData.f2.fCheck_FineTuning_Type_С_F4_С_F5_3_Protivnik_Centre(vPozicIgrok, vPozicProtivnik) Then
+                                                            If (vPozicIgrok <> -1) And myGlobalData.f2.fCourseIsResolved_2(vPozicIgrok, n) And myGlobalData.f2.fCheck_FineTuning_Type_C_F4_C_F5_3_Protivnik_Centre(vPozicIgrok, vPozicProtivnik) Then
                                                                 myGlobalData.vPozicIgrok = vPozicIgrok
                                                                 vFlag3 = 1
                                                                 Exit Sub

@@ -234,7 +234,7 @@ Partial Public Class myPriv1
         f2BBPlusB(2) ' Проверка "Мультипликации для достижения Форматной ситуации"
         If vFlag3 = 1 Then Exit Sub
 
-        fMass26_Type_С_F4_С_F5_Mass40(2)
+        fMass26_Type_C_F4_C_F5_Mass40(2)
         If vFlag3 = 1 Then Exit Sub
 
 
@@ -254,7 +254,7 @@ Partial Public Class myPriv1
                 ' hit. Either way the search ends here with vFlag3 = 1, and vPozicIgrok holds
                 ' whatever the two calls left in it.
                 vFlag3 = 0
-                fMass26_Type_С_F4_С_F5_Mass40(1) ' -> Защита
+                fMass26_Type_C_F4_C_F5_Mass40(1) ' -> Защита
                 If vFlag3 = 1 Then Exit Sub
                 vFlag3 = 1
                 Exit Sub
@@ -310,7 +310,7 @@ Partial Public Class myPriv1
 
 
         '-------------------------------------------------------------
-        fMass26_Type_С_F4_С_F5_Mass40(1)
+        fMass26_Type_C_F4_C_F5_Mass40(1)
         If vFlag3 = 1 Then Exit Sub
 
         fCombo174(1) ' ComboINTER
@@ -379,7 +379,7 @@ Partial Public Class myPriv1
         fMass29_Mass24(2)
         If vFlag3 = 1 Then Exit Sub
 
-        fMass29_Mass26_Type_С_F4_С_F5(2)
+        fMass29_Mass26_Type_C_F4_C_F5(2)
         If vFlag3 = 1 Then Exit Sub
 
 

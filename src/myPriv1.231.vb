@@ -170,7 +170,7 @@ Partial Public Class myPriv1
                 End If
                 '37"- прирост. процедура №1"
                 If vNumHod < 16 And (myGlobalData.Protivnik = "+" Or (myGlobalData.vNumPozicProtivnik33 = 0 And myGlobalData.Protivnik = "0")) Then
-                    f3_2_2_CrossingСlosing()
+                    f3_2_2_CrossingClosing()
                     If vFlag3 = 1 Then
                         Exit Sub
                     End If
@@ -269,7 +269,7 @@ Partial Public Class myPriv1
                 If vFlag3 = 1 Then
                     Exit Sub
                 End If
-                f12_22_32_Plus_12_4Z_Plus_22_4Z_CrossingСlosing()
+                f12_22_32_Plus_12_4Z_Plus_22_4Z_CrossingClosing()
                 If vFlag3 = 1 Then
                     Exit Sub
                 End If
@@ -422,7 +422,7 @@ Partial Public Class myPriv1
         If vFlag3 = 1 Then
             Exit Sub
         End If
-        fMass29_Mass26_Type_С_F4_С_F5(1)
+        fMass29_Mass26_Type_C_F4_C_F5(1)
         If vFlag3 = 1 Then
             Exit Sub
         End If

@@ -469,7 +469,7 @@ Partial Public Class myPriv1
             fProtection_FineTuning()
             If vFlag3 = 1 Then Exit Sub
 
-            fProtection_Mass37_Type2_Mass26_Type_С_F4_С_F5_Or_3KKProtection()
+            fProtection_Mass37_Type2_Mass26_Type_C_F4_C_F5_Or_3KKProtection()
             If vFlag3 = 1 Then Exit Sub
 
             ' Final fallbacks pair list 4 with list 25, then with list 7. vFlag3 is passed in and

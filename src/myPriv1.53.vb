@@ -3,7 +3,7 @@ Imports System.Math
 Partial Public Class myPriv1
 
     '--- Цикл 1 по каждой фигуре в диапазоне 2ХП от каждого колодца ассоциируем полученные пересекающиеся фигуры по 
-    Private Sub fMass26_Type_С_F4_С_F5_Mass40(ByVal n As Integer)
+    Private Sub fMass26_Type_C_F4_C_F5_Mass40(ByVal n As Integer)
 
         ' Stores column 0 of the first qualifying row of the 40 table as the move. n = 2 searches
         ' the player's table, n = 1 the opponent's, and any other n does nothing. With no

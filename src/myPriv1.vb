@@ -44,7 +44,7 @@ Partial Public Class myPriv1
         ' The text-file step runs only when vSizePole2 is 15. If it chooses a move, the call
         ' returns before any pattern scan.
         If vSizePole2 = 15 Then
-            Call fСorrectСoursesOnATextFile()
+            Call fCorrectCoursesOnATextFile()
             If vFlag3 = 1 Then vPozicProtivnik = -1 : vFlag = 1 : Exit Sub
         End If
         Call fClosingCagesPlugDagger()
@@ -71,7 +71,7 @@ Partial Public Class myPriv1
         Call fDangerousCagesAtDagger9()
         Call fDangerousCagesAtDagger10()
         Call f23Z()
-        Call fClosingCagesPlugDagger_СentreCrossedPlug2Zero()
+        Call fClosingCagesPlugDagger_CentreCrossedPlug2Zero()
         Call f2F_3Z()
         ' The steps below run in a fixed priority order. The first one that sets vFlag3 to 1 ends
         ' the call, so moving a step changes which kind of move wins when several apply.

@@ -33,7 +33,7 @@ Public Class myPriv3_2
     Dim obj6 As New myPriv4_2
     Dim obj7 As New myPriv6_2
     Dim obj5 As New myPriv5_2
-    Public Sub fСlearСlosedСages(ByRef vpole(,) As Char, ByRef vSizePole As Integer)
+    Public Sub fClearClosedCages(ByRef vpole(,) As Char, ByRef vSizePole As Integer)
 
         If vpole Is Nothing Then
 
@@ -61,7 +61,7 @@ Public Class myPriv3_2
         ElseIf vpole.Length <> (vSizePole ^ 2) Then
 
         Else
-            fСlearСlosedСages(vpole, vSizePole)
+            fClearClosedCages(vpole, vSizePole)
             ' Only "+" gets past here. "0" and any other value return after the old R marks are
             ' cleared.
             If vSimvol = "0" Then Exit Sub
@@ -160,7 +160,7 @@ Public Class myPriv3_2
 
 
             ' Marks each closed cage "R" on the caller's board, skipping positions outside it.
-            ' fСlearСlosedСages removes these marks on the next call.
+            ' fClearClosedCages removes these marks on the next call.
             For z2 = 0 To vNumPozicClosedCages - 1
                 vvL = vPozicClosedCages(z2)
                 f.fRez_N(vSizePole2_2, vvL)
