@@ -137,7 +137,7 @@ Partial Public Class myPriv1
     ''' goes to the caller's variable, not the field. This routine only ever sets it to 1 and never
     ''' clears it, so the caller has to reset it first; with no match it is left as it was.
     ''' </summary>
-    Private Sub f3Protivmik_2Protivnik(ByRef vFlag1 As Integer)
+    Private Sub f3Protivnik_2Protivnik(ByRef vFlag1 As Integer)
         Dim iRow24 As Integer, iRow15 As Integer
         Dim r24c0 As Integer, r24c1 As Integer, r24c2 As Integer, r24c3 As Integer, r24c4 As Integer, r24c5 As Integer
         Dim r15c0 As Integer, r15c1 As Integer, r15c2 As Integer, r15c3 As Integer, r15c6 As Integer, r15c7 As Integer

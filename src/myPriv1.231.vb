@@ -63,9 +63,9 @@ Partial Public Class myPriv1
                     Dim vNumRazr As Integer
                     vNumRazr = 0
                     Dim vFlagPustoKletkaF21 As Integer = 0
-                    ' vNumRazr starts at 0 and is read after f3Protivmik_2Protivnik. Together with
+                    ' vNumRazr starts at 0 and is read after f3Protivnik_2Protivnik. Together with
                     ' vFlagPustoKletkaF21 it decides whether fCombo34(2) is tried.
-                    f3Protivmik_2Protivnik(vNumRazr)
+                    f3Protivnik_2Protivnik(vNumRazr)
                     ' A match from fDaggerClosedCageCrossesZero3 does not end the search. The flag
                     ' is cleared and the match is only remembered in vFlagPustoKletkaF21.
                     fDaggerClosedCageCrossesZero3(1)
