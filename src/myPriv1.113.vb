@@ -17,7 +17,7 @@ Partial Public Class myPriv1
     ''' preferred.
     ''' </summary>
     Private Sub fProtection_4_14ZP_2I_Plus_2I_3I_3P_Plus_K3I_24Z()
-        Dim К_14_2 As Integer ' сопряженная
+        Dim K_14_2 As Integer ' сопряженная
         Dim ОсновнаяСопряженная14_15 As Integer
         Dim ИщемСопряжение As Integer
         Dim ProverkaSopr15 As Integer
@@ -115,7 +115,7 @@ Partial Public Class myPriv1
                                                 Kletka8 = vPozicIgrok24(PozRazd2, 0)
 
                                                 ' Column 1 of the vPozicIgrok24 row gets the same
-                                                ' f2.fAdvantage_loss_2 test. The linked cell К_14_2
+                                                ' f2.fAdvantage_loss_2 test. The linked cell K_14_2
                                                 ' is checked with f2.fAdvantage_loss instead.
                                                 If Not f2.fAdvantage_loss_2(Kletka_2I_14) Then
 
@@ -123,20 +123,20 @@ Partial Public Class myPriv1
 
                                                     If ИщемСопряжение = 0 Then
                                                         ' The vPozicIgrok24 row started on one of two cells
-                                                        ' from the vPozicIgrok15 row, and К_14_2 becomes the
+                                                        ' from the vPozicIgrok15 row, and K_14_2 becomes the
                                                         ' other one. Example: with Pos_2I_15_2 = 40 and
-                                                        ' Pos_3I_15 = 52, a row starting at 52 gives К_14_2
+                                                        ' Pos_3I_15 = 52, a row starting at 52 gives K_14_2
                                                         ' = 40. If both cells are equal, this first branch
-                                                        ' wins and К_14_2 is that same cell.
+                                                        ' wins and K_14_2 is that same cell.
                                                         If Kletka_2I_15 = Pos_2I_15_2 Then
-                                                            К_14_2 = Pos_3I_15
+                                                            K_14_2 = Pos_3I_15
                                                             ИщемСопряжение = 1
                                                         End If
                                                     End If
 
                                                     If ИщемСопряжение = 0 Then
                                                         If Kletka_2I_15 = Pos_3I_15 Then
-                                                            К_14_2 = Pos_2I_15_2
+                                                            K_14_2 = Pos_2I_15_2
                                                             ИщемСопряжение = 1
                                                         End If
                                                     End If
@@ -144,7 +144,7 @@ Partial Public Class myPriv1
                                                     'ЯДРО
                                                     ' хозяин
                                                     If ИщемСопряжение = 1 Then
-                                                        If Not f2.fAdvantage_loss(К_14_2) Then
+                                                        If Not f2.fAdvantage_loss(K_14_2) Then
 
                                                             For PozRazd10 = 0 To vNumPozicProtivnik24 - 1
                                                                 Kletka_2I_15 = vPozicProtivnik24(PozRazd10, 0)
@@ -185,7 +185,7 @@ Partial Public Class myPriv1
                                                                                             ProverkaSopr15 = 0
 
                                                                                             If ProverkaSopr15 = 0 Then
-                                                                                                ' This uses the same pairing as К_14_2. The
+                                                                                                ' This uses the same pairing as K_14_2. The
                                                                                                 ' vPozicProtivnik20 row starts on column 4 or column
                                                                                                 ' 5 of the vPozicIgrok24 row, and
                                                                                                 ' ОсновнаяСопряженная14_15 takes the other of the
@@ -302,8 +302,8 @@ Partial Public Class myPriv1
         Dim Klet1_1, Klet1_2 As Integer
         Dim Klet2_1, Klet2_2 As Integer
         Dim P_k_12, P_k_22 As Integer
-        Dim З_k1, З_k2 As Integer
-        Dim П_k1, П_k2 As Integer
+        Dim Klet1_4, Klet2_4 As Integer
+        Dim Type1, Type2 As Integer
 
         ' A count of zero or less returns at once, so the table is never read.
         If vNumPozicIgrok26 <= 0 Then
@@ -321,8 +321,8 @@ Partial Public Class myPriv1
                 Klet1_2 = vPozicIgrok26(Seek1, 1)
 
                 P_k_12 = vPozicIgrok26(Seek1, 6)
-                З_k1 = vPozicIgrok26(Seek1, 3)
-                П_k1 = vPozicIgrok26(Seek1, 2)
+                Klet1_4 = vPozicIgrok26(Seek1, 3)
+                Type1 = vPozicIgrok26(Seek1, 2)
 
                 For Seek2 = 0 To vNumPozicIgrok26 - 1
 
@@ -330,15 +330,15 @@ Partial Public Class myPriv1
                     Klet2_2 = vPozicIgrok26(Seek2, 1)
 
                     P_k_22 = vPozicIgrok26(Seek2, 6)
-                    З_k2 = vPozicIgrok26(Seek2, 3)
-                    П_k2 = vPozicIgrok26(Seek2, 2)
+                    Klet2_4 = vPozicIgrok26(Seek2, 3)
+                    Type2 = vPozicIgrok26(Seek2, 2)
 
                     ' Seek1 and Seek2 each run over all rows, so both orders of every pair are
                     ' visited. A 12-4 rule therefore also catches rows listed as 4 then 12, with
                     ' the roles swapped. The rows must share column 0 and differ in column 1. The
                     ' one exception is a first row whose column 2 is 11, which may share column 1
                     ' too.
-                    If Seek1 <> Seek2 And Klet1_1 = Klet2_1 And (Klet1_2 <> Klet2_2 Or П_k1 = 11) Then
+                    If Seek1 <> Seek2 And Klet1_1 = Klet2_1 And (Klet1_2 <> Klet2_2 Or Type1 = 11) Then
 
                         ' i is cleared for each pair because the tests below only ever set it.
                         i = 0
@@ -353,35 +353,35 @@ Partial Public Class myPriv1
                         ' And groups, one per pass. Each group can only fire in its own pass.
                         ' Passes 0, 7 and 11 are tested below because they need extra column
                         ' comparisons.
-                        If PozRazd14 = 1 And (П_k1 = 12 Or П_k1 = 12) And П_k2 = 4 Or  ' 12-4  1
-                                PozRazd14 = 2 And (П_k1 = 12 Or П_k1 = 12) And П_k2 = 2 Or  ' 12-2  2
-                                PozRazd14 = 3 And (П_k1 = 12 Or П_k1 = 12) And П_k2 = 1 Or  ' 12-1  3
-                                PozRazd14 = 4 And П_k1 = 4 And П_k2 = 2 Or     ' 4-2   4
-                                PozRazd14 = 5 And П_k1 = 4 And П_k2 = 1 Or     ' 4-1   5
-                                PozRazd14 = 6 And П_k1 = 2 And П_k2 = 1 Or     ' 2-1   6
-                                PozRazd14 = 8 And П_k1 = 13 And (П_k2 = 12 Or П_k2 = 12) Or     ' 13-12 8
-                                PozRazd14 = 9 And П_k1 = 13 And П_k2 = 4 Or    ' 13-4   9
-                                PozRazd14 = 10 And П_k1 = 13 And П_k2 = 2 Or   ' 13-2   10
-                                PozRazd14 = 12 And П_k1 = 11 And П_k2 <> 11 Then
+                        If PozRazd14 = 1 And (Type1 = 12 Or Type1 = 12) And Type2 = 4 Or  ' 12-4  1
+                                PozRazd14 = 2 And (Type1 = 12 Or Type1 = 12) And Type2 = 2 Or  ' 12-2  2
+                                PozRazd14 = 3 And (Type1 = 12 Or Type1 = 12) And Type2 = 1 Or  ' 12-1  3
+                                PozRazd14 = 4 And Type1 = 4 And Type2 = 2 Or     ' 4-2   4
+                                PozRazd14 = 5 And Type1 = 4 And Type2 = 1 Or     ' 4-1   5
+                                PozRazd14 = 6 And Type1 = 2 And Type2 = 1 Or     ' 2-1   6
+                                PozRazd14 = 8 And Type1 = 13 And (Type2 = 12 Or Type2 = 12) Or     ' 13-12 8
+                                PozRazd14 = 9 And Type1 = 13 And Type2 = 4 Or    ' 13-4   9
+                                PozRazd14 = 10 And Type1 = 13 And Type2 = 2 Or   ' 13-2   10
+                                PozRazd14 = 12 And Type1 = 11 And Type2 <> 11 Then
 
                             i = 1
                         End If
 
                         ' последний блок проверки
-                        If PozRazd14 = 0 And (П_k1 = 12 Or П_k1 = 12) And (П_k2 = 12 Or П_k2 = 12) And Not (З_k2 = Klet1_2) And Not (З_k1 = Klet2_2) Then    ' 12-12 0
+                        If PozRazd14 = 0 And (Type1 = 12 Or Type1 = 12) And (Type2 = 12 Or Type2 = 12) And Not (Klet2_4 = Klet1_2) And Not (Klet1_4 = Klet2_2) Then    ' 12-12 0
 
                             i = 1
                         End If
 
                         ' For two 1 rows, their column 6 values must differ.
-                        If PozRazd14 = 7 And П_k1 = 1 And П_k2 = 1 And Not (P_k_22 = P_k_12) Then    ' 1-1  7
+                        If PozRazd14 = 7 And Type1 = 1 And Type2 = 1 And Not (P_k_22 = P_k_12) Then    ' 1-1  7
 
                             i = 1
                         End If
 
                         ' For 13 against 1, column 6 of the second row must differ from column 3
                         ' of the first row.
-                        If PozRazd14 = 11 And П_k1 = 13 And П_k2 = 1 And Not (P_k_22 = З_k1) Then
+                        If PozRazd14 = 11 And Type1 = 13 And Type2 = 1 And Not (P_k_22 = Klet1_4) Then
 
                             i = 1
                         End If
