@@ -70,9 +70,9 @@ Partial Public Class myPriv1
                                         ' The three cells of the 13-row other than the one equal
                                         ' to p20 become the targets of the next stage, in their
                                         ' column order. Example: p13 = 10, B13 = 17, A13 = 24, E13
-                                        ' = 31 and p20 = 24 give p5ч15 = 10, p5б15 = 17 and p4л15
+                                        ' = 31 and p20 = 24 give tgt1 = 10, tgt2 = 17 and tgt3
                                         ' = 31.
-                                        Dim p5ч15, p5б15, p4л15 As Integer
+                                        Dim tgt1, tgt2, tgt3 As Integer
                                         ' The tests run in the order p13, B13, A13, E13, and flag
                                         ' skips the rest after the first hit. If p20 equals two
                                         ' cells of the row, the earlier cell is taken as p20, and
@@ -80,33 +80,33 @@ Partial Public Class myPriv1
                                         ' same value as p20.
                                         If flag = 0 Then
                                             If p20 = p13 Then
-                                                p5ч15 = B13
-                                                p5б15 = A13
-                                                p4л15 = E13
+                                                tgt1 = B13
+                                                tgt2 = A13
+                                                tgt3 = E13
                                                 flag = 1
                                             End If
                                         End If
                                         If flag = 0 Then
                                             If p20 = B13 Then
-                                                p5ч15 = p13
-                                                p5б15 = A13
-                                                p4л15 = E13
+                                                tgt1 = p13
+                                                tgt2 = A13
+                                                tgt3 = E13
                                                 flag = 1
                                             End If
                                         End If
                                         If flag = 0 Then
                                             If p20 = A13 Then
-                                                p5ч15 = p13
-                                                p5б15 = B13
-                                                p4л15 = E13
+                                                tgt1 = p13
+                                                tgt2 = B13
+                                                tgt3 = E13
                                                 flag = 1
                                             End If
                                         End If
                                         If flag = 0 Then
                                             If p20 = E13 Then
-                                                p5ч15 = p13
-                                                p5б15 = B13
-                                                p4л15 = A13
+                                                tgt1 = p13
+                                                tgt2 = B13
+                                                tgt3 = A13
                                                 flag = 1
                                             End If
                                         End If
@@ -123,7 +123,7 @@ Partial Public Class myPriv1
                                                 For i15 = 0 To vNumPozicIgrok15 - 1
                                                     Dim p15 As Integer = vPozicIgrok15(i15, 0)
                                                     Select Case p15
-                                                        Case p5ч15, p5б15, p4л15
+                                                        Case tgt1, tgt2, tgt3
                                                             p15 = vPozicIgrok15(i15, 0)
                                                             ' In a 15-row, columns 1 and 2 are the two links
                                                             ' followed at later stages, columns 6 and 7 are the
@@ -142,28 +142,28 @@ Partial Public Class myPriv1
                                                                 Dim flag2 As Integer = 0
                                                                 ' Removes the base row's position from the three
                                                                 ' targets and keeps the other two in order. With
-                                                                ' targets 10, 17 and 31 and a base row at 17, p6к15
-                                                                ' = 10 and p4л15qt = 31. If two targets are equal,
+                                                                ' targets 10, 17 and 31 and a base row at 17, tgtRest1
+                                                                ' = 10 and tgtRest2 = 31. If two targets are equal,
                                                                 ' the first matching test wins.
-                                                                Dim p6к15, p4л15qt As Integer
+                                                                Dim tgtRest1, tgtRest2 As Integer
                                                                 If flag2 = 0 Then
-                                                                    If p15 = p5ч15 Then
-                                                                        p6к15 = p5б15
-                                                                        p4л15qt = p4л15
+                                                                    If p15 = tgt1 Then
+                                                                        tgtRest1 = tgt2
+                                                                        tgtRest2 = tgt3
                                                                         flag2 = 1
                                                                     End If
                                                                 End If
                                                                 If flag2 = 0 Then
-                                                                    If p15 = p5б15 Then
-                                                                        p6к15 = p5ч15
-                                                                        p4л15qt = p4л15
+                                                                    If p15 = tgt2 Then
+                                                                        tgtRest1 = tgt1
+                                                                        tgtRest2 = tgt3
                                                                         flag2 = 1
                                                                     End If
                                                                 End If
                                                                 If flag2 = 0 Then
-                                                                    If p15 = p4л15 Then
-                                                                        p6к15 = p5ч15
-                                                                        p4л15qt = p5б15
+                                                                    If p15 = tgt3 Then
+                                                                        tgtRest1 = tgt1
+                                                                        tgtRest2 = tgt2
                                                                         flag2 = 1
                                                                     End If
                                                                 End If
@@ -177,7 +177,7 @@ Partial Public Class myPriv1
                                                                         For i15E2 = 0 To vNumPozicIgrok15 - 1
                                                                             Dim p15w1 As Integer = vPozicIgrok15(i15E2, 0)
                                                                             Select Case p15w1
-                                                                                Case p6к15, p4л15qt
+                                                                                Case tgtRest1, tgtRest2
                                                                                     ' p15 is shared by every depth and is overwritten
                                                                                     ' here. After an inner loop it holds the last row
                                                                                     ' examined there, not this depth's row. Each depth
@@ -201,27 +201,27 @@ Partial Public Class myPriv1
                                                                                         ' The target used by neither the base row nor E2 is
                                                                                         ' the last of the three, and it must not lose the
                                                                                         ' advantage. In the example, a base row at 17 and E2
-                                                                                        ' at 31 leave p5ч15E2 = 10.
-                                                                                        Dim p5ч15E2 As Integer
+                                                                                        ' at 31 leave tgtLast = 10.
+                                                                                        Dim tgtLast As Integer
                                                                                         If flag3 = 0 Then
-                                                                                            If p15 = p6к15 Then
-                                                                                                p5ч15E2 = p4л15qt
+                                                                                            If p15 = tgtRest1 Then
+                                                                                                tgtLast = tgtRest2
                                                                                                 flag3 = 1
                                                                                             End If
                                                                                         End If
                                                                                         If flag3 = 0 Then
-                                                                                            If p15 = p4л15qt Then
-                                                                                                p5ч15E2 = p6к15
+                                                                                            If p15 = tgtRest2 Then
+                                                                                                tgtLast = tgtRest1
                                                                                                 flag3 = 1
                                                                                             End If
                                                                                         End If
                                                                                         '----------------
                                                                                         If flag3 = 1 Then
-                                                                                            ' flag3 is always 1 here, since p15 matched p6к15 or
-                                                                                            ' p4л15qt in the Select Case. The value tested is a
+                                                                                            ' flag3 is always 1 here, since p15 matched tgtRest1 or
+                                                                                            ' tgtRest2 in the Select Case. The value tested is a
                                                                                             ' position taken from the 13-row, not a column 6 or
                                                                                             ' 7 value.
-                                                                                            If f2.fAdvantage_loss(p5ч15E2) = False Then
+                                                                                            If f2.fAdvantage_loss(tgtLast) = False Then
                                                                                                 ' Stage 4 follows the base row's links: E3 must sit
                                                                                                 ' on D15C1 or D15C2.
                                                                                                 For i15E3 = 0 To vNumPozicIgrok15 - 1
@@ -241,18 +241,18 @@ Partial Public Class myPriv1
                                                                                                                 Dim flag4 As Integer = 0
                                                                                                                 ' The base-row link that E3 did not take must also
                                                                                                                 ' pass the advantage test. Example: D15C1 = 40,
-                                                                                                                ' D15C2 = 47 and E3 at 47 give p6кE5 = 40. If both
+                                                                                                                ' D15C2 = 47 and E3 at 47 give linkRestBase = 40. If both
                                                                                                                 ' links are equal, column 1 is tested first.
-                                                                                                                Dim p6кE5 As Integer
+                                                                                                                Dim linkRestBase As Integer
                                                                                                                 If flag4 = 0 Then
                                                                                                                     If p15 = D15C1 Then
-                                                                                                                        p6кE5 = D15C2
+                                                                                                                        linkRestBase = D15C2
                                                                                                                         flag4 = 1
                                                                                                                     End If
                                                                                                                 End If
                                                                                                                 If flag4 = 0 Then
                                                                                                                     If p15 = D15C2 Then
-                                                                                                                        p6кE5 = D15C1
+                                                                                                                        linkRestBase = D15C1
                                                                                                                         flag4 = 1
                                                                                                                     End If
                                                                                                                 End If
@@ -260,7 +260,7 @@ Partial Public Class myPriv1
                                                                                                                 If flag4 = 1 Then
                                                                                                                     ' flag4 is always 1 here, because p15 matched D15C1
                                                                                                                     ' or D15C2 in the Select Case.
-                                                                                                                    If f2.fAdvantage_loss(p6кE5) = False Then
+                                                                                                                    If f2.fAdvantage_loss(linkRestBase) = False Then
                                                                                                                         ' Stage 5 follows the E2 row's links in the same way
                                                                                                                         ' as stage 4: E4 must sit on D15C1E2 or D15C2E2.
                                                                                                                         For i15E4 = 0 To vNumPozicIgrok15 - 1
@@ -279,19 +279,19 @@ Partial Public Class myPriv1
                                                                                                                                         '5
                                                                                                                                         Dim flag5 As Integer = 0
                                                                                                                                         ' The E2 link that E4 did not take is kept as
-                                                                                                                                        ' p6кE5qt with no advantage test of its own. It is
+                                                                                                                                        ' linkRestE2 with no advantage test of its own. It is
                                                                                                                                         ' used at the flagX8 step as the value the E5 row
                                                                                                                                         ' must link back to.
-                                                                                                                                        Dim p6кE5qt As Integer
+                                                                                                                                        Dim linkRestE2 As Integer
                                                                                                                                         If flag5 = 0 Then
                                                                                                                                             If p15 = D15C1E2 Then
-                                                                                                                                                p6кE5qt = D15C2E2
+                                                                                                                                                linkRestE2 = D15C2E2
                                                                                                                                                 flag5 = 1
                                                                                                                                             End If
                                                                                                                                         End If
                                                                                                                                         If flag5 = 0 Then
                                                                                                                                             If p15 = D15C2E2 Then
-                                                                                                                                                p6кE5qt = D15C1E2
+                                                                                                                                                linkRestE2 = D15C1E2
                                                                                                                                                 flag5 = 1
                                                                                                                                             End If
                                                                                                                                         End If
@@ -321,75 +321,75 @@ Partial Public Class myPriv1
                                                                                                                                                                 ' advantage test. flagX7 is always 1, because p15
                                                                                                                                                                 ' matched one of the two links, and column 1 is
                                                                                                                                                                 ' tested first.
-                                                                                                                                                                Dim p5ч15E3 As Integer
+                                                                                                                                                                Dim linkRestE4 As Integer
                                                                                                                                                                 If flagX7 = 0 Then
                                                                                                                                                                     If p15 = D15C1E4 Then
-                                                                                                                                                                        p5ч15E3 = D15C2E4
+                                                                                                                                                                        linkRestE4 = D15C2E4
                                                                                                                                                                         flagX7 = 1
                                                                                                                                                                     End If
                                                                                                                                                                 End If
                                                                                                                                                                 If flagX7 = 0 Then
                                                                                                                                                                     If p15 = D15C2E4 Then
-                                                                                                                                                                        p5ч15E3 = D15C1E4
+                                                                                                                                                                        linkRestE4 = D15C1E4
                                                                                                                                                                         flagX7 = 1
                                                                                                                                                                     End If
                                                                                                                                                                 End If
                                                                                                                                                                 '----------------
                                                                                                                                                                 If flagX7 = 1 Then
-                                                                                                                                                                    If f2.fAdvantage_loss(p5ч15E3) = False Then
+                                                                                                                                                                    If f2.fAdvantage_loss(linkRestE4) = False Then
                                                                                                                                                                         ' This choice is a real filter, unlike the pair
                                                                                                                                                                         ' choices before it. The E5 row must point back
-                                                                                                                                                                        ' through column 1 or column 2 to p6кE5qt, the E2
+                                                                                                                                                                        ' through column 1 or column 2 to linkRestE2, the E2
                                                                                                                                                                         ' link that E4 did not take. If neither link
                                                                                                                                                                         ' matches, flagX8 stays 0, this E5 row is dropped
                                                                                                                                                                         ' and the loop goes on. Column 1 is tested first, so
-                                                                                                                                                                        ' if both links equal p6кE5qt, p5ч15E4 becomes
-                                                                                                                                                                        ' column 2, which is p6кE5qt itself. Example:
-                                                                                                                                                                        ' D15C1E5 = 52, D15C2E5 = 59 and p6кE5qt = 59 give
-                                                                                                                                                                        ' p5ч15E4 = 52.
+                                                                                                                                                                        ' if both links equal linkRestE2, linkRestE5 becomes
+                                                                                                                                                                        ' column 2, which is linkRestE2 itself. Example:
+                                                                                                                                                                        ' D15C1E5 = 52, D15C2E5 = 59 and linkRestE2 = 59 give
+                                                                                                                                                                        ' linkRestE5 = 52.
                                                                                                                                                                         Dim flagX8 As Integer = 0
-                                                                                                                                                                        Dim p5ч15E4 As Integer
+                                                                                                                                                                        Dim linkRestE5 As Integer
                                                                                                                                                                         If flagX8 = 0 Then
-                                                                                                                                                                            If D15C1E5 = p6кE5qt Then
-                                                                                                                                                                                p5ч15E4 = D15C2E5
+                                                                                                                                                                            If D15C1E5 = linkRestE2 Then
+                                                                                                                                                                                linkRestE5 = D15C2E5
                                                                                                                                                                                 flagX8 = 1
                                                                                                                                                                             End If
                                                                                                                                                                         End If
                                                                                                                                                                         If flagX8 = 0 Then
-                                                                                                                                                                            If D15C2E5 = p6кE5qt Then
-                                                                                                                                                                                p5ч15E4 = D15C1E5
+                                                                                                                                                                            If D15C2E5 = linkRestE2 Then
+                                                                                                                                                                                linkRestE5 = D15C1E5
                                                                                                                                                                                 flagX8 = 1
                                                                                                                                                                             End If
                                                                                                                                                                         End If
                                                                                                                                                                         '----------------
                                                                                                                                                                         If flagX8 = 1 Then
-                                                                                                                                                                            If f2.fAdvantage_loss(p5ч15E4) = False Then
+                                                                                                                                                                            If f2.fAdvantage_loss(linkRestE5) = False Then
                                                                                                                                                                                 ' This is the second real filter. The E3 row,
                                                                                                                                                                                 ' reached from the base row, must point through
                                                                                                                                                                                 ' column 1 or 2 to the position of the E4 row, which
                                                                                                                                                                                 ' was reached from E2. p15w3 is used because it
                                                                                                                                                                                 ' still holds the E4 position, while p15 now holds
                                                                                                                                                                                 ' the E5 position. The E3 link that is not E4 goes
-                                                                                                                                                                                ' to p5ч15E5 and must pass the advantage test. With
+                                                                                                                                                                                ' to linkRestE3 and must pass the advantage test. With
                                                                                                                                                                                 ' no match, flagX9 stays 0 and this E5 row is
                                                                                                                                                                                 ' dropped.
                                                                                                                                                                                 Dim flagX9 As Integer = 0
-                                                                                                                                                                                Dim p5ч15E5 As Integer
+                                                                                                                                                                                Dim linkRestE3 As Integer
                                                                                                                                                                                 If flagX9 = 0 Then
                                                                                                                                                                                     If D15C1E3 = p15w3 Then
-                                                                                                                                                                                        p5ч15E5 = D15C2E3
+                                                                                                                                                                                        linkRestE3 = D15C2E3
                                                                                                                                                                                         flagX9 = 1
                                                                                                                                                                                     End If
                                                                                                                                                                                 End If
                                                                                                                                                                                 If flagX9 = 0 Then
                                                                                                                                                                                     If D15C2E3 = p15w3 Then
-                                                                                                                                                                                        p5ч15E5 = D15C1E3
+                                                                                                                                                                                        linkRestE3 = D15C1E3
                                                                                                                                                                                         flagX9 = 1
                                                                                                                                                                                     End If
                                                                                                                                                                                 End If
                                                                                                                                                                                 '--------
                                                                                                                                                                                 If flagX9 = 1 Then
-                                                                                                                                                                                    If f2.fAdvantage_loss(p5ч15E5) = False Then
+                                                                                                                                                                                    If f2.fAdvantage_loss(linkRestE3) = False Then
                                                                                                                                                                                         ' Igrok is always "0" inside this branch, so the
                                                                                                                                                                                         ' Igrok = "+" arm is never true and the move is
                                                                                                                                                                                         ' accepted exactly when fCourseIsResolved_2(p20, 2)
@@ -482,36 +482,36 @@ Partial Public Class myPriv1
                                         ' Same rotation as in the n = 2 branch: the three cells
                                         ' other than p20 become targets in column order, and the
                                         ' first matching test wins if p20 appears twice.
-                                        Dim p5ч15, p5б15, p4л15 As Integer
+                                        Dim tgt1, tgt2, tgt3 As Integer
                                         If flag = 0 Then
                                             If p20 = p13 Then
-                                                p5ч15 = B13
-                                                p5б15 = A13
-                                                p4л15 = E13
+                                                tgt1 = B13
+                                                tgt2 = A13
+                                                tgt3 = E13
                                                 flag = 1
                                             End If
                                         End If
                                         If flag = 0 Then
                                             If p20 = B13 Then
-                                                p5ч15 = p13
-                                                p5б15 = A13
-                                                p4л15 = E13
+                                                tgt1 = p13
+                                                tgt2 = A13
+                                                tgt3 = E13
                                                 flag = 1
                                             End If
                                         End If
                                         If flag = 0 Then
                                             If p20 = A13 Then
-                                                p5ч15 = p13
-                                                p5б15 = B13
-                                                p4л15 = E13
+                                                tgt1 = p13
+                                                tgt2 = B13
+                                                tgt3 = E13
                                                 flag = 1
                                             End If
                                         End If
                                         If flag = 0 Then
                                             If p20 = E13 Then
-                                                p5ч15 = p13
-                                                p5б15 = B13
-                                                p4л15 = A13
+                                                tgt1 = p13
+                                                tgt2 = B13
+                                                tgt3 = A13
                                                 flag = 1
                                             End If
                                         End If
@@ -523,7 +523,7 @@ Partial Public Class myPriv1
                                                 For i15 = 0 To vNumPozicProtivnik15 - 1
                                                     Dim p15 As Integer = vPozicProtivnik15(i15, 0)
                                                     Select Case p15
-                                                        Case p5ч15, p5б15, p4л15
+                                                        Case tgt1, tgt2, tgt3
                                                             p15 = vPozicProtivnik15(i15, 0)
                                                             Dim D15C1 As Integer = vPozicProtivnik15(i15, 1)
                                                             Dim D15C2 As Integer = vPozicProtivnik15(i15, 2)
@@ -536,25 +536,25 @@ Partial Public Class myPriv1
                                                                 ' Removes the base row's position from the three
                                                                 ' targets and keeps the other two in order, as in
                                                                 ' the n = 2 branch.
-                                                                Dim p6к15, p4л15qt As Integer
+                                                                Dim tgtRest1, tgtRest2 As Integer
                                                                 If flag2 = 0 Then
-                                                                    If p15 = p5ч15 Then
-                                                                        p6к15 = p5б15
-                                                                        p4л15qt = p4л15
+                                                                    If p15 = tgt1 Then
+                                                                        tgtRest1 = tgt2
+                                                                        tgtRest2 = tgt3
                                                                         flag2 = 1
                                                                     End If
                                                                 End If
                                                                 If flag2 = 0 Then
-                                                                    If p15 = p5б15 Then
-                                                                        p6к15 = p5ч15
-                                                                        p4л15qt = p4л15
+                                                                    If p15 = tgt2 Then
+                                                                        tgtRest1 = tgt1
+                                                                        tgtRest2 = tgt3
                                                                         flag2 = 1
                                                                     End If
                                                                 End If
                                                                 If flag2 = 0 Then
-                                                                    If p15 = p4л15 Then
-                                                                        p6к15 = p5ч15
-                                                                        p4л15qt = p5б15
+                                                                    If p15 = tgt3 Then
+                                                                        tgtRest1 = tgt1
+                                                                        tgtRest2 = tgt2
                                                                         flag2 = 1
                                                                     End If
                                                                 End If
@@ -564,7 +564,7 @@ Partial Public Class myPriv1
                                                                         For i15E2 = 0 To vNumPozicProtivnik15 - 1
                                                                             Dim p15w1 As Integer = vPozicProtivnik15(i15E2, 0)
                                                                             Select Case p15w1
-                                                                                Case p6к15, p4л15qt
+                                                                                Case tgtRest1, tgtRest2
                                                                                     p15 = vPozicProtivnik15(i15E2, 0)
                                                                                     Dim D15C1E2 As Integer = vPozicProtivnik15(i15E2, 1)
                                                                                     Dim D15C2E2 As Integer = vPozicProtivnik15(i15E2, 2)
@@ -577,22 +577,22 @@ Partial Public Class myPriv1
                                                                                     If D15D7E2 <> D15D7 And f2.fAdvantage_prize_4Z(D15C3E2) = False And f2.fAdvantage_prize_4Z(D15B4E2) = False Then
                                                                                         '3
                                                                                         Dim flag3 As Integer = 0
-                                                                                        Dim p5ч15E2 As Integer
+                                                                                        Dim tgtLast As Integer
                                                                                         If flag3 = 0 Then
-                                                                                            If p15 = p6к15 Then
-                                                                                                p5ч15E2 = p4л15qt
+                                                                                            If p15 = tgtRest1 Then
+                                                                                                tgtLast = tgtRest2
                                                                                                 flag3 = 1
                                                                                             End If
                                                                                         End If
                                                                                         If flag3 = 0 Then
-                                                                                            If p15 = p4л15qt Then
-                                                                                                p5ч15E2 = p6к15
+                                                                                            If p15 = tgtRest2 Then
+                                                                                                tgtLast = tgtRest1
                                                                                                 flag3 = 1
                                                                                             End If
                                                                                         End If
                                                                                         '----------------
                                                                                         If flag3 = 1 Then
-                                                                                            If f2.fAdvantage_prize_4Z(p5ч15E2) = False Then
+                                                                                            If f2.fAdvantage_prize_4Z(tgtLast) = False Then
                                                                                                 For i15E3 = 0 To vNumPozicProtivnik15 - 1
                                                                                                     Dim p15w2 As Integer = vPozicProtivnik15(i15E3, 0)
                                                                                                     Select Case p15w2
@@ -606,22 +606,22 @@ Partial Public Class myPriv1
                                                                                                             If D15D7E3 <> D15D7 And D15D7E3 <> D15D7E2 And f2.fAdvantage_prize_4Z(D15C3E3) = False And f2.fAdvantage_prize_4Z(D15B4E3) = False Then
                                                                                                                 '4
                                                                                                                 Dim flag4 As Integer = 0
-                                                                                                                Dim p6кE5 As Integer
+                                                                                                                Dim linkRestBase As Integer
                                                                                                                 If flag4 = 0 Then
                                                                                                                     If p15 = D15C1 Then
-                                                                                                                        p6кE5 = D15C2
+                                                                                                                        linkRestBase = D15C2
                                                                                                                         flag4 = 1
                                                                                                                     End If
                                                                                                                 End If
                                                                                                                 If flag4 = 0 Then
                                                                                                                     If p15 = D15C2 Then
-                                                                                                                        p6кE5 = D15C1
+                                                                                                                        linkRestBase = D15C1
                                                                                                                         flag4 = 1
                                                                                                                     End If
                                                                                                                 End If
                                                                                                                 '-------------------
                                                                                                                 If flag4 = 1 Then
-                                                                                                                    If f2.fAdvantage_prize_4Z(p6кE5) = False Then
+                                                                                                                    If f2.fAdvantage_prize_4Z(linkRestBase) = False Then
                                                                                                                         For i15E4 = 0 To vNumPozicProtivnik15 - 1
                                                                                                                             Dim p15w3 As Integer = vPozicProtivnik15(i15E4, 0)
                                                                                                                             Select Case p15w3
@@ -635,18 +635,18 @@ Partial Public Class myPriv1
                                                                                                                                     If D15D7E4 <> D15D7 And D15D7E4 <> D15D7E2 And D15D7E4 <> D15D7E3 And f2.fAdvantage_prize_4Z(D15C3E4) = False And f2.fAdvantage_prize_4Z(D15B4E4) = False Then
                                                                                                                                         '5
                                                                                                                                         Dim flag5 As Integer = 0
-                                                                                                                                        ' p6кE5qt gets no test of its own here. It is the
+                                                                                                                                        ' linkRestE2 gets no test of its own here. It is the
                                                                                                                                         ' value that E5 must link back to.
-                                                                                                                                        Dim p6кE5qt As Integer
+                                                                                                                                        Dim linkRestE2 As Integer
                                                                                                                                         If flag5 = 0 Then
                                                                                                                                             If p15 = D15C1E2 Then
-                                                                                                                                                p6кE5qt = D15C2E2
+                                                                                                                                                linkRestE2 = D15C2E2
                                                                                                                                                 flag5 = 1
                                                                                                                                             End If
                                                                                                                                         End If
                                                                                                                                         If flag5 = 0 Then
                                                                                                                                             If p15 = D15C2E2 Then
-                                                                                                                                                p6кE5qt = D15C1E2
+                                                                                                                                                linkRestE2 = D15C1E2
                                                                                                                                                 flag5 = 1
                                                                                                                                             End If
                                                                                                                                         End If
@@ -665,62 +665,62 @@ Partial Public Class myPriv1
                                                                                                                                                             Dim D15D7E5 As Integer = vPozicProtivnik15(i15E5, 3)
                                                                                                                                                             If D15D7E5 <> D15D7 And D15D7E5 <> D15D7E2 And D15D7E5 <> D15D7E3 And D15D7E5 <> D15D7E4 And f2.fAdvantage_prize_4Z(D15C3E5) = False And f2.fAdvantage_prize_4Z(D15B4E5) = False Then
                                                                                                                                                                 Dim flagX7 As Integer = 0
-                                                                                                                                                                Dim p5ч15E3 As Integer
+                                                                                                                                                                Dim linkRestE4 As Integer
                                                                                                                                                                 If flagX7 = 0 Then
                                                                                                                                                                     If p15 = D15C1E4 Then
-                                                                                                                                                                        p5ч15E3 = D15C2E4
+                                                                                                                                                                        linkRestE4 = D15C2E4
                                                                                                                                                                         flagX7 = 1
                                                                                                                                                                     End If
                                                                                                                                                                 End If
                                                                                                                                                                 If flagX7 = 0 Then
                                                                                                                                                                     If p15 = D15C2E4 Then
-                                                                                                                                                                        p5ч15E3 = D15C1E4
+                                                                                                                                                                        linkRestE4 = D15C1E4
                                                                                                                                                                         flagX7 = 1
                                                                                                                                                                     End If
                                                                                                                                                                 End If
                                                                                                                                                                 '----------------
                                                                                                                                                                 If flagX7 = 1 Then
-                                                                                                                                                                    If f2.fAdvantage_prize_4Z(p5ч15E3) = False Then
-                                                                                                                                                                        ' E5 must link back to p6кE5qt through column 1 or
+                                                                                                                                                                    If f2.fAdvantage_prize_4Z(linkRestE4) = False Then
+                                                                                                                                                                        ' E5 must link back to linkRestE2 through column 1 or
                                                                                                                                                                         ' 2, or it is dropped. The other link must pass
                                                                                                                                                                         ' fAdvantage_prize_4Z.
                                                                                                                                                                         Dim flagX8 As Integer = 0
-                                                                                                                                                                        Dim p5ч15E4 As Integer
+                                                                                                                                                                        Dim linkRestE5 As Integer
                                                                                                                                                                         If flagX8 = 0 Then
-                                                                                                                                                                            If D15C1E5 = p6кE5qt Then
-                                                                                                                                                                                p5ч15E4 = D15C2E5
+                                                                                                                                                                            If D15C1E5 = linkRestE2 Then
+                                                                                                                                                                                linkRestE5 = D15C2E5
                                                                                                                                                                                 flagX8 = 1
                                                                                                                                                                             End If
                                                                                                                                                                         End If
                                                                                                                                                                         If flagX8 = 0 Then
-                                                                                                                                                                            If D15C2E5 = p6кE5qt Then
-                                                                                                                                                                                p5ч15E4 = D15C1E5
+                                                                                                                                                                            If D15C2E5 = linkRestE2 Then
+                                                                                                                                                                                linkRestE5 = D15C1E5
                                                                                                                                                                                 flagX8 = 1
                                                                                                                                                                             End If
                                                                                                                                                                         End If
                                                                                                                                                                         '----------------
                                                                                                                                                                         If flagX8 = 1 Then
-                                                                                                                                                                            If f2.fAdvantage_prize_4Z(p5ч15E4) = False Then
+                                                                                                                                                                            If f2.fAdvantage_prize_4Z(linkRestE5) = False Then
                                                                                                                                                                                 ' E3 must link to the E4 position p15w3 through
                                                                                                                                                                                 ' column 1 or 2. The other link must pass
                                                                                                                                                                                 ' fAdvantage_prize_4Z.
                                                                                                                                                                                 Dim flagX9 As Integer = 0
-                                                                                                                                                                                Dim p5ч15E5 As Integer
+                                                                                                                                                                                Dim linkRestE3 As Integer
                                                                                                                                                                                 If flagX9 = 0 Then
                                                                                                                                                                                     If D15C1E3 = p15w3 Then
-                                                                                                                                                                                        p5ч15E5 = D15C2E3
+                                                                                                                                                                                        linkRestE3 = D15C2E3
                                                                                                                                                                                         flagX9 = 1
                                                                                                                                                                                     End If
                                                                                                                                                                                 End If
                                                                                                                                                                                 If flagX9 = 0 Then
                                                                                                                                                                                     If D15C2E3 = p15w3 Then
-                                                                                                                                                                                        p5ч15E5 = D15C1E3
+                                                                                                                                                                                        linkRestE3 = D15C1E3
                                                                                                                                                                                         flagX9 = 1
                                                                                                                                                                                     End If
                                                                                                                                                                                 End If
                                                                                                                                                                                 '--------
                                                                                                                                                                                 If flagX9 = 1 Then
-                                                                                                                                                                                    If f2.fAdvantage_prize_4Z(p5ч15E5) = False Then
+                                                                                                                                                                                    If f2.fAdvantage_prize_4Z(linkRestE3) = False Then
                                                                                                                                                                                         ' The opponent-side move must pass
                                                                                                                                                                                         ' fCourseIsResolved_2 both for n, which is 1 here,
                                                                                                                                                                                         ' and for 2. This branch does not fix Igrok, so the
