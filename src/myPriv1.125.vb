@@ -21,7 +21,7 @@ Partial Public Class myPriv1
 
         Dim i44x As Integer, i45x As Integer
         Dim i43 As Integer
-        Dim i1004 As Integer, i1004ы As Integer, i1004ф As Integer
+        Dim i1004 As Integer, iFound24b As Integer, iFound24 As Integer
 
         Dim ii250 As Integer, ii260 As Integer
         Dim ii251 As Integer
@@ -128,9 +128,9 @@ Partial Public Class myPriv1
                                                 i20 = myGlobalData.vPozicIgrok24(i7, 3)
                                                 i7x = myGlobalData.vPozicIgrok24(i7, 0)
                                                 If Not (myGlobalData.f2.fAdvantage_loss(i45x)) And Not (myGlobalData.f2.fAdvantage_loss(i11x)) And Not (myGlobalData.f2.fAdvantage_loss(i12x)) Then
-                                                    i1004ф = 0
+                                                    iFound24 = 0
                                                     '=====================================
-                                                    If i1004ф = 0 Then
+                                                    If iFound24 = 0 Then
                                                         ' This is the same split one level down: the matched
                                                         ' position is dropped and the other two go to ip_p1
                                                         ' and ip_p2. Continuing the example, i13, i43, i44x
@@ -140,27 +140,27 @@ Partial Public Class myPriv1
                                                         If i11 = i13 Then
                                                             ip_p1 = i43
                                                             ip_p2 = i44x
-                                                            i1004ф = 1
+                                                            iFound24 = 1
                                                         End If
                                                     End If
                                                     '=====================================
-                                                    If i1004ф = 0 Then
+                                                    If iFound24 = 0 Then
                                                         If i11 = i43 Then
                                                             ip_p1 = i13
                                                             ip_p2 = i44x
-                                                            i1004ф = 1
+                                                            iFound24 = 1
                                                         End If
                                                     End If
                                                     '=====================================
-                                                    If i1004ф = 0 Then
+                                                    If iFound24 = 0 Then
                                                         If i11 = i44x Then
                                                             ip_p1 = i13
                                                             ip_p2 = i43
-                                                            i1004ф = 1
+                                                            iFound24 = 1
                                                         End If
                                                     End If
                                                     '=====================================
-                                                    If i1004ф = 1 Then
+                                                    If iFound24 = 1 Then
                                                         If (True) Then
                                                             ' The table-15 row must start at one of the two
                                                             ' positions still open, ip_p1 or ip_p2. Its rows are
@@ -258,26 +258,26 @@ Partial Public Class myPriv1
                                                                                                 myGlobalData.f2.fNotToLoseAdvantage(i11bx_p, i93b_p, -1, 0) And _
                                                                                                 myGlobalData.f2.fNotToLoseAdvantage(i45bx_p, i93b_p, -1, 0) And _
                                                                                                 myGlobalData.f2.fNotToLoseAdvantage(i12bx_p, i93b_p, -1, 0) Then
-                                                                                                i1004ы = 0
+                                                                                                iFound24b = 0
                                                                                                 '=====================================
-                                                                                                If i1004ы = 0 Then
+                                                                                                If iFound24b = 0 Then
                                                                                                     ' i30bx_p becomes whichever of i45b_p, i12b_p this
                                                                                                     ' second table-24 row did not start from. If the two
                                                                                                     ' are equal, the first check wins.
                                                                                                     If i43b_p = i45b_p Then
                                                                                                         i30bx_p = i12b_p
-                                                                                                        i1004ы = 1
+                                                                                                        iFound24b = 1
                                                                                                     End If
                                                                                                 End If
                                                                                                 '=====================================
-                                                                                                If i1004ы = 0 Then
+                                                                                                If iFound24b = 0 Then
                                                                                                     If i43b_p = i12b_p Then
                                                                                                         i30bx_p = i45b_p
-                                                                                                        i1004ы = 1
+                                                                                                        iFound24b = 1
                                                                                                     End If
                                                                                                 End If
                                                                                                 '=====================================
-                                                                                                If i1004ы = 1 Then
+                                                                                                If iFound24b = 1 Then
                                                                                                     ' And binds tighter than Or, so the side test reads
                                                                                                     ' Igrok = "0" Or (Igrok = "+" And
                                                                                                     ' fCourseIsResolved_2(...)). Any other value of
@@ -401,33 +401,33 @@ Partial Public Class myPriv1
                                                 i20 = myGlobalData.vPozicProtivnik24(i7, 3)
                                                 i7x = myGlobalData.vPozicProtivnik24(i7, 0)
                                                 If Not (myGlobalData.f2.fAdvantage_prize_4Z(i45x)) And Not (myGlobalData.f2.fAdvantage_prize_4Z(i11x)) And Not (myGlobalData.f2.fAdvantage_prize_4Z(i12x)) Then
-                                                    i1004ф = 0
+                                                    iFound24 = 0
                                                     '=====================================
-                                                    If i1004ф = 0 Then
+                                                    If iFound24 = 0 Then
                                                         If i11 = i13 Then
                                                             ip_p1 = i43
                                                             ip_p2 = i44x
-                                                            i1004ф = 1
+                                                            iFound24 = 1
                                                         End If
                                                     End If
                                                     '=====================================
-                                                    If i1004ф = 0 Then
+                                                    If iFound24 = 0 Then
                                                         If i11 = i43 Then
                                                             ip_p1 = i13
                                                             ip_p2 = i44x
-                                                            i1004ф = 1
+                                                            iFound24 = 1
                                                         End If
                                                     End If
                                                     '=====================================
-                                                    If i1004ф = 0 Then
+                                                    If iFound24 = 0 Then
                                                         If i11 = i44x Then
                                                             ip_p1 = i13
                                                             ip_p2 = i43
-                                                            i1004ф = 1
+                                                            iFound24 = 1
                                                         End If
                                                     End If
                                                     '=====================================
-                                                    If i1004ф = 1 Then
+                                                    If iFound24 = 1 Then
                                                         If (True) Then
                                                             For ipr_p = 0 To myGlobalData.vNumPozicProtivnik15 - 1
                                                                 ii250 = 1
@@ -498,23 +498,23 @@ Partial Public Class myPriv1
                                                                                                 Not (myGlobalData.f2.fAdvantage_prize(i11bx_p, i93b_p, -1, 0)) And _
                                                                                                 Not (myGlobalData.f2.fAdvantage_prize(i45bx_p, i93b_p, -1, 0)) And _
                                                                                                 Not (myGlobalData.f2.fAdvantage_prize(i12bx_p, i93b_p, -1, 0)) Then
-                                                                                                i1004ы = 0
+                                                                                                iFound24b = 0
                                                                                                 '=====================================
-                                                                                                If i1004ы = 0 Then
+                                                                                                If iFound24b = 0 Then
                                                                                                     If i43b_p = i45b_p Then
                                                                                                         i30bx_p = i12b_p
-                                                                                                        i1004ы = 1
+                                                                                                        iFound24b = 1
                                                                                                     End If
                                                                                                 End If
                                                                                                 '=====================================
-                                                                                                If i1004ы = 0 Then
+                                                                                                If iFound24b = 0 Then
                                                                                                     If i43b_p = i12b_p Then
                                                                                                         i30bx_p = i45b_p
-                                                                                                        i1004ы = 1
+                                                                                                        iFound24b = 1
                                                                                                     End If
                                                                                                 End If
                                                                                                 '=====================================
-                                                                                                If i1004ы = 1 Then
+                                                                                                If iFound24b = 1 Then
                                                                                                     ' Here the side test reads myGlobalData.Protivnik,
                                                                                                     ' while fCourseIsResolved_2 still gets n = 1. As in
                                                                                                     ' the player branch, And binds before Or and every
