@@ -62,20 +62,20 @@ Public Class myFunction2
                             If vType2_1 = 94 And vvType1 = 7 Then
                                 myGlobalData.v1 = myGlobalData.v1
                             End If
-                            If (vvType1 = 1 And (vPos3_2 = 12 Or vPos3_2 = 12) And vType3_2 = 4) Or _
-                                (vvType1 = 2 And (vPos3_2 = 12 Or vPos3_2 = 12) And vType3_2 = 2) Or _
-                                (vvType1 = 3 And (vPos3_2 = 12 Or vPos3_2 = 12) And vType3_2 = 1) Or _
+                            If (vvType1 = 1 And (vPos3_2 = C_F4 Or vPos3_2 = C_F5) And vType3_2 = 4) Or _
+                                (vvType1 = 2 And (vPos3_2 = C_F4 Or vPos3_2 = C_F5) And vType3_2 = 2) Or _
+                                (vvType1 = 3 And (vPos3_2 = C_F4 Or vPos3_2 = C_F5) And vType3_2 = 1) Or _
                                 (vvType1 = 4 And vPos3_2 = 4 And vType3_2 = 2) Or _
                                 (vvType1 = 5 And vPos3_2 = 4 And vType3_2 = 1) Or _
                                 (vvType1 = 6 And vPos3_2 = 2 And vType3_2 = 1) Or _
-                                (vvType1 = 8 And vPos3_2 = 13 And (vType3_2 = 12 Or vType3_2 = 12)) Or _
+                                (vvType1 = 8 And vPos3_2 = 13 And (vType3_2 = C_F4 Or vType3_2 = C_F5)) Or _
                                 (vvType1 = 9 And vPos3_2 = 13 And vType3_2 = 4) Or _
                                 (vvType1 = 10 And vPos3_2 = 13 And vType3_2 = 2) Or _
                                 (vvType1 = 12 And vPos3_2 = 11 And vType3_2 <> 11) Then
                                 flag2 = 1
                             End If
 
-                            If vvType1 = 0 And (vPos3_2 = 12 Or vPos3_2 = 12) And (vType3_2 = 12 Or vType3_2 = 12) And vPos3_3 <> vPos2_1 And vPos3_1 <> vPos2_2 Then
+                            If vvType1 = 0 And (vPos3_2 = C_F4 Or vPos3_2 = C_F5) And (vType3_2 = C_F4 Or vType3_2 = C_F5) And vPos3_3 <> vPos2_1 And vPos3_1 <> vPos2_2 Then
                                 flag2 = 1
                             End If
 
@@ -124,20 +124,20 @@ Public Class myFunction2
                             If vType2_1 = 94 And vvType2 = 7 Then
                                 myGlobalData.v1 = myGlobalData.v1
                             End If
-                            If (vvType2 = 1 And (vPos3_2 = 12 Or vPos3_2 = 12) And vType3_2 = 4) Or _
-                                (vvType2 = 2 And (vPos3_2 = 12 Or vPos3_2 = 12) And vType3_2 = 2) Or _
-                                (vvType2 = 3 And (vPos3_2 = 12 Or vPos3_2 = 12) And vType3_2 = 1) Or _
+                            If (vvType2 = 1 And (vPos3_2 = C_F4 Or vPos3_2 = C_F5) And vType3_2 = 4) Or _
+                                (vvType2 = 2 And (vPos3_2 = C_F4 Or vPos3_2 = C_F5) And vType3_2 = 2) Or _
+                                (vvType2 = 3 And (vPos3_2 = C_F4 Or vPos3_2 = C_F5) And vType3_2 = 1) Or _
                                 (vvType2 = 4 And vPos3_2 = 4 And vType3_2 = 2) Or _
                                 (vvType2 = 5 And vPos3_2 = 4 And vType3_2 = 1) Or _
                                 (vvType2 = 6 And vPos3_2 = 2 And vType3_2 = 1) Or _
-                                (vvType2 = 8 And vPos3_2 = 13 And (vType3_2 = 12 Or vType3_2 = 12)) Or _
+                                (vvType2 = 8 And vPos3_2 = 13 And (vType3_2 = C_F4 Or vType3_2 = C_F5)) Or _
                                 (vvType2 = 9 And vPos3_2 = 13 And vType3_2 = 4) Or _
                                 (vvType2 = 10 And vPos3_2 = 13 And vType3_2 = 2) Or _
                                 (vvType2 = 12 And vPos3_2 = 11 And vType3_2 <> 11) Then
                                 flag2 = 1
                             End If
 
-                            If vvType2 = 0 And (vPos3_2 = 12 Or vPos3_2 = 12) And (vType3_2 = 12 Or vType3_2 = 12) And vPos3_3 <> vPos2_1 And vPos3_1 <> vPos2_2 Then
+                            If vvType2 = 0 And (vPos3_2 = C_F4 Or vPos3_2 = C_F5) And (vType3_2 = C_F4 Or vType3_2 = C_F5) And vPos3_3 <> vPos2_1 And vPos3_1 <> vPos2_2 Then
                                 flag2 = 1
                             End If
 
@@ -1549,7 +1549,7 @@ maz4567:
                                 End If
                             Else
                                 v20_2 = vPozicProtivnik26(v1, 6)
-                                If v26_2 = 12 Or v26_2 = 12 Then ' Scorps
+                                If v26_2 = C_F4 Or v26_2 = C_F5 Then ' Scorps
                                     If vPosB2 >= 0 Then
                                         v24_1 = vPosB2
                                         If v24_1 = v20_2 Then
@@ -1788,7 +1788,7 @@ maz4567:
                             End If
                         Else
                             v20_2 = vPozicIgrok26(v1, 6)
-                            If v26_2 = 12 Or v26_2 = 12 Then ' Scorps
+                            If v26_2 = C_F4 Or v26_2 = C_F5 Then ' Scorps
                                 If vPosB2 >= 0 Then
                                     v24_1 = vPosB2
                                     If v24_1 = v20_2 Then

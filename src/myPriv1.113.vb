@@ -353,13 +353,13 @@ Partial Public Class myPriv1
                         ' And groups, one per pass. Each group can only fire in its own pass.
                         ' Passes 0, 7 and 11 are tested below because they need extra column
                         ' comparisons.
-                        If PozRazd14 = 1 And (Type1 = 12 Or Type1 = 12) And Type2 = 4 Or  ' 12-4  1
-                                PozRazd14 = 2 And (Type1 = 12 Or Type1 = 12) And Type2 = 2 Or  ' 12-2  2
-                                PozRazd14 = 3 And (Type1 = 12 Or Type1 = 12) And Type2 = 1 Or  ' 12-1  3
+                        If PozRazd14 = 1 And (Type1 = C_F4 Or Type1 = C_F5) And Type2 = 4 Or  ' 12-4  1
+                                PozRazd14 = 2 And (Type1 = C_F4 Or Type1 = C_F5) And Type2 = 2 Or  ' 12-2  2
+                                PozRazd14 = 3 And (Type1 = C_F4 Or Type1 = C_F5) And Type2 = 1 Or  ' 12-1  3
                                 PozRazd14 = 4 And Type1 = 4 And Type2 = 2 Or     ' 4-2   4
                                 PozRazd14 = 5 And Type1 = 4 And Type2 = 1 Or     ' 4-1   5
                                 PozRazd14 = 6 And Type1 = 2 And Type2 = 1 Or     ' 2-1   6
-                                PozRazd14 = 8 And Type1 = 13 And (Type2 = 12 Or Type2 = 12) Or     ' 13-12 8
+                                PozRazd14 = 8 And Type1 = 13 And (Type2 = C_F4 Or Type2 = C_F5) Or     ' 13-12 8
                                 PozRazd14 = 9 And Type1 = 13 And Type2 = 4 Or    ' 13-4   9
                                 PozRazd14 = 10 And Type1 = 13 And Type2 = 2 Or   ' 13-2   10
                                 PozRazd14 = 12 And Type1 = 11 And Type2 <> 11 Then
@@ -368,7 +368,7 @@ Partial Public Class myPriv1
                         End If
 
                         ' последний блок проверки
-                        If PozRazd14 = 0 And (Type1 = 12 Or Type1 = 12) And (Type2 = 12 Or Type2 = 12) And Not (Klet2_4 = Klet1_2) And Not (Klet1_4 = Klet2_2) Then    ' 12-12 0
+                        If PozRazd14 = 0 And (Type1 = C_F4 Or Type1 = C_F5) And (Type2 = C_F4 Or Type2 = C_F5) And Not (Klet2_4 = Klet1_2) And Not (Klet1_4 = Klet2_2) Then    ' 12-12 0
 
                             i = 1
                         End If

@@ -36,13 +36,13 @@ Partial Public Class myPriv1
                                 If k24 = k16 Then
                                     'не обр.игрок24 теряет на вертикали и диаг и линии давно занятые чужие фигуры не включ. пересечен
                                     If vPozicIgrok26(number16, 2) <> 4 And vPozicIgrok26(number16, 2) <> 13 And
-                                        vPozicIgrok26(number16, 2) <> 12 And vPozicIgrok26(number16, 2) <> 12 And
+                                        vPozicIgrok26(number16, 2) <> C_F4 And vPozicIgrok26(number16, 2) <> C_F5 And
                                         vPozicIgrok24(number24, 2) <> vPozicIgrok26(number16, 6) And
                                         vPozicIgrok24(number24, 3) <> vPozicIgrok26(number16, 6) _
                                             Or (vPozicIgrok26(number16, 2) = 4 Or vPozicIgrok26(number16, 2) = 13) And
                                                 vPozicIgrok24(number24, 2) <> vPozicIgrok26(number16, 3) And
                                                 vPozicIgrok24(number24, 3) <> vPozicIgrok26(number16, 3) _
-                                            Or (vPozicIgrok26(number16, 2) = 12 Or vPozicIgrok26(number16, 2) = 12) And
+                                            Or (vPozicIgrok26(number16, 2) = C_F4 Or vPozicIgrok26(number16, 2) = C_F5) And
                                                 vPozicIgrok24(number24, 2) <> vPozicIgrok26(number16, 5) And
                                                 vPozicIgrok24(number24, 3) <> vPozicIgrok26(number16, 5) And
                                                 vPozicIgrok24(number24, 2) <> vPozicIgrok26(number16, 4) And

@@ -469,7 +469,7 @@ Partial Public Class myPriv1
                                     ' column 1 equals neither u0IT1 nor v0IT1.
                                     If (t = 1 And w0IT1 <> vPozicIgrok26(yInc3, 6) Or _
                                         (Not (t = 1) And Not (t = 12) And Not (t = 12)) Or _
-                                        ((t = 12 Or t = 12) And (Not (u2IT1 = w0IT1) And Not (u0IT1 = z2IT1) And Not (v0IT1 = z2IT1)))) Then
+                                        ((t = C_F4 Or t = C_F5) And (Not (u2IT1 = w0IT1) And Not (u0IT1 = z2IT1) And Not (v0IT1 = z2IT1)))) Then
 
                                         ' Table 26 is scanned a second time for a type-12 row that
                                         ' starts at either other entry of the table-15 row. The
@@ -581,7 +581,7 @@ Partial Public Class myPriv1
                                     ' equal to neither u0IT1 nor v0IT1.
                                     If (t = 1 And w0IT1 <> vPozicProtivnik26(yInc3, 6) Or _
                                         (Not (t = 1) And Not (t = 12) And Not (t = 12)) Or _
-                                        ((t = 12 Or t = 12) And (Not (u2IT1 = w0IT1) And Not (u0IT1 = z2IT1) And Not (v0IT1 = z2IT1)))) Then
+                                        ((t = C_F4 Or t = C_F5) And (Not (u2IT1 = w0IT1) And Not (u0IT1 = z2IT1) And Not (v0IT1 = z2IT1)))) Then
 
                                         For yInc1 As Integer = 0 To vNumPozicProtivnik26 - 1
                                             u = vPozicProtivnik26(yInc1, 2)

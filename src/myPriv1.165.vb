@@ -438,7 +438,7 @@ z8_1:
                             ' The danger check here applies to both marks. The candidate is
                             ' accepted outright when column 2 of the entry of 26 equals 12.
                             ' Otherwise it is accepted only while vNumPozicIgrok24 is below 24.
-                            If vTemp1 < 4 And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vTemp8) = False And (vCourseProtivnik3 = 12 Or vCourseProtivnik3 = 12 Or (vCourseProtivnik3 <> 12 And vCourseProtivnik3 <> 12 And myGlobalData.vNumPozicIgrok24 < 24)) Then
+                            If vTemp1 < 4 And myGlobalData.f2.fCheck_DangerousCagesAtDagger(vTemp8) = False And (vCourseProtivnik3 = C_F4 Or vCourseProtivnik3 = C_F5 Or (vCourseProtivnik3 <> C_F4 And vCourseProtivnik3 <> C_F5 And myGlobalData.vNumPozicIgrok24 < 24)) Then
                                 myGlobalData.vPozicIgrok = vTemp8
                                 vFlag3 = 1
                                 Exit Sub

@@ -229,10 +229,10 @@ Partial Public Class myPriv1
                         '-------------------------------------------
                         If vB1 = 93 And vC1 = 93 And vU1 = 0 Then v1 = v1
                         '-------------------------------------------
-                        If vU1 = 1 And (vO1 = 12 Or vO1 = 12) And vP1 = 4 Or vU1 = 2 And (vO1 = 12 Or vO1 = 12) And vP1 = 2 Or vU1 = 3 And (vO1 = 12 Or vO1 = 12) And vP1 = 1 Or vU1 = 4 And vO1 = 4 And vP1 = 2 Or vU1 = 5 And vO1 = 4 And vP1 = 1 Or vU1 = 6 And vO1 = 2 And vP1 = 1 Or vU1 = 8 And vO1 = 13 And (vP1 = 12 Or vP1 = 12) Or vU1 = 9 And vO1 = 13 And vP1 = 4 Or vU1 = 10 And vO1 = 13 And vP1 = 2 Or vU1 = 12 And vO1 = 11 And vP1 <> 11 Then vA1 = 1
+                        If vU1 = 1 And (vO1 = C_F4 Or vO1 = C_F5) And vP1 = 4 Or vU1 = 2 And (vO1 = C_F4 Or vO1 = C_F5) And vP1 = 2 Or vU1 = 3 And (vO1 = C_F4 Or vO1 = C_F5) And vP1 = 1 Or vU1 = 4 And vO1 = 4 And vP1 = 2 Or vU1 = 5 And vO1 = 4 And vP1 = 1 Or vU1 = 6 And vO1 = 2 And vP1 = 1 Or vU1 = 8 And vO1 = 13 And (vP1 = C_F4 Or vP1 = C_F5) Or vU1 = 9 And vO1 = 13 And vP1 = 4 Or vU1 = 10 And vO1 = 13 And vP1 = 2 Or vU1 = 12 And vO1 = 11 And vP1 <> 11 Then vA1 = 1
                         ' Passes 0, 7 and 11 also compare columns across the two rows, which is
                         ' why they stand on their own lines.
-                        If vU1 = 0 And (vO1 = 12 Or vO1 = 12) And (vP1 = 12 Or vP1 = 12) And vL1 <> vE1 And vK1 <> vF1 Then vA1 = 1
+                        If vU1 = 0 And (vO1 = C_F4 Or vO1 = C_F5) And (vP1 = C_F4 Or vP1 = C_F5) And vL1 <> vE1 And vK1 <> vF1 Then vA1 = 1
                         If vU1 = 7 And vO1 = 1 And vP1 = 1 And vI1 <> vH1 Then vA1 = 1
                         If vU1 = 11 And vO1 = 13 And vP1 = 1 And vI1 <> vK1 Then vA1 = 1
                         '----------------------------------------------------
@@ -304,8 +304,8 @@ Partial Public Class myPriv1
                         '-------------------------------------------
                         If vB1 = 94 And vU1 = 7 Then v1 = v1
                         '-------------------------------------------
-                        If vU1 = 1 And (vO1 = 12 Or vO1 = 12) And vP1 = 4 Or vU1 = 2 And (vO1 = 12 Or vO1 = 12) And vP1 = 2 Or vU1 = 3 And (vO1 = 12 Or vO1 = 12) And vP1 = 1 Or vU1 = 4 And vO1 = 4 And vP1 = 2 Or vU1 = 5 And vO1 = 4 And vP1 = 1 Or vU1 = 6 And vO1 = 2 And vP1 = 1 Or vU1 = 8 And vO1 = 13 And (vP1 = 12 Or vP1 = 12) Or vU1 = 9 And vO1 = 13 And vP1 = 4 Or vU1 = 10 And vO1 = 13 And vP1 = 2 Or vU1 = 12 And vO1 = 11 And vP1 <> 11 Then vA1 = 1
-                        If vU1 = 0 And (vO1 = 12 Or vO1 = 12) And (vP1 = 12 Or vP1 = 12) And vL1 <> vE1 And vK1 <> vF1 Then vA1 = 1
+                        If vU1 = 1 And (vO1 = C_F4 Or vO1 = C_F5) And vP1 = 4 Or vU1 = 2 And (vO1 = C_F4 Or vO1 = C_F5) And vP1 = 2 Or vU1 = 3 And (vO1 = C_F4 Or vO1 = C_F5) And vP1 = 1 Or vU1 = 4 And vO1 = 4 And vP1 = 2 Or vU1 = 5 And vO1 = 4 And vP1 = 1 Or vU1 = 6 And vO1 = 2 And vP1 = 1 Or vU1 = 8 And vO1 = 13 And (vP1 = C_F4 Or vP1 = C_F5) Or vU1 = 9 And vO1 = 13 And vP1 = 4 Or vU1 = 10 And vO1 = 13 And vP1 = 2 Or vU1 = 12 And vO1 = 11 And vP1 <> 11 Then vA1 = 1
+                        If vU1 = 0 And (vO1 = C_F4 Or vO1 = C_F5) And (vP1 = C_F4 Or vP1 = C_F5) And vL1 <> vE1 And vK1 <> vF1 Then vA1 = 1
                         If vU1 = 7 And vO1 = 1 And vP1 = 1 And vI1 <> vH1 Then vA1 = 1
                         If vU1 = 11 And vO1 = 13 And vP1 = 1 And vI1 <> vK1 Then vA1 = 1
                         '----------------------------------------------------

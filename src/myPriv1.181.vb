@@ -262,9 +262,9 @@ Partial Public Class myPriv1
                                                 ' alternatives, each tied to one pass: 1 is 12 then
                                                 ' 4, 2 is 12 then 2, 4 is 4 then 2, 5 is 4 then 1, 6
                                                 ' is 2 then 1.
-                                                If ik = 1 And (iPos1_11_CurrentStep = 12 Or iPos1_11_CurrentStep = 12) And _
+                                                If ik = 1 And (iPos1_11_CurrentStep = C_F4 Or iPos1_11_CurrentStep = C_F5) And _
                                                     iPos1_11_FutureStep = 4 Or ik = 2 And _
-                                                    (iPos1_11_CurrentStep = 12 Or iPos1_11_CurrentStep = 12) And _
+                                                    (iPos1_11_CurrentStep = C_F4 Or iPos1_11_CurrentStep = C_F5) And _
                                                     iPos1_11_FutureStep = 2 Or ik = 4 And _
                                                     iPos1_11_CurrentStep = 4 And iPos1_11_FutureStep = 2 Or ik = 5 And _
                                                     iPos1_11_CurrentStep = 4 And iPos1_11_FutureStep = 1 Or ik = 6 And _
@@ -283,7 +283,7 @@ Partial Public Class myPriv1
                                                 End If
                                                 ' Pass 3, 12 then 1, counts only when fPosRoundPos
                                                 ' is False for the two column 1 values.
-                                                If ik = 3 And (iPos1_11_CurrentStep = 12 Or iPos1_11_CurrentStep = 12) And _
+                                                If ik = 3 And (iPos1_11_CurrentStep = C_F4 Or iPos1_11_CurrentStep = C_F5) And _
                                                     iPos1_11_FutureStep = 1 And _
                                                     Not f2.fPosRoundPos(iPos2_2, iPos2_1) Then
                                                     If vFlag1 = 1 Then
@@ -293,8 +293,8 @@ Partial Public Class myPriv1
 
                                                 ' Pass 0, both 12, also needs column 3 of the two
                                                 ' rows to differ.
-                                                If ik = 0 And (iPos1_11_CurrentStep = 12 Or iPos1_11_CurrentStep = 12) And _
-                                                    (iPos1_11_FutureStep = 12 Or iPos1_11_FutureStep = 12) And _
+                                                If ik = 0 And (iPos1_11_CurrentStep = C_F4 Or iPos1_11_CurrentStep = C_F5) And _
+                                                    (iPos1_11_FutureStep = C_F4 Or iPos1_11_FutureStep = C_F5) And _
                                                     iPos2_1_FutureStep <> iPos2_1_CurrentStep Then
                                                     If vFlag1 = 1 Then
                                                         boo = 1

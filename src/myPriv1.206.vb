@@ -215,13 +215,13 @@ Partial Public Class myPriv1
                         ' Each listed pass pairs a value of M1 with a value of the partner's
                         ' column 2. For example, pass 1 needs 12 against 4 and pass 12 needs 11
                         ' against anything but 11. Passes 0, 7 and 11 are tested separately below.
-                        If (lCount = 1 And (M1 = 12 Or M1 = 12) And lDop1 = 4) Or _
-                        (lCount = 2 And (M1 = 12 Or M1 = 12) And lDop1 = 2) Or _
-                        (lCount = 3 And (M1 = 12 Or M1 = 12) And lDop1 = 1) Or _
+                        If (lCount = 1 And (M1 = C_F4 Or M1 = C_F5) And lDop1 = 4) Or _
+                        (lCount = 2 And (M1 = C_F4 Or M1 = C_F5) And lDop1 = 2) Or _
+                        (lCount = 3 And (M1 = C_F4 Or M1 = C_F5) And lDop1 = 1) Or _
                         (lCount = 4 And M1 = 4 And lDop1 = 2) Or _
                         (lCount = 5 And M1 = 4 And lDop1 = 1) Or _
                         (lCount = 6 And M1 = 2 And lDop1 = 1) Or _
-                        (lCount = 8 And M1 = 13 And (lDop1 = 12 Or lDop1 = 12)) Or _
+                        (lCount = 8 And M1 = 13 And (lDop1 = C_F4 Or lDop1 = C_F5)) Or _
                         (lCount = 9 And M1 = 13 And lDop1 = 4) Or _
                         (lCount = 10 And M1 = 13 And lDop1 = 2) Or _
                         (lCount = 12 And M1 = 11 And lDop1 <> 11) Then
@@ -231,7 +231,7 @@ Partial Public Class myPriv1
                         End If
                         ' при перемещении фигуры на одну пустую клетку по диагонали сверху вниз 
                         ' поле, на которое не переместилась, лежит рядом с поличившимся превр.полем
-                        If lCount = 0 And (M1 = 12 Or M1 = 12) And (lDop1 = 12 Or lDop1 = 12) And (lCurrentCageX <> J1) And (L1 <> lFigure) Then
+                        If lCount = 0 And (M1 = C_F4 Or M1 = C_F5) And (lDop1 = C_F4 Or lDop1 = C_F5) And (lCurrentCageX <> J1) And (L1 <> lFigure) Then
                             If vFlag1 = 1 Then Flag1 = 1
                         End If
                         ' In pass 7 both rows carry 1 in column 2, and their column 6 values must
@@ -290,13 +290,13 @@ Partial Public Class myPriv1
                         Dim Flag1 As Integer = 0
                         ' при превращении поля получившейся дамки рядом
                         If I1 = 94 And lCount = 7 Then v1 = v1
-                        If (lCount = 1 And (M1 = 12 Or M1 = 12) And lDop1 = 4) Or _
-                        (lCount = 2 And (M1 = 12 Or M1 = 12) And lDop1 = 2) Or _
-                        (lCount = 3 And (M1 = 12 Or M1 = 12) And lDop1 = 1) Or _
+                        If (lCount = 1 And (M1 = C_F4 Or M1 = C_F5) And lDop1 = 4) Or _
+                        (lCount = 2 And (M1 = C_F4 Or M1 = C_F5) And lDop1 = 2) Or _
+                        (lCount = 3 And (M1 = C_F4 Or M1 = C_F5) And lDop1 = 1) Or _
                         (lCount = 4 And M1 = 4 And lDop1 = 2) Or _
                         (lCount = 5 And M1 = 4 And lDop1 = 1) Or _
                         (lCount = 6 And M1 = 2 And lDop1 = 1) Or _
-                        (lCount = 8 And M1 = 13 And (lDop1 = 12 Or lDop1 = 12)) Or _
+                        (lCount = 8 And M1 = 13 And (lDop1 = C_F4 Or lDop1 = C_F5)) Or _
                         (lCount = 9 And M1 = 13 And lDop1 = 4) Or _
                         (lCount = 10 And M1 = 13 And lDop1 = 2) Or _
                         (lCount = 12 And M1 = 11 And lDop1 <> 11) Then
@@ -304,7 +304,7 @@ Partial Public Class myPriv1
                         End If
                         ' при перемещении фигуры на одну пустую клетку по диагонали сверху вниз 
                         ' поле, на которое не переместилась, лежит рядом с поличившимся превр.полем
-                        If lCount = 0 And (M1 = 12 Or M1 = 12) And (lDop1 = 12 Or lDop1 = 12) And (lCurrentCageX <> J1) And (L1 <> lFigure) Then
+                        If lCount = 0 And (M1 = C_F4 Or M1 = C_F5) And (lDop1 = C_F4 Or lDop1 = C_F5) And (lCurrentCageX <> J1) And (L1 <> lFigure) Then
                             Flag1 = 1
                         End If
                         If lCount = 7 And M1 = 1 And lDop1 = 1 And (lDop2 <> K1) Then
@@ -391,7 +391,7 @@ Partial Public Class myPriv1
                         ShagnutC2 = vPozicIgrok26(X2, 0)
                         ' Kinds 1, 2, 4 and 12 are tested through fNotToLoseAdvantage on column 1.
                         ' All other kinds only need fCourseIsPossible on the column 0 square.
-                        If (ShagnutK2 = 1 Or ShagnutK2 = 2 Or ShagnutK2 = 4) Or (ShagnutK2 = 12 Or ShagnutK2 = 12) Then
+                        If (ShagnutK2 = 1 Or ShagnutK2 = 2 Or ShagnutK2 = 4) Or (ShagnutK2 = C_F4 Or ShagnutK2 = C_F5) Then
                             ShagnutC1 = vPozicIgrok26(X2, 1)
                             If f2.fNotToLoseAdvantage(ShagnutC1, -1, -1, 0) Then
                                 If ShagnutK2 = 1 Then '  если нацелились мешать свой пешке
