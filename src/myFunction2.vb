@@ -441,7 +441,7 @@ Public Class myFunction2
         For vvi = 0 To vNumPozicProtivnik26 - 1
             vType1_2 = vPozicProtivnik26(vvi, 2)
             Select Case vType1_2
-                Case 12
+                Case C_F4, C_F5
                     vPos2_2 = vPozicProtivnik26(vvi, 1)
                     vPos1_2 = vPozicProtivnik26(vvi, 0)
                     If vPos1 = vPos1_2 Then Return True
@@ -491,7 +491,7 @@ Public Class myFunction2
         For vvi = 0 To vNumPozicIgrok26 - 1
             vType1_2 = vPozicIgrok26(vvi, 2)
             Select Case vType1_2
-                Case 12
+                Case C_F4, C_F5
                     vPos2_2 = vPozicIgrok26(vvi, 1)
                     vPos1_2 = vPozicIgrok26(vvi, 0)
                     If vPos1 = vPos1_2 Then Return True
@@ -592,7 +592,7 @@ Public Class myFunction2
         For vvi = 0 To vNumPozicProtivnik26 - 1
             vType2_2 = vPozicProtivnik26(vvi, 2)
             Select Case vType2_2
-                Case 12
+                Case C_F4, C_F5
                     vPos1_2 = vPozicProtivnik26(vvi, 1)
                     vPos2_2 = vPozicProtivnik26(vvi, 0)
 
@@ -629,7 +629,7 @@ Public Class myFunction2
         For vvi = 0 To vNumPozicProtivnik26 - 1
             vType2_2 = vPozicProtivnik26(vvi, 2)
             Select Case vType2_2
-                Case 12
+                Case C_F4, C_F5
                     vPos1_2 = vPozicProtivnik26(vvi, 1)
                     vPos2_2 = vPozicProtivnik26(vvi, 0)
 

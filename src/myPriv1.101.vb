@@ -463,7 +463,7 @@ Partial Public Class myPriv1
         If n = 2 Then
             For a1 = 0 To myGlobalData.vNumPozicIgrok29 - 1
                 a2 = myGlobalData.vPozicIgrok29(a1, 0) : a3 = myGlobalData.vPozicIgrok29(a1, 1)
-                If myGlobalData.f2.fCourseIsResolved(a2, n) = True And (myGlobalData.f2.fCheck_FineTuning(a2, 12, n) = True Or myGlobalData.f2.fCheck_FineTuning(a2, 12, n) = True) Then
+                If myGlobalData.f2.fCourseIsResolved(a2, n) = True And (myGlobalData.f2.fCheck_FineTuning(a2, C_F4, n) = True Or myGlobalData.f2.fCheck_FineTuning(a2, C_F5, n) = True) Then
                     myGlobalData.vPozicIgrok = a2
                     vFlag3 = 1
                     Exit Sub
@@ -473,7 +473,7 @@ Partial Public Class myPriv1
         If n = 1 Then
             For a1 = 0 To myGlobalData.vNumPozicProtivnik29 - 1
                 a2 = myGlobalData.vPozicProtivnik29(a1, 0) : a3 = myGlobalData.vPozicProtivnik29(a1, 1)
-                If myGlobalData.f2.fCourseIsResolved(a2, n) = True And (myGlobalData.f2.fCheck_FineTuning(a2, 12, n) = True Or myGlobalData.f2.fCheck_FineTuning(a2, 12, n) = True) Then
+                If myGlobalData.f2.fCourseIsResolved(a2, n) = True And (myGlobalData.f2.fCheck_FineTuning(a2, C_F4, n) = True Or myGlobalData.f2.fCheck_FineTuning(a2, C_F5, n) = True) Then
                     myGlobalData.vPozicIgrok = a2
                     vFlag3 = 1
                     Exit Sub

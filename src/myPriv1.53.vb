@@ -20,7 +20,7 @@ Partial Public Class myPriv1
                     ' VB And does not short-circuit, so fCheck_FineTuning is called for every row
                     ' even when fAdvantage_loss_2 has already rejected it. Switching to AndAlso
                     ' changes which calls are made.
-                    If Not f2.fAdvantage_loss_2(b) And f2.fCheck_FineTuning(a, 12, n) Then '12
+                    If Not f2.fAdvantage_loss_2(b) And f2.fCheck_FineTuning(a, C_F4, n) Then '12
                         vPozicIgrok = a
                         vFlag3 = 1
                         Exit Sub
@@ -35,7 +35,7 @@ Partial Public Class myPriv1
                     b = vPozicProtivnik40(i1, 1)
                     ' The opponent side tests column 1 with fAdvantage_prize_4Z_2 instead of
                     ' fAdvantage_loss_2, and otherwise mirrors the player branch.
-                    If Not f2.fAdvantage_prize_4Z_2(b) And f2.fCheck_FineTuning(a, 12, n) Then '12
+                    If Not f2.fAdvantage_prize_4Z_2(b) And f2.fCheck_FineTuning(a, C_F4, n) Then '12
                         ' The result goes into vPozicIgrok even when the opponent decides, so both
                         ' sides share this output variable.
                         vPozicIgrok = a
