@@ -124,9 +124,9 @@ Partial Public Class myPriv1
                             ' is recorded, so one failing position drops all three pairs: (1,4),
                             ' (1,5) and (4,5).
                             If Not f2.fAdvantage_loss(pp2) And Not f2.fAdvantage_loss(pp3) And Not f2.fAdvantage_loss(ppi2) Then
-                                fMass53(pp2, pp3, 9, 2, ppi10)
-                                fMass53(pp2, ppi2, 9, 2, ppi10)
-                                fMass53(pp3, ppi2, 9, 2, ppi10)
+                                fMass53(pp2, pp3, C_2F9, 2, ppi10)
+                                fMass53(pp2, ppi2, C_2F9, 2, ppi10)
+                                fMass53(pp3, ppi2, C_2F9, 2, ppi10)
                             End If
                         End If
                     Next i1
@@ -142,7 +142,7 @@ Partial Public Class myPriv1
                             ' From a 27 row only columns 1 and 2 form a pair. Column 0 is the
                             ' anchor itself and is not checked.
                             If Not f2.fAdvantage_loss(pp3) And Not f2.fAdvantage_loss(ppi2) Then
-                                fMass53(pp3, ppi2, 9, 2, ppi10)
+                                fMass53(pp3, ppi2, C_2F9, 2, ppi10)
                             End If
                         End If
                     Next i1
@@ -166,9 +166,9 @@ Partial Public Class myPriv1
                             ppi1 = myGlobalData.vPozicProtivnik24(i1, 3)
                             r = myGlobalData.vPozicProtivnik24(i1, 0)
                             If Not f2.fAdvantage_prize_4Z(pp2) And Not f2.fAdvantage_prize_4Z(pp3) And Not f2.fAdvantage_prize_4Z(ppi2) Then
-                                fMass53(pp2, pp3, 9, 1, ppi10)
-                                fMass53(pp2, ppi2, 9, 1, ppi10)
-                                fMass53(pp3, ppi2, 9, 1, ppi10)
+                                fMass53(pp2, pp3, C_2F9, 1, ppi10)
+                                fMass53(pp2, ppi2, C_2F9, 1, ppi10)
+                                fMass53(pp3, ppi2, C_2F9, 1, ppi10)
                             End If
                         End If
                     Next i1
@@ -182,7 +182,7 @@ Partial Public Class myPriv1
                             ppi1 = myGlobalData.vPozicProtivnik27(i1, 3)
                             r = myGlobalData.vPozicProtivnik27(i1, 4)
                             If Not f2.fAdvantage_prize_4Z(pp3) And Not f2.fAdvantage_prize_4Z(ppi2) Then
-                                fMass53(pp3, ppi2, 9, 1, ppi10)
+                                fMass53(pp3, ppi2, C_2F9, 1, ppi10)
                             End If
                         End If
                     Next i1
@@ -234,10 +234,10 @@ Partial Public Class myPriv1
                         If Not (k = kk) And Not f2.fAdvantage_loss(ppi1) And Not f2.fAdvantage_loss(ppi2) And Not f2.fAdvantage_loss(ppi3) And Not f2.fAdvantage_loss(ppi4) And (myGlobalData.Igrok = "0" Or (myGlobalData.Igrok = "+" And (pD = 1 Or ppD = 1))) Then
                             ' Each of columns 1 and 2 of the inner row is paired with each of
                             ' columns 1 and 2 of the outer row, anchored at the group value.
-                            fMass53(ppi1, pp1, 8, 2, pp14)
-                            fMass53(ppi2, pp1, 8, 2, pp14)
-                            fMass53(ppi1, pp2, 8, 2, pp14)
-                            fMass53(ppi2, pp2, 8, 2, pp14)
+                            fMass53(ppi1, pp1, C_2F8, 2, pp14)
+                            fMass53(ppi2, pp1, C_2F8, 2, pp14)
+                            fMass53(ppi1, pp2, C_2F8, 2, pp14)
+                            fMass53(ppi2, pp2, C_2F8, 2, pp14)
                         End If
                     End If
                 Next i3
@@ -264,10 +264,10 @@ Partial Public Class myPriv1
                         kk = myGlobalData.vPozicProtivnik15(i3, 3)
                         ppD = myGlobalData.vPozicProtivnik15(i3, 8)
                         If Not (k = kk) And Not f2.fAdvantage_prize_4Z(ppi1) And Not f2.fAdvantage_prize_4Z(ppi2) And Not f2.fAdvantage_prize_4Z(ppi3) And Not f2.fAdvantage_prize_4Z(ppi4) And (myGlobalData.Protivnik = "0" Or (myGlobalData.Protivnik = "+" And (pD = 1 Or ppD = 1))) Then
-                            fMass53(ppi1, pp1, 8, 1, pp14)
-                            fMass53(ppi2, pp1, 8, 1, pp14)
-                            fMass53(ppi1, pp2, 8, 1, pp14)
-                            fMass53(ppi2, pp2, 8, 1, pp14)
+                            fMass53(ppi1, pp1, C_2F8, 1, pp14)
+                            fMass53(ppi2, pp1, C_2F8, 1, pp14)
+                            fMass53(ppi1, pp2, C_2F8, 1, pp14)
+                            fMass53(ppi2, pp2, C_2F8, 1, pp14)
                         End If
                     End If
                 Next i3
@@ -314,9 +314,9 @@ Partial Public Class myPriv1
                         If Not (pp1 = ppi4) And Not (pp1 = ppi14) And Not f2.fAdvantage_loss(ppi1) And Not f2.fAdvantage_loss(ppi2) And Not f2.fAdvantage_loss(ppi3) And Not f2.fAdvantage_loss(ppi4) And Not f2.fAdvantage_loss(ppi14) And (myGlobalData.Igrok = "0" Or (myGlobalData.Igrok = "+" And (ppD = 1 Or k = 1))) Then
                             ' Pairs come only from columns 1 to 3 of the 12 row, anchored at the
                             ' 24 row's column 0. Columns 4 and 5 are only checked.
-                            fMass53(ppi1, ppi2, 7, 2, pD)
-                            fMass53(ppi1, ppi3, 7, 2, pD)
-                            fMass53(ppi2, ppi3, 7, 2, pD)
+                            fMass53(ppi1, ppi2, C_2F7, 2, pD)
+                            fMass53(ppi1, ppi3, C_2F7, 2, pD)
+                            fMass53(ppi2, ppi3, C_2F7, 2, pD)
                         End If
                     End If
                 Next i3
@@ -343,9 +343,9 @@ Partial Public Class myPriv1
                         ppi14 = myGlobalData.vPozicProtivnik12(i3, 5)
                         k = myGlobalData.vPozicProtivnik12(i3, 8)
                         If Not (pp1 = ppi4) And Not (pp1 = ppi14) And Not f2.fAdvantage_prize_4Z(ppi1) And Not f2.fAdvantage_prize_4Z(ppi2) And Not f2.fAdvantage_prize_4Z(ppi3) And Not f2.fAdvantage_prize_4Z(ppi4) And Not f2.fAdvantage_prize_4Z(ppi14) And (myGlobalData.Protivnik = "0" Or (myGlobalData.Protivnik = "+" And (ppD = 1 Or k = 1))) Then
-                            fMass53(ppi1, ppi2, 7, 1, pD)
-                            fMass53(ppi1, ppi3, 7, 1, pD)
-                            fMass53(ppi2, ppi3, 7, 1, pD)
+                            fMass53(ppi1, ppi2, C_2F7, 1, pD)
+                            fMass53(ppi1, ppi3, C_2F7, 1, pD)
+                            fMass53(ppi2, ppi3, C_2F7, 1, pD)
                         End If
                     End If
                 Next i3
@@ -381,9 +381,9 @@ Partial Public Class myPriv1
                         pp6 = myGlobalData.vPozicIgrok12(i1, 5)
                         ' Columns 1 to 5 must all pass, but only columns 1 to 3 are paired.
                         If Not f2.fAdvantage_loss(pp3) And Not f2.fAdvantage_loss(pp4) And Not f2.fAdvantage_loss(pp5) And Not f2.fAdvantage_loss(pp1) And Not f2.fAdvantage_loss(pp6) Then
-                            fMass53(pp3, pp4, 6, 2, myGlobalData.vPos2_1)
-                            fMass53(pp3, pp5, 6, 2, myGlobalData.vPos2_1)
-                            fMass53(pp4, pp5, 6, 2, myGlobalData.vPos2_1)
+                            fMass53(pp3, pp4, C_2F6, 2, myGlobalData.vPos2_1)
+                            fMass53(pp3, pp5, C_2F6, 2, myGlobalData.vPos2_1)
+                            fMass53(pp4, pp5, C_2F6, 2, myGlobalData.vPos2_1)
                         End If
                     End If
                 Next i1
@@ -405,9 +405,9 @@ Partial Public Class myPriv1
                         pp1 = myGlobalData.vPozicProtivnik12(i1, 4)
                         pp6 = myGlobalData.vPozicProtivnik12(i1, 5)
                         If Not f2.fAdvantage_prize_4Z(pp3) And Not f2.fAdvantage_prize_4Z(pp4) And Not f2.fAdvantage_prize_4Z(pp5) And Not f2.fAdvantage_prize_4Z(pp1) And Not f2.fAdvantage_prize_4Z(pp6) Then
-                            fMass53(pp3, pp4, 6, 1, myGlobalData.vPos2_1)
-                            fMass53(pp3, pp5, 6, 1, myGlobalData.vPos2_1)
-                            fMass53(pp4, pp5, 6, 1, myGlobalData.vPos2_1)
+                            fMass53(pp3, pp4, C_2F6, 1, myGlobalData.vPos2_1)
+                            fMass53(pp3, pp5, C_2F6, 1, myGlobalData.vPos2_1)
+                            fMass53(pp4, pp5, C_2F6, 1, myGlobalData.vPos2_1)
                         End If
                     End If
                 Next i1

@@ -96,9 +96,9 @@ Partial Public Class myPriv1
 									' With the example values this gives (10,20), (10,40) and
 									' (20,40), each at level 5, side 2, with the matched act_oth
 									' passed last.
-									Call fMass53(Otvet1, Otvet2, 5, 2, lngPrizActiv)
-									Call fMass53(Otvet1, IncludedPr2, 5, 2, lngPrizActiv)
-									Call fMass53(Otvet2, IncludedPr2, 5, 2, lngPrizActiv)
+									Call fMass53(Otvet1, Otvet2, C_2F5, 2, lngPrizActiv)
+									Call fMass53(Otvet1, IncludedPr2, C_2F5, 2, lngPrizActiv)
+									Call fMass53(Otvet2, IncludedPr2, C_2F5, 2, lngPrizActiv)
 								End If
 							End If
 						End If
@@ -172,9 +172,9 @@ Partial Public Class myPriv1
 								If Not myGlobalData.f2.fAdvantage_prize_4Z(Otvet1) And Not myGlobalData.f2.fAdvantage_prize_4Z(Otvet2) And Not myGlobalData.f2.fAdvantage_prize_4Z(IncludedPr2) Then
 									' Side 1 marks opponent pairs; the level stays 5, as on the
 									' player side.
-									Call fMass53(Otvet1, Otvet2, 5, 1, lngPrizActiv)
-									Call fMass53(Otvet1, IncludedPr2, 5, 1, lngPrizActiv)
-									Call fMass53(Otvet2, IncludedPr2, 5, 1, lngPrizActiv)
+									Call fMass53(Otvet1, Otvet2, C_2F5, 1, lngPrizActiv)
+									Call fMass53(Otvet1, IncludedPr2, C_2F5, 1, lngPrizActiv)
+									Call fMass53(Otvet2, IncludedPr2, C_2F5, 1, lngPrizActiv)
 								End If
 							End If
 						End If
@@ -261,10 +261,10 @@ Partial Public Class myPriv1
 									' Four pairs are recorded at level 4. With ord=10, oth=20,
 									' oth1=30 and act_oth=10 they are (20,pr1), (20,pr2), (30,pr1)
 									' and (30,pr2).
-									Call fMass53(Otvet1, pr1, 4, 2, lngPrizActiv)
-									Call fMass53(Otvet1, pr2, 4, 2, lngPrizActiv)
-									Call fMass53(Otvet2, pr1, 4, 2, lngPrizActiv)
-									Call fMass53(Otvet2, pr2, 4, 2, lngPrizActiv)
+									Call fMass53(Otvet1, pr1, C_2F4, 2, lngPrizActiv)
+									Call fMass53(Otvet1, pr2, C_2F4, 2, lngPrizActiv)
+									Call fMass53(Otvet2, pr1, C_2F4, 2, lngPrizActiv)
+									Call fMass53(Otvet2, pr2, C_2F4, 2, lngPrizActiv)
 								End If
 							End If
 						End If
@@ -327,10 +327,10 @@ Partial Public Class myPriv1
 							End If
 							If IncludedPr1 = 1 Then
 								If Not myGlobalData.f2.fAdvantage_prize_4Z(Otvet1) And Not myGlobalData.f2.fAdvantage_prize_4Z(Otvet2) Then
-									Call fMass53(Otvet1, pr1, 4, 1, lngPrizActiv)
-									Call fMass53(Otvet1, pr2, 4, 1, lngPrizActiv)
-									Call fMass53(Otvet2, pr1, 4, 1, lngPrizActiv)
-									Call fMass53(Otvet2, pr2, 4, 1, lngPrizActiv)
+									Call fMass53(Otvet1, pr1, C_2F4, 1, lngPrizActiv)
+									Call fMass53(Otvet1, pr2, C_2F4, 1, lngPrizActiv)
+									Call fMass53(Otvet2, pr1, C_2F4, 1, lngPrizActiv)
+									Call fMass53(Otvet2, pr2, C_2F4, 1, lngPrizActiv)
 								End If
 							End If
 						End If
@@ -410,9 +410,9 @@ Partial Public Class myPriv1
 							End If
 							If IncludedPr1 = 1 Then
 								If Not myGlobalData.f2.fAdvantage_loss(Otvet1) And Not myGlobalData.f2.fAdvantage_loss(Otvet2) And Not myGlobalData.f2.fAdvantage_loss(IncludedPr2) Then
-									Call fMass53(Otvet1, Otvet2, 3, 2, lngPrizActiv)
-									Call fMass53(Otvet1, IncludedPr2, 3, 2, lngPrizActiv)
-									Call fMass53(Otvet2, IncludedPr2, 3, 2, lngPrizActiv)
+									Call fMass53(Otvet1, Otvet2, C_2F3, 2, lngPrizActiv)
+									Call fMass53(Otvet1, IncludedPr2, C_2F3, 2, lngPrizActiv)
+									Call fMass53(Otvet2, IncludedPr2, C_2F3, 2, lngPrizActiv)
 								End If
 							End If
 						End If
@@ -477,9 +477,9 @@ Partial Public Class myPriv1
 							End If
 							If IncludedPr1 = 1 Then
 								If Not myGlobalData.f2.fAdvantage_prize_4Z(Otvet1) And Not myGlobalData.f2.fAdvantage_prize_4Z(Otvet2) And Not myGlobalData.f2.fAdvantage_prize_4Z(IncludedPr2) Then
-									Call fMass53(Otvet1, Otvet2, 3, 1, lngPrizActiv)
-									Call fMass53(Otvet1, IncludedPr2, 3, 1, lngPrizActiv)
-									Call fMass53(Otvet2, IncludedPr2, 3, 1, lngPrizActiv)
+									Call fMass53(Otvet1, Otvet2, C_2F3, 1, lngPrizActiv)
+									Call fMass53(Otvet1, IncludedPr2, C_2F3, 1, lngPrizActiv)
+									Call fMass53(Otvet2, IncludedPr2, C_2F3, 1, lngPrizActiv)
 								End If
 							End If
 						End If
@@ -624,10 +624,10 @@ Partial Public Class myPriv1
 													' vngMaxIkra=10 and varVaria=40. This records
 													' (ActQuest1,10), (Int1,10), (ActQuest1,40) and
 													' (Int1,40) at level 2.
-													Call fMass53(ActQuest1, vngMaxIkra, 2, 2, lngPrizActiv)
-													Call fMass53(Int1, vngMaxIkra, 2, 2, lngPrizActiv)
-													Call fMass53(ActQuest1, varVaria, 2, 2, lngPrizActiv)
-													Call fMass53(Int1, varVaria, 2, 2, lngPrizActiv)
+													Call fMass53(ActQuest1, vngMaxIkra, C_2F2, 2, lngPrizActiv)
+													Call fMass53(Int1, vngMaxIkra, C_2F2, 2, lngPrizActiv)
+													Call fMass53(ActQuest1, varVaria, C_2F2, 2, lngPrizActiv)
+													Call fMass53(Int1, varVaria, C_2F2, 2, lngPrizActiv)
 												End If
 											End If
 										End If
@@ -741,10 +741,10 @@ Partial Public Class myPriv1
 											End If
 											If IncludedQ1 = 1 Then
 												If Not myGlobalData.f2.fAdvantage_prize_4Z(vngMaxIkra) And Not myGlobalData.f2.fAdvantage_prize_4Z(varVaria) And pr_act_oth <> ActQuest1 And pr_act_oth <> Int1 Then
-													Call fMass53(ActQuest1, vngMaxIkra, 2, 1, lngPrizActiv)
-													Call fMass53(Int1, vngMaxIkra, 2, 1, lngPrizActiv)
-													Call fMass53(ActQuest1, varVaria, 2, 1, lngPrizActiv)
-													Call fMass53(Int1, varVaria, 2, 1, lngPrizActiv)
+													Call fMass53(ActQuest1, vngMaxIkra, C_2F2, 1, lngPrizActiv)
+													Call fMass53(Int1, vngMaxIkra, C_2F2, 1, lngPrizActiv)
+													Call fMass53(ActQuest1, varVaria, C_2F2, 1, lngPrizActiv)
+													Call fMass53(Int1, varVaria, C_2F2, 1, lngPrizActiv)
 												End If
 											End If
 										End If

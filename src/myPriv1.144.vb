@@ -97,19 +97,19 @@ Partial Public Class myPriv1
                                                             ' position, so no row links a position to itself.
                                                             If (t_vPos4_Minus_1 <> t_vPos1_Minus_1) Then
                                                                 ' 2-1-2
-                                                                Call fMass53(t_vPos4_Minus_1, t_vPos1_Minus_1, 1, 2, -1)
+                                                                Call fMass53(t_vPos4_Minus_1, t_vPos1_Minus_1, C_2F1, 2, -1)
                                                             End If
                                                             If (t_vPos4_Minus_2 <> t_vPos1_Minus_1) Then
                                                                 ' 2-1-2
-                                                                Call fMass53(t_vPos4_Minus_2, t_vPos1_Minus_1, 1, 2, -1)
+                                                                Call fMass53(t_vPos4_Minus_2, t_vPos1_Minus_1, C_2F1, 2, -1)
                                                             End If
                                                             If (t_vPos4_Minus_1 <> t_vPos1_Minus_2) Then
                                                                 ' 2-1-2
-                                                                Call fMass53(t_vPos4_Minus_1, t_vPos1_Minus_2, 1, 2, -1)
+                                                                Call fMass53(t_vPos4_Minus_1, t_vPos1_Minus_2, C_2F1, 2, -1)
                                                             End If
                                                             If (t_vPos4_Minus_2 <> t_vPos1_Minus_2) Then
                                                                 ' 2-1-2
-                                                                Call fMass53(t_vPos4_Minus_2, t_vPos1_Minus_2, 1, 2, -1)
+                                                                Call fMass53(t_vPos4_Minus_2, t_vPos1_Minus_2, C_2F1, 2, -1)
                                                             End If
                                                         End If
                                                         ' ---- 
@@ -187,19 +187,19 @@ Partial Public Class myPriv1
                                                             ' table.
                                                             If (t_vPos4_Minus_1 <> t_vPos1_Minus_1) Then
                                                                 ' 2-1-2
-                                                                Call fMass53(t_vPos4_Minus_1, t_vPos1_Minus_1, 1, 1, -1)
+                                                                Call fMass53(t_vPos4_Minus_1, t_vPos1_Minus_1, C_2F1, 1, -1)
                                                             End If
                                                             If (t_vPos4_Minus_2 <> t_vPos1_Minus_1) Then
                                                                 ' 2-1-2
-                                                                Call fMass53(t_vPos4_Minus_2, t_vPos1_Minus_1, 1, 1, -1)
+                                                                Call fMass53(t_vPos4_Minus_2, t_vPos1_Minus_1, C_2F1, 1, -1)
                                                             End If
                                                             If (t_vPos4_Minus_1 <> t_vPos1_Minus_2) Then
                                                                 ' 2-1-2
-                                                                Call fMass53(t_vPos4_Minus_1, t_vPos1_Minus_2, 1, 1, -1)
+                                                                Call fMass53(t_vPos4_Minus_1, t_vPos1_Minus_2, C_2F1, 1, -1)
                                                             End If
                                                             If (t_vPos4_Minus_2 <> t_vPos1_Minus_2) Then
                                                                 ' 2-1-2
-                                                                Call fMass53(t_vPos4_Minus_2, t_vPos1_Minus_2, 1, 1, -1)
+                                                                Call fMass53(t_vPos4_Minus_2, t_vPos1_Minus_2, C_2F1, 1, -1)
                                                             End If
                                                         End If
                                                         ' ---- 
