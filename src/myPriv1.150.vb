@@ -18,7 +18,7 @@ Partial Public Class myPriv1
         Dim vtemp1_0 As Integer
         Dim vtemp2_0 As Integer
         Dim vPozicIgrok24_0 As Integer
-        Dim vPozicProtivnik17_0 As Integer
+        Dim vKey As Integer
         Dim vPozicIgrok15_0 As Integer
         Dim vPozicIgrok15_1 As Integer
         Dim vPozicIgrok15_2 As Integer
@@ -68,8 +68,8 @@ Partial Public Class myPriv1
             ' against col 2 of the row, never col 3.
             If f2.fCourseIsResolved(vPozicIgrok24_0, 2) And (Igrok = "0" Or (Igrok = "+" And f2.fCheck_DangerousCagesAtDagger(vPozicIgrok24_0) = False)) And f2.fNotToLoseAdvantage(vzIg_1, vtemp1_0, -1, 1) And f2.fNotToLoseAdvantage(vzIg_2, vtemp1_0, -1, 1) And f2.fNotToLoseAdvantage(vzIg_3, vtemp1_0, -1, 1) Then
                 For v15_0 = 0 To vNumPozicIgrok15 - 1
-                    vPozicProtivnik17_0 = vPozicIgrok15(v15_0, 0)
-                    If vPozicProtivnik17_0 = vPozicIgrok24_0 Then
+                    vKey = vPozicIgrok15(v15_0, 0)
+                    If vKey = vPozicIgrok24_0 Then
                         vPozicIgrok15_0 = vPozicIgrok15(v15_0, 0)
                         vPozicIgrok15_1 = vPozicIgrok15(v15_0, 1)
                         vPozicIgrok15_2 = vPozicIgrok15(v15_0, 2)
@@ -80,8 +80,8 @@ Partial Public Class myPriv1
                         ' 24 row, and its cols 6, 7 must not lose advantage.
                         If vtemp3_0 <> vtemp1_0 And vtemp3_0 <> vtemp2_0 And f2.fAdvantage_loss(vPozicIgrok15_6) = False And f2.fAdvantage_loss(vPozicIgrok15_7) = False Then
                             For v15_1 = 0 To vNumPozicIgrok15 - 1
-                                vPozicProtivnik17_0 = vPozicIgrok15(v15_1, 0)
-                                If vPozicProtivnik17_0 = vPozicIgrok15_1 OrElse vPozicProtivnik17_0 = vPozicIgrok15_2 Then
+                                vKey = vPozicIgrok15(v15_1, 0)
+                                If vKey = vPozicIgrok15_1 OrElse vKey = vPozicIgrok15_2 Then
                                     vPozicIgrok15n_0 = vPozicIgrok15(v15_1, 0)
                                     vPozicIgrok15n_1 = vPozicIgrok15(v15_1, 1)
                                     vPozicIgrok15n_2 = vPozicIgrok15(v15_1, 2)
@@ -94,13 +94,13 @@ Partial Public Class myPriv1
                                     If vtemp3_0 <> vtemp3_1 Then
                                         vFound1 = 0
                                         If vFound1 = 0 Then
-                                            If vPozicProtivnik17_0 = vPozicIgrok15_1 Then
+                                            If vKey = vPozicIgrok15_1 Then
                                                 vtemp4_0 = vPozicIgrok15_2
                                                 vFound1 = 1
                                             End If
                                         End If
                                         If vFound1 = 0 Then
-                                            If vPozicProtivnik17_0 = vPozicIgrok15_2 Then
+                                            If vKey = vPozicIgrok15_2 Then
                                                 vtemp4_0 = vPozicIgrok15_1
                                                 vFound1 = 1
                                             End If
@@ -108,8 +108,8 @@ Partial Public Class myPriv1
                                         If vFound1 = 1 Then
                                             If f2.fAdvantage_loss(vtemp4_0) = False Then
                                                 For v27_0 = 0 To vNumPozicIgrok27 - 1
-                                                    vPozicProtivnik17_0 = vPozicIgrok27(v27_0, 0)
-                                                    If vPozicProtivnik17_0 = vPozicIgrok15n_0 Then
+                                                    vKey = vPozicIgrok27(v27_0, 0)
+                                                    If vKey = vPozicIgrok15n_0 Then
                                                         vPozicIgrok27_0 = vPozicIgrok27(v27_0, 0)
                                                         vPozicIgrok27_1 = vPozicIgrok27(v27_0, 1)
                                                         vPozicIgrok27_2 = vPozicIgrok27(v27_0, 2)
@@ -117,10 +117,10 @@ Partial Public Class myPriv1
                                                         vPozicIgrok27_4 = vPozicIgrok27(v27_0, 4)
                                                         If vtemp3_1 <> vPozicIgrok27_3 And vtemp3_1 <> vPozicIgrok27_4 Then
                                                             For v27_1 = 0 To vNumPozicIgrok27 - 1
-                                                                vPozicProtivnik17_0 = vPozicIgrok27(v27_1, 0)
+                                                                vKey = vPozicIgrok27(v27_1, 0)
                                                                 ' Anchored on vzIg_1, col 1 of the 24 row, and not
                                                                 ' on any cell of the 15 chain.
-                                                                If vPozicProtivnik17_0 = vzIg_1 Then
+                                                                If vKey = vzIg_1 Then
                                                                     vPozicIgrok27n_0 = vPozicIgrok27(v27_1, 0)
                                                                     vPozicIgrok27n_1 = vPozicIgrok27(v27_1, 1)
                                                                     vPozicIgrok27n_2 = vPozicIgrok27(v27_1, 2)
@@ -169,10 +169,10 @@ Partial Public Class myPriv1
                                                                         If vFound2 = 1 Then
                                                                             If f2.fAdvantage_loss(vtemp5_0) = False And f2.fAdvantage_loss(vtemp5_1) = False Then
                                                                                 For v12_0 = 0 To vNumPozicIgrok12 - 1
-                                                                                    vPozicProtivnik17_0 = vPozicIgrok12(v12_0, 0)
+                                                                                    vKey = vPozicIgrok12(v12_0, 0)
                                                                                     ' Also anchored on vzIg_1, so it connects to the
                                                                                     ' chain only through the shared-cell tests below.
-                                                                                    If vPozicProtivnik17_0 = vzIg_1 Then
+                                                                                    If vKey = vzIg_1 Then
                                                                                         vPozicIgrok12_0 = vPozicIgrok12(v12_0, 0)
                                                                                         vPozicIgrok12_1 = vPozicIgrok12(v12_0, 1)
                                                                                         vPozicIgrok12_2 = vPozicIgrok12(v12_0, 2)
@@ -315,39 +315,39 @@ Partial Public Class myPriv1
     ''' </summary>
     Private Sub fProtection_37Mass_4ZIgrok()
         Dim vCounter As Integer = 0
-        Dim vPozicProtivnik38_1 As Integer
-        For v38 = 0 To vNumPozicProtivnik37 - 1                 '38
-            vPozicProtivnik38_1 = vPozicProtivnik37(v38, 1)
-            If vPozicProtivnik38_1 = 0 Then
+        Dim vPozicProtivnik37_1 As Integer
+        For v37 = 0 To vNumPozicProtivnik37 - 1
+            vPozicProtivnik37_1 = vPozicProtivnik37(v37, 1)
+            If vPozicProtivnik37_1 = 0 Then
                 vCounter = vCounter + 1
             End If
-        Next v38
+        Next v37
         ' The threshold applies to the whole table, so the counting pass must finish before any
         ' cell is tried. With fewer than six rows whose col 1 is 0, nothing is chosen.
         If vCounter >= 6 Then
-            Dim vPozicProtivpik38_0 As Integer
-            For v38 = 0 To vNumPozicProtivnik37 - 1                 '38
-                vPozicProtivnik38_1 = vPozicProtivnik37(v38, 1)
-                If vPozicProtivnik38_1 = 0 Then
-                    vPozicProtivpik38_0 = vPozicProtivnik37(v38, 0)
-                    Dim vPozicIgrok32_0 As Integer
-                    Dim vPozicIgrok32_1 As Integer
-                    For v32 = 0 To vNumPozicIgrok20 - 1               '32
-                        vPozicIgrok32_0 = vPozicIgrok20(v32, 0)
-                        If vPozicIgrok32_0 = vPozicProtivpik38_0 Then
-                            vPozicIgrok32_1 = vPozicIgrok20(v32, 1)
+            Dim vPozicProtivnik37_0 As Integer
+            For v37 = 0 To vNumPozicProtivnik37 - 1
+                vPozicProtivnik37_1 = vPozicProtivnik37(v37, 1)
+                If vPozicProtivnik37_1 = 0 Then
+                    vPozicProtivnik37_0 = vPozicProtivnik37(v37, 0)
+                    Dim vPozicIgrok20_0 As Integer
+                    Dim vPozicIgrok20_1 As Integer
+                    For v20 = 0 To vNumPozicIgrok20 - 1
+                        vPozicIgrok20_0 = vPozicIgrok20(v20, 0)
+                        If vPozicIgrok20_0 = vPozicProtivnik37_0 Then
+                            vPozicIgrok20_1 = vPozicIgrok20(v20, 1)
                             ' The advantage test is made on col 1 of the 20 row, but the move
                             ' stored is the 37 row's own col 0 cell. The arguments -1, -1, 0
                             ' differ from the -1, 1 form used by the prize routines.
-                            If f2.fNotToLoseAdvantage(vPozicIgrok32_1, -1, -1, 0) = True Then
-                                vPozicIgrok = vPozicProtivpik38_0
+                            If f2.fNotToLoseAdvantage(vPozicIgrok20_1, -1, -1, 0) = True Then
+                                vPozicIgrok = vPozicProtivnik37_0
                                 vFlag3 = 1
                                 Exit Sub
                             End If
                         End If
-                    Next v32
+                    Next v20
                 End If
-            Next v38
+            Next v37
         End If
     End Sub
 
@@ -367,7 +367,7 @@ Partial Public Class myPriv1
         Dim vtemp2_0 As Integer
         Dim vPozicIgrok24_0 As Integer
         Dim vPozicIgrok24_6 As Integer
-        Dim vPozicProtivnik17_0 As Integer
+        Dim vKey As Integer
         Dim vPozicIgrok15_0 As Integer
         Dim vPozicIgrok15_1 As Integer
         Dim vPozicIgrok15_2 As Integer
@@ -400,8 +400,8 @@ Partial Public Class myPriv1
             ' evaluated, as in f3_Advantage_prize_20.
             If f2.fCourseIsResolved(vPozicIgrok24_0, 2) And (Igrok = "0" Or (Igrok = "+" And f2.fCheck_DangerousCagesAtDagger(vPozicIgrok24_0) = False And vPozicIgrok24_6 = 0)) And f2.fNotToLoseAdvantage(vzIg_1, vtemp1_0, -1, 1) And f2.fNotToLoseAdvantage(vzIg_2, vtemp1_0, -1, 1) And f2.fNotToLoseAdvantage(vzIg_3, vtemp1_0, -1, 1) Then
                 For v15_0 = 0 To vNumPozicIgrok15 - 1
-                    vPozicProtivnik17_0 = vPozicIgrok15(v15_0, 0)
-                    If vPozicProtivnik17_0 = vPozicIgrok24_0 Then
+                    vKey = vPozicIgrok15(v15_0, 0)
+                    If vKey = vPozicIgrok24_0 Then
                         vPozicIgrok15_0 = vPozicIgrok15(v15_0, 0)
                         vPozicIgrok15_1 = vPozicIgrok15(v15_0, 1)
                         vPozicIgrok15_2 = vPozicIgrok15(v15_0, 2)
@@ -412,8 +412,8 @@ Partial Public Class myPriv1
                         ' Col 8 of the first 15 row must be 0 only when Igrok is "+".
                         If vtemp3_0 <> vtemp1_0 And vtemp3_0 <> vtemp2_0 And f2.fAdvantage_loss(vPozicIgrok15_6) = False And f2.fAdvantage_loss(vPozicIgrok15_7) = False And (Igrok = "0" Or (Igrok = "+" And vPozicIgrok15_8 = 0)) Then
                             For v15_1 = 0 To vNumPozicIgrok15 - 1
-                                vPozicProtivnik17_0 = vPozicIgrok15(v15_1, 0)
-                                If vPozicProtivnik17_0 = vPozicIgrok15_1 OrElse vPozicProtivnik17_0 = vPozicIgrok15_2 Then
+                                vKey = vPozicIgrok15(v15_1, 0)
+                                If vKey = vPozicIgrok15_1 OrElse vKey = vPozicIgrok15_2 Then
                                     vPozicIgrok15n_0 = vPozicIgrok15(v15_1, 0)
                                     vPozicIgrok15n_1 = vPozicIgrok15(v15_1, 1)
                                     vPozicIgrok15n_2 = vPozicIgrok15(v15_1, 2)
@@ -423,13 +423,13 @@ Partial Public Class myPriv1
                                     If vtemp3_0 <> vtemp3_1 And f2.fAdvantage_loss(vPozicIgrok15n_6) = False And f2.fAdvantage_loss(vPozicIgrok15n_7) = False Then
                                         vFound1 = 0
                                         If vFound1 = 0 Then
-                                            If vPozicProtivnik17_0 = vPozicIgrok15_1 Then
+                                            If vKey = vPozicIgrok15_1 Then
                                                 vtemp4_0 = vPozicIgrok15_2
                                                 vFound1 = 1
                                             End If
                                         End If
                                         If vFound1 = 0 Then
-                                            If vPozicProtivnik17_0 = vPozicIgrok15_2 Then
+                                            If vKey = vPozicIgrok15_2 Then
                                                 vtemp4_0 = vPozicIgrok15_1
                                                 vFound1 = 1
                                             End If
@@ -437,11 +437,11 @@ Partial Public Class myPriv1
                                         If vFound1 = 1 Then
                                             If f2.fAdvantage_loss(vtemp4_0) = False Then
                                                 For v27_0 = 0 To vNumPozicIgrok27 - 1
-                                                    vPozicProtivnik17_0 = vPozicIgrok27(v27_0, 0)
+                                                    vKey = vPozicIgrok27(v27_0, 0)
                                                     ' Unlike f3_Advantage_prize_20, the 27 row may
                                                     ' anchor on either end of the second 15 row, not on
                                                     ' its col 0.
-                                                    If vPozicProtivnik17_0 = vPozicIgrok15n_1 OrElse vPozicProtivnik17_0 = vPozicIgrok15n_2 Then
+                                                    If vKey = vPozicIgrok15n_1 OrElse vKey = vPozicIgrok15n_2 Then
                                                         vPozicIgrok27_0 = vPozicIgrok27(v27_0, 0)
                                                         vPozicIgrok27_1 = vPozicIgrok27(v27_0, 1)
                                                         vPozicIgrok27_2 = vPozicIgrok27(v27_0, 2)
@@ -450,13 +450,13 @@ Partial Public Class myPriv1
                                                         If vtemp3_1 <> vPozicIgrok27_3 And vtemp3_1 <> vPozicIgrok27_4 Then
                                                             vFound2 = 0
                                                             If vFound2 = 0 Then
-                                                                If vPozicProtivnik17_0 = vPozicIgrok15n_1 Then
+                                                                If vKey = vPozicIgrok15n_1 Then
                                                                     vtemp5_0 = vPozicIgrok15n_2
                                                                     vFound2 = 1
                                                                 End If
                                                             End If
                                                             If vFound2 = 0 Then
-                                                                If vPozicProtivnik17_0 = vPozicIgrok15n_2 Then
+                                                                If vKey = vPozicIgrok15n_2 Then
                                                                     vtemp5_0 = vPozicIgrok15n_1
                                                                     vFound2 = 1
                                                                 End If
