@@ -12,7 +12,7 @@ Partial Public Class myPriv1
         ' Every working value lives at method scope and keeps its last value across loop passes.
         ' Each value that the final checks read is written on the same path before it is read.
         Dim [oN] As Integer
-        Dim vPozicIgrok23 As Integer
+        Dim vKey24 As Integer
         Dim vCagePoint_1, vCagePoint_2 As Integer
         Dim vDelta_Cage_1, vDelta_Cage_2, vZeta_Cage_1, vZeta_Cage_2 As Integer
         ' In VB each comma group takes the type that ends it, so every name declared here is
@@ -47,7 +47,7 @@ Partial Public Class myPriv1
                 ' is skipped.
                 vPoz122 = vPozicIgrok24(vPoz, 3)
                 'Challenger clique gamma
-                vPozicIgrok23 = vPozicIgrok24(vPoz, 0)
+                vKey24 = vPozicIgrok24(vPoz, 0)
                 'сli "Advantage" - loss
                 If f2.fAdvantage_loss(vCagePoint_1) = False And f2.fAdvantage_loss(vCagePoint_2) = False Then
 
@@ -58,7 +58,7 @@ Partial Public Class myPriv1
 
                         ' Only rows keyed on the candidate move are followed. The loop scans the
                         ' whole table, so several rows with the same key are each tried in turn.
-                        If [oN] = vPozicIgrok23 Then
+                        If [oN] = vKey24 Then
 
                             'challenger clique epsilon
                             vPoz151 = vPozicIgrok15(vPozicIgrok151, 0)
@@ -309,11 +309,11 @@ Partial Public Class myPriv1
                                                                                                         ' candidate. And and Or do not short-circuit in VB,
                                                                                                         ' so fCheck_DangerousCagesAtDagger is still called
                                                                                                         ' when Igrok is "0".
-                                                                                                        If f2.fCourseIsResolved_2(vPozicIgrok23, n) = True And (Igrok = "+" And f2.fCheck_DangerousCagesAtDagger(vPozicIgrok23) = False Or Igrok = "0") Then
+                                                                                                        If f2.fCourseIsResolved_2(vKey24, n) = True And (Igrok = "+" And f2.fCheck_DangerousCagesAtDagger(vKey24) = False Or Igrok = "0") Then
                                                                                                             ' The first combination that passes every check, in
                                                                                                             ' table order, wins. Rows later in any table are
                                                                                                             ' never looked at once one is accepted.
-                                                                                                            vPozicIgrok = vPozicIgrok23
+                                                                                                            vPozicIgrok = vKey24
                                                                                                             ' This method only ever sets vFlag3 to 1 and never
                                                                                                             ' back to 0. A caller that reads the flag after this
                                                                                                             ' call sees a 1 left from any earlier success as
@@ -378,10 +378,10 @@ Partial Public Class myPriv1
                 'who should not have a prey club
                 vPoz121 = vPozicProtivnik24(vPoz, 2)
                 ' This uses the same column layout as the own-side table 24. The candidate is
-                ' still kept in vPozicIgrok23, and it is what gets written to vPozicIgrok.
+                ' still kept in vKey24, and it is what gets written to vPozicIgrok.
                 vPoz122 = vPozicProtivnik24(vPoz, 3)
                 'challenger clique delta
-                vPozicIgrok23 = vPozicProtivnik24(vPoz, 0)
+                vKey24 = vPozicProtivnik24(vPoz, 0)
 
                 'check for "Advantage" - win
                 If f2.fAdvantage_prize_4Z(vCagePoint_1) = False And f2.fAdvantage_prize_4Z(vCagePoint_2) = False Then
@@ -394,7 +394,7 @@ Partial Public Class myPriv1
                         ' From here on every cage test uses fAdvantage_prize_4Z instead of
                         ' fAdvantage_loss. The key matching and the pair rules are the same as in
                         ' the n = 2 branch.
-                        If [oN] = vPozicIgrok23 Then
+                        If [oN] = vKey24 Then
 
                             'challenger clique epsilon
                             vPoz151 = vPozicProtivnik15(vPozicProtivnik151, 0)
@@ -612,14 +612,14 @@ Partial Public Class myPriv1
                                                                                                         ' "+" And no dangerous cages) Or Igrok = "0". Every
                                                                                                         ' call here runs, because And and Or do not
                                                                                                         ' short-circuit.
-                                                                                                        If f2.fCourseIsResolved_2(vPozicIgrok23, n) = True _
-                                                                                                        And f2.fCourseIsResolved_2(vPozicIgrok23, 2) = True _
-                                                                                                        And (Igrok = "+" And f2.fCheck_DangerousCagesAtDagger(vPozicIgrok23) = False Or Igrok = "0") Then
+                                                                                                        If f2.fCourseIsResolved_2(vKey24, n) = True _
+                                                                                                        And f2.fCourseIsResolved_2(vKey24, 2) = True _
+                                                                                                        And (Igrok = "+" And f2.fCheck_DangerousCagesAtDagger(vKey24) = False Or Igrok = "0") Then
 
                                                                                                             ' As in the n = 2 branch, the first accepted
                                                                                                             ' candidate is written, and Exit Sub leaves every
                                                                                                             ' loop. vFlag3 is never reset here.
-                                                                                                            vPozicIgrok = vPozicIgrok23
+                                                                                                            vPozicIgrok = vKey24
                                                                                                             vFlag3 = 1
 
                                                                                                             Exit Sub
