@@ -16,8 +16,8 @@ Partial Public Class myPriv1
 		Dim vPos1, vPos1_1 As Integer
 		Dim vPozProtivn1G, vPozProtivn1G_1, vPozProtivn2G_1, vPozProtivn2G_1_1, vPozProtivn2G_2 As Integer
 		Dim vPozProtivn15_1, vPozProtivn15_2, vPozProtivn15_3, vPozProtivn15_4 As Integer
-		Dim vPozIgrok27_1_1, vPozIgrok27_2_1, vPozIgrok27_3_1, vPozIgrok27_4_1 As Integer
-		Dim vPozIgrok27_1, vPozIgrok27_2, vPozIgrok27_3, vPozIgrok27_4, vPozIgrok27_5 As Integer
+		Dim vPozProtivn15b_1, vPozProtivn15b_2, vPozProtivn15b_3, vPozProtivn15b_4 As Integer
+		Dim vPozProtivn27_1, vPozProtivn27_2, vPozProtivn27_3, vPozProtivn27_4, vPozProtivn27_5 As Integer
 		Dim vPozIgrok15_1, vPozIgrok15_2, vPozIgrok15_3, vPozIgrok15_4, vPozIgrok15_5 As Integer
 
 
@@ -43,10 +43,10 @@ Partial Public Class myPriv1
                 Select Case vPos1
                     Case vPozProtivn1G 'gornja Karta-n
                         vPozProtivn1G_1 = myGlobalData.vPozicProtivnik15(kT, 0) 'gornja Karta-n
-                        vPozIgrok27_1_1 = myGlobalData.vPozicProtivnik15(kT, 1) 'donja lijeva Karta-n
-                        vPozIgrok27_2_1 = myGlobalData.vPozicProtivnik15(kT, 2) 'donja lijeva Karta-n
-                        vPozIgrok27_3_1 = myGlobalData.vPozicProtivnik15(kT, 6) 'donja desna Karta-n
-                        vPozIgrok27_4_1 = myGlobalData.vPozicProtivnik15(kT, 7) 'donja desna Karta-n
+                        vPozProtivn15b_1 = myGlobalData.vPozicProtivnik15(kT, 1) 'donja lijeva Karta-n
+                        vPozProtivn15b_2 = myGlobalData.vPozicProtivnik15(kT, 2) 'donja lijeva Karta-n
+                        vPozProtivn15b_3 = myGlobalData.vPozicProtivnik15(kT, 6) 'donja desna Karta-n
+                        vPozProtivn15b_4 = myGlobalData.vPozicProtivnik15(kT, 7) 'donja desna Karta-n
                         vPozProtivn2G_1_1 = myGlobalData.vPozicProtivnik15(kT, 3)
 
                         If vPozProtivn2G_1 <> vPozProtivn2G_1_1 Then
@@ -72,11 +72,11 @@ Partial Public Class myPriv1
                                                     vPos1 = myGlobalData.vPozicProtivnik27(kProt, 0)
                                                     Select Case vPos1
                                                         Case vPozProtivn1G 'gornja Karta-n
-                                                            vPozIgrok27_1 = myGlobalData.vPozicProtivnik27(kProt, 0) 'gornja Karta-n
-                                                            vPozIgrok27_2 = myGlobalData.vPozicProtivnik27(kProt, 1) 'donja lijeva Karta-n
-                                                            vPozIgrok27_3 = myGlobalData.vPozicProtivnik27(kProt, 2) 'donja lijeva Karta-n
-                                                            vPozIgrok27_4 = myGlobalData.vPozicProtivnik27(kProt, 3) 'donja desna Karta-n
-                                                            vPozIgrok27_5 = myGlobalData.vPozicProtivnik27(kProt, 4) 'donja desna Karta-n
+                                                            vPozProtivn27_1 = myGlobalData.vPozicProtivnik27(kProt, 0) 'gornja Karta-n
+                                                            vPozProtivn27_2 = myGlobalData.vPozicProtivnik27(kProt, 1) 'donja lijeva Karta-n
+                                                            vPozProtivn27_3 = myGlobalData.vPozicProtivnik27(kProt, 2) 'donja lijeva Karta-n
+                                                            vPozProtivn27_4 = myGlobalData.vPozicProtivnik27(kProt, 3) 'donja desna Karta-n
+                                                            vPozProtivn27_5 = myGlobalData.vPozicProtivnik27(kProt, 4) 'donja desna Karta-n
                                                             If 1 = 1 Then
                                                                 myGlobalData.vPozicIgrok = vPozProtivn1G
                                                                 vFlag3 = 1
