@@ -47,7 +47,7 @@ Partial Public Class myPriv1
         Dim voPozicIgrok24_f5 As Integer
         Dim voPozicProtivnik24 As Integer
         Dim voPozicProtivnik24_2 As Integer
-        Dim voPozicProtivnik23_a2 As Integer
+        Dim voPozicProtivnik24_a2 As Integer
         Dim voPozicProtivnik24_a3 As Integer
         Dim voPozicProtivnik24_a4 As Integer
         Dim vNewPozicProtivnik24 As Integer
@@ -312,13 +312,13 @@ Partial Public Class myPriv1
             For vvIndexOldPozicProtivnik24 = 0 To vNumPozicProtivnik24 - 1
                 voPozicProtivnik24 = vPozicProtivnik24(vvIndexOldPozicProtivnik24, 1)
                 voPozicProtivnik24_2 = vPozicProtivnik24(vvIndexOldPozicProtivnik24, 4)
-                voPozicProtivnik23_a2 = vPozicProtivnik24(vvIndexOldPozicProtivnik24, 5)
+                voPozicProtivnik24_a2 = vPozicProtivnik24(vvIndexOldPozicProtivnik24, 5)
                 voPozicProtivnik24_a3 = vPozicProtivnik24(vvIndexOldPozicProtivnik24, 2)
                 voPozicProtivnik24_a4 = vPozicProtivnik24(vvIndexOldPozicProtivnik24, 3)
                 vNewPozicProtivnik24 = vPozicProtivnik24(vvIndexOldPozicProtivnik24, 0)
                 ' All three cells of the opponent 24 row must fail fAdvantage_prize_4Z before the
                 ' chain is followed.
-                If Not f2.fAdvantage_prize_4Z(voPozicProtivnik24) And Not f2.fAdvantage_prize_4Z(voPozicProtivnik24_2) And Not f2.fAdvantage_prize_4Z(voPozicProtivnik23_a2) Then
+                If Not f2.fAdvantage_prize_4Z(voPozicProtivnik24) And Not f2.fAdvantage_prize_4Z(voPozicProtivnik24_2) And Not f2.fAdvantage_prize_4Z(voPozicProtivnik24_a2) Then
                     For vvIndexOldPozicProtivnik27 = 0 To vNumPozicProtivnik27 - 1
                         vNewPoziciaActiveProtivnik = vPozicProtivnik27(vvIndexOldPozicProtivnik27, 0)
                         If vNewPoziciaActiveProtivnik = vNewPozicProtivnik24 Then
