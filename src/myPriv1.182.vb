@@ -116,7 +116,7 @@ Partial Public Class myPriv1
         Dim Flag1Nestr, Flag4Nestr, iFlagIzn, FlagIzn1, FlagIzn4 As Integer
         Dim i2Izn As Integer
         Dim izn1 As String
-        Dim iCodeErrStr, iFlagIzn1, iFlagIzn2 As Integer
+        Dim iPrevBar, iFlagIzn1, iFlagIzn2 As Integer
         Dim i4, i5 As Integer
         Dim sr As System.IO.StreamReader
         Dim sw As System.IO.StreamWriter
@@ -228,7 +228,7 @@ Partial Public Class myPriv1
                             iFlagIzn2 = 0
                             iFlagIzn1 = 0
                             Flag4Nestr = 0
-                            iCodeErrStr = -1
+                            iPrevBar = -1
                             r1 = -1
                             Flag1Nestr = 0
                             FlagIzn1 = 0
@@ -251,11 +251,11 @@ Partial Public Class myPriv1
                                     iFlagIzn1 = 1
                                 ElseIf charstr = "|" And Flag1Nestr = 0 Then
                                     Flag1Nestr = 1
-                                    iCodeErrStr = i 'Запомнили N1 - 1
+                                    iPrevBar = i 'Запомнили N1 - 1
                                 ElseIf charstr = "|" And Flag1Nestr = 1 Then
                                     r1 = i
-                                    strngNestStr = CourseText.Substring(iCodeErrStr + 1, r1 - iCodeErrStr - 1)
-                                    iCodeErrStr = i
+                                    strngNestStr = CourseText.Substring(iPrevBar + 1, r1 - iPrevBar - 1)
+                                    iPrevBar = i
                                     'Проверяем на строку на пустоту!!!
                                     If f.fCheckInteger(strngNestStr) = True Then
                                         iiz = System.Convert.ToInt32(strngNestStr)
