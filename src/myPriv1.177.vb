@@ -11,8 +11,8 @@ Partial Public Class myPriv1
         Dim vData As String
         Dim vByte As Char
         Dim file_Name As String
-        Dim rgx As System.IO.StreamReader
-        Dim rgx1 As System.IO.StreamWriter
+        Dim reader As System.IO.StreamReader
+        Dim writer As System.IO.StreamWriter
         Dim Kol, K, L As Integer
         Dim i_end, j_end As Integer
         ' Slots 0 to 9 hold the "$" cells and slots 10 to 17 the letters V, O, N, Y, X, C, Z, M.
@@ -35,43 +35,43 @@ Partial Public Class myPriv1
             ' Each template is written to its own temp file, read back line by line and deleted
             ' before the next one is loaded.
             file_Name = System.IO.Path.GetTempFileName
-            rgx1 = System.IO.File.CreateText(file_Name)
+            writer = System.IO.File.CreateText(file_Name)
             '========================================================================
             If jj = 0 Then
-                rgx1.WriteLine(My.Resources._2_S1)
+                writer.WriteLine(My.Resources._2_S1)
 
             End If
             If jj = 1 Then
-                rgx1.WriteLine(My.Resources._2_S2)
+                writer.WriteLine(My.Resources._2_S2)
 
             End If
             If jj = 2 Then
-                rgx1.WriteLine(My.Resources._2_S3)
+                writer.WriteLine(My.Resources._2_S3)
 
             End If
             If jj = 3 Then
-                rgx1.WriteLine(My.Resources._2_S4)
+                writer.WriteLine(My.Resources._2_S4)
 
             End If
             If jj = 4 Then
-                rgx1.WriteLine(My.Resources._2_S5)
+                writer.WriteLine(My.Resources._2_S5)
 
             End If
             If jj = 5 Then
-                rgx1.WriteLine(My.Resources._2_S6)
+                writer.WriteLine(My.Resources._2_S6)
 
             End If
             If jj = 6 Then
-                rgx1.WriteLine(My.Resources._2_S7)
+                writer.WriteLine(My.Resources._2_S7)
 
             End If
             If jj = 7 Then
-                rgx1.WriteLine(My.Resources._2_S8)
+                writer.WriteLine(My.Resources._2_S8)
 
             End If
 
             '=========================================================================
-            rgx1.Close()
+            writer.Close()
             ' da and da1 must match where the anchor sits in each template and agree with the
             ' a1/a2 bounds used for that template when scanning.
             If jj = 0 Then
@@ -100,8 +100,8 @@ Partial Public Class myPriv1
             End If
             Kol = 0
             L = 0
-            rgx = System.IO.File.OpenText(file_Name)
-            a = rgx.ReadLine
+            reader = System.IO.File.OpenText(file_Name)
+            a = reader.ReadLine
 
             ' A String compared with Nothing is compared as an empty string, so a blank line ends
             ' the template as well as the end of the file.
@@ -142,9 +142,9 @@ Partial Public Class myPriv1
 
                 Next I
                 L = L + 1
-                a = rgx.ReadLine
+                a = reader.ReadLine
             Loop
-            rgx.Close()
+            reader.Close()
             System.IO.File.Delete(file_Name)
         Next jj
 
