@@ -558,9 +558,9 @@ Partial Public Class myPriv1
         ' Поиск шаблонов
         '
         Dim b As Char
-        Dim SearchDirectory As StreamReader
+        Dim reader As StreamReader
         Dim tempFile As String
-        Dim CreateTextFile As StreamWriter
+        Dim writer As StreamWriter
         Dim xB As String
         Dim xC As Integer
         Dim xD As Integer
@@ -595,35 +595,35 @@ Partial Public Class myPriv1
             '
             tempFile = IO.Path.GetTempFileName()
             ' Each resource text is written to a temporary file and read back line by line.
-            CreateTextFile = System.IO.File.CreateText(tempFile)
+            writer = System.IO.File.CreateText(tempFile)
             '
             If Wt = 0 Then
-                CreateTextFile.WriteLine(My.Resources.S1)
+                writer.WriteLine(My.Resources.S1)
             End If
             If Wt = 1 Then
-                CreateTextFile.WriteLine(My.Resources.S2)
+                writer.WriteLine(My.Resources.S2)
             End If
             If Wt = 2 Then
-                CreateTextFile.WriteLine(My.Resources.S3)
+                writer.WriteLine(My.Resources.S3)
             End If
             If Wt = 3 Then
-                CreateTextFile.WriteLine(My.Resources.S4)
+                writer.WriteLine(My.Resources.S4)
             End If
             If Wt = 4 Then
-                CreateTextFile.WriteLine(My.Resources.S5)
+                writer.WriteLine(My.Resources.S5)
             End If
             If Wt = 5 Then
-                CreateTextFile.WriteLine(My.Resources.S6)
+                writer.WriteLine(My.Resources.S6)
             End If
             If Wt = 6 Then
-                CreateTextFile.WriteLine(My.Resources.S7)
+                writer.WriteLine(My.Resources.S7)
             End If
             If Wt = 7 Then
-                CreateTextFile.WriteLine(My.Resources.S8)
+                writer.WriteLine(My.Resources.S8)
             End If
             ' Close flushes the writer; it must come before OpenText, or the reader can see a
             ' partial or empty file.
-            CreateTextFile.Close()
+            writer.Close()
             '
             ' Определяет центр выкладки
             '
@@ -638,8 +638,8 @@ Partial Public Class myPriv1
             If Wt = 7 Then v1 = 2 : v2 = 2
             '
             vX = 0 : vY = 0
-            SearchDirectory = IO.File.OpenText(tempFile)
-            pS = SearchDirectory.ReadLine()
+            reader = IO.File.OpenText(tempFile)
+            pS = reader.ReadLine()
             ' ReadLine returns an empty string for a blank line and Nothing at the end of the
             ' text, and VB string equality treats both as equal to vbNullString. So each template
             ' ends at its first blank line, and a template whose first line is blank leaves its
@@ -673,10 +673,10 @@ Partial Public Class myPriv1
                     '
                 Next
                 vY += 1
-                pS = SearchDirectory.ReadLine()
+                pS = reader.ReadLine()
                 '
             Loop
-            SearchDirectory.Close()
+            reader.Close()
             ' The reader is closed first, so the delete does not hit a file that is still open.
             IO.File.Delete(tempFile)
             '
