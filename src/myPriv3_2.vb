@@ -88,7 +88,7 @@ Public Class myPriv3_2
 
             ' Two passes, each starting with fresh lists. The first pass also builds the tallies
             ' the second one uses.
-            For Fcage7 = 0 To 1
+            For vPass = 0 To 1
                 If vpole12 Is Nothing Then
 
                 Else
@@ -127,7 +127,7 @@ Public Class myPriv3_2
 
                 obj3_1.fLoadShablon33(vpole12)
 
-                If Fcage7 = 0 Then
+                If vPass = 0 Then
                     ' Runs on the first pass only, so the second pass judges lines against
                     ' first-pass counts. Each row of vPozicBlockCross2 holds a position and how
                     ' often it appears in vPozicClosedCages; a repeat raises the count instead of
