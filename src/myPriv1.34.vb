@@ -7,7 +7,7 @@ Partial Public Class myPriv1
     ''' </summary>
     Private Sub fProtection_14Z_14_11B_Plus_11B_13_Plus_11B_12_Plus_12_22_Plus_13_24Z_22()
         Dim vPriz1, vPriz2 As Integer
-        Dim vPagoda As Integer
+        Dim i20 As Integer
         Dim vPozic1, vPrice1, vDirect1, vLen1, vDirect11, vDirect12 As Integer
         Dim vPozic0, vPrice0, vDirect0, vLen0 As Integer
         Dim vPozic4, vPrice4, vDirect4, vLen4 As Integer
@@ -26,13 +26,13 @@ Partial Public Class myPriv1
         Dim vPosB1, vPosB2, vPosB3 As Integer
 
 
-        For vPagoda = 0 To vNumPozicProtivnik20 - 1
+        For i20 = 0 To vNumPozicProtivnik20 - 1
 
-            vPozic0 = vPozicProtivnik20(vPagoda, 0)
-            vPrice0 = vPozicProtivnik20(vPagoda, 1)
-            vDirect0 = vPozicProtivnik20(vPagoda, 3)
-            vLen4 = vPozicProtivnik20(vPagoda, 4)
-            vLen5 = vPozicProtivnik20(vPagoda, 5)
+            vPozic0 = vPozicProtivnik20(i20, 0)
+            vPrice0 = vPozicProtivnik20(i20, 1)
+            vDirect0 = vPozicProtivnik20(i20, 3)
+            vLen4 = vPozicProtivnik20(i20, 4)
+            vLen5 = vPozicProtivnik20(i20, 5)
 
 
             ' The candidate is kept only when f2.fPosRoundPos accepts it together with column 1,
@@ -378,7 +378,7 @@ Partial Public Class myPriv1
     ''' </summary>
     Private Sub fProtection_14Z_14_Plus_14Z_12_Plus_12_24Z()
         Dim vPriz1, vPriz2, vPriz5 As Integer
-        Dim vPagoda As Integer
+        Dim i20 As Integer
         Dim vPozic1 As Integer
         Dim vPozic0, vPrice0, vDirect0 As Integer
         Dim vPozic4, vPrice4, vDirect4, vLen4 As Integer
@@ -389,13 +389,13 @@ Partial Public Class myPriv1
         Dim vA1 As Integer
 
 
-        For vPagoda = 0 To vNumPozicProtivnik20 - 1
+        For i20 = 0 To vNumPozicProtivnik20 - 1
 
-            vPozic0 = vPozicProtivnik20(vPagoda, 0)
-            vPrice0 = vPozicProtivnik20(vPagoda, 1)
-            vDirect0 = vPozicProtivnik20(vPagoda, 3)
-            vLen4 = vPozicProtivnik20(vPagoda, 4)
-            vLen5 = vPozicProtivnik20(vPagoda, 5)
+            vPozic0 = vPozicProtivnik20(i20, 0)
+            vPrice0 = vPozicProtivnik20(i20, 1)
+            vDirect0 = vPozicProtivnik20(i20, 3)
+            vLen4 = vPozicProtivnik20(i20, 4)
+            vLen5 = vPozicProtivnik20(i20, 5)
 
 
             If f2.fPosRoundPos(vPozic0, vPrice0) Then
