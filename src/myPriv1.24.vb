@@ -184,18 +184,18 @@ Partial Public Class myPriv1
                                                                                                 Dim u1 As Integer = vPozicIgrok24(a, 1)
                                                                                                 Dim u2 As Integer = vPozicIgrok24(a, 4)
                                                                                                 Dim u3 As Integer = vPozicIgrok24(a, 5)
-                                                                                                Dim temp_lux As Integer = vPozicIgrok24(a, 2)
-                                                                                                Dim temp_boom As Integer = vPozicIgrok24(a, 3)
-                                                                                                Dim RoomId As Integer = vPozicIgrok24(a, 0)
+                                                                                                Dim v24_2 As Integer = vPozicIgrok24(a, 2)
+                                                                                                Dim v24_3 As Integer = vPozicIgrok24(a, 3)
+                                                                                                Dim v24_0 As Integer = vPozicIgrok24(a, 0)
 
                                                                                                 ' And binds tighter than Or, so this reads as
-                                                                                                ' (temp_lux = t And temp_boom = u) Or (temp_lux = u
-                                                                                                ' And temp_boom = t). A row whose columns 2 and 3
+                                                                                                ' (v24_2 = t And v24_3 = u) Or (v24_2 = u
+                                                                                                ' And v24_3 = t). A row whose columns 2 and 3
                                                                                                 ' hold the same pair as t and u, in either order, is
                                                                                                 ' skipped by the empty Then branch. Example: t = 7,
                                                                                                 ' u = 3 skips rows holding 7, 3 or 3, 7, but not 7,
                                                                                                 ' 7.
-                                                                                                If temp_lux = t And temp_boom = u Or temp_lux = u And temp_boom = t Then
+                                                                                                If v24_2 = t And v24_3 = u Or v24_2 = u And v24_3 = t Then
                                                                                                 Else
 
                                                                                                     ' Columns 1, 4 and 5 of the row must all pass. All
@@ -208,25 +208,25 @@ Partial Public Class myPriv1
 
 
                                                                                                         ' Keeps the two of the three cells other than
-                                                                                                        ' RoomId, with the first match winning in the order
+                                                                                                        ' v24_0, with the first match winning in the order
                                                                                                         ' affect_cage_3_0, _1, _2. Example: 5, 9, 20 with
-                                                                                                        ' RoomId = 9 leave 5 and 20.
+                                                                                                        ' v24_0 = 9 leave 5 and 20.
                                                                                                         If affect_cage_12 = 0 Then
-                                                                                                            If RoomId = affect_cage_3_0 Then
+                                                                                                            If v24_0 = affect_cage_3_0 Then
                                                                                                                 affect_cage_12_c0 = affect_cage_3_1
                                                                                                                 affect_cage_12_c1 = affect_cage_3_2
                                                                                                                 affect_cage_12 = 1
                                                                                                             End If
                                                                                                         End If
                                                                                                         If affect_cage_12 = 0 Then
-                                                                                                            If RoomId = affect_cage_3_1 Then
+                                                                                                            If v24_0 = affect_cage_3_1 Then
                                                                                                                 affect_cage_12_c0 = affect_cage_3_0
                                                                                                                 affect_cage_12_c1 = affect_cage_3_2
                                                                                                                 affect_cage_12 = 1
                                                                                                             End If
                                                                                                         End If
                                                                                                         If affect_cage_12 = 0 Then
-                                                                                                            If RoomId = affect_cage_3_2 Then
+                                                                                                            If v24_0 = affect_cage_3_2 Then
                                                                                                                 affect_cage_12_c0 = affect_cage_3_0
                                                                                                                 affect_cage_12_c1 = affect_cage_3_1
                                                                                                                 affect_cage_12 = 1
@@ -497,14 +497,14 @@ Partial Public Class myPriv1
                                                                                                 Dim u1 As Integer = vPozicProtivnik24(a, 1)
                                                                                                 Dim u2 As Integer = vPozicProtivnik24(a, 4)
                                                                                                 Dim u3 As Integer = vPozicProtivnik24(a, 5)
-                                                                                                Dim temp_lux As Integer = vPozicProtivnik24(a, 2)
-                                                                                                Dim temp_boom As Integer = vPozicProtivnik24(a, 3)
-                                                                                                Dim RoomId As Integer = vPozicProtivnik24(a, 0)
+                                                                                                Dim v24_2 As Integer = vPozicProtivnik24(a, 2)
+                                                                                                Dim v24_3 As Integer = vPozicProtivnik24(a, 3)
+                                                                                                Dim v24_0 As Integer = vPozicProtivnik24(a, 0)
 
-                                                                                                ' Reads as (temp_lux = t And temp_boom = u) Or
-                                                                                                ' (temp_lux = u And temp_boom = t). A row repeating
+                                                                                                ' Reads as (v24_2 = t And v24_3 = u) Or
+                                                                                                ' (v24_2 = u And v24_3 = t). A row repeating
                                                                                                 ' the t/u pair in either order is skipped.
-                                                                                                If temp_lux = t And temp_boom = u Or temp_lux = u And temp_boom = t Then
+                                                                                                If v24_2 = t And v24_3 = u Or v24_2 = u And v24_3 = t Then
                                                                                                 Else
 
                                                                                                     ' Columns 1, 4 and 5 must all pass.
@@ -515,24 +515,24 @@ Partial Public Class myPriv1
                                                                                                         Dim affect_cage_12_c1 As Integer
 
 
-                                                                                                        ' Keeps the two leftover cells other than RoomId.
-                                                                                                        ' Example: 5, 9, 20 with RoomId = 9 leave 5 and 20.
+                                                                                                        ' Keeps the two leftover cells other than v24_0.
+                                                                                                        ' Example: 5, 9, 20 with v24_0 = 9 leave 5 and 20.
                                                                                                         If affect_cage_12 = 0 Then
-                                                                                                            If RoomId = affect_cage_3_0 Then
+                                                                                                            If v24_0 = affect_cage_3_0 Then
                                                                                                                 affect_cage_12_c0 = affect_cage_3_1
                                                                                                                 affect_cage_12_c1 = affect_cage_3_2
                                                                                                                 affect_cage_12 = 1
                                                                                                             End If
                                                                                                         End If
                                                                                                         If affect_cage_12 = 0 Then
-                                                                                                            If RoomId = affect_cage_3_1 Then
+                                                                                                            If v24_0 = affect_cage_3_1 Then
                                                                                                                 affect_cage_12_c0 = affect_cage_3_0
                                                                                                                 affect_cage_12_c1 = affect_cage_3_2
                                                                                                                 affect_cage_12 = 1
                                                                                                             End If
                                                                                                         End If
                                                                                                         If affect_cage_12 = 0 Then
-                                                                                                            If RoomId = affect_cage_3_2 Then
+                                                                                                            If v24_0 = affect_cage_3_2 Then
                                                                                                                 affect_cage_12_c0 = affect_cage_3_0
                                                                                                                 affect_cage_12_c1 = affect_cage_3_1
                                                                                                                 affect_cage_12 = 1
