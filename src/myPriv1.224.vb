@@ -358,12 +358,12 @@ Partial Public Class myPriv1
         Dim fi1 As Integer, fj1 As Integer, fk1 As Integer, fl1 As Integer
         Dim fi_TOTAL As Integer
 
-        Dim T3_prava_slava_1 As Integer, T3_vid2 As Integer, T3_vid3 As Integer, T3_vid_4 As Integer, T3_vid_5 As Integer
+        Dim T3_vid1 As Integer, T3_vid2 As Integer, T3_vid3 As Integer, T3_vid_4 As Integer, T3_vid_5 As Integer
         Dim T3_cage As Integer
         Dim i As Integer, j As Integer
 
         For i = 0 To vNumPozicIgrok24 - 1
-            T3_prava_slava_1 = vPozicIgrok24(i, 1)
+            T3_vid1 = vPozicIgrok24(i, 1)
             T3_vid2 = vPozicIgrok24(i, 4)
             T3_vid3 = vPozicIgrok24(i, 5)
             T3_vid_4 = vPozicIgrok24(i, 2)
@@ -440,7 +440,7 @@ Partial Public Class myPriv1
         ' fAdvantage_prize = False replaces fNotToLoseAdvantage = True, and 1 replaces 2 in
         ' fCourseIsResolved and in the fourth argument of fMass3_Mass26.
         For i = 0 To vNumPozicProtivnik24 - 1
-            T3_prava_slava_1 = vPozicProtivnik24(i, 1)
+            T3_vid1 = vPozicProtivnik24(i, 1)
             T3_vid2 = vPozicProtivnik24(i, 4)
             T3_vid3 = vPozicProtivnik24(i, 5)
             T3_vid_4 = vPozicProtivnik24(i, 2)
