@@ -496,8 +496,8 @@ Partial Public Class myPriv1
 	''' </summary>
 	Private Sub f2F1B_2()
 		Dim lngPrizActiv, ActOther1, ActOther11, ActOther12, ActOther13, ActOther14, ActQuest1 As Integer
-		Dim vngMaxIkra As Integer
-		Dim varVaria As Integer
+		Dim vOther1 As Integer
+		Dim vOther2 As Integer
 		Dim ii, jj As Integer
 		Dim ord, oth, oth1, oth2, act_oth, pr1, pr2, pr_act_oth As Integer
 		Dim IsHole, IncludedQ1, IncludedPr1, IncludedPr2 As Integer
@@ -592,25 +592,25 @@ Partial Public Class myPriv1
 											IncludedQ1 = 0
 											' As with the outer match, the first of Otvet1,
 											' Otvet2, IncludedPr2 equal to act_oth wins, and the
-											' other two become vngMaxIkra and varVaria.
+											' other two become vOther1 and vOther2.
 											If IncludedQ1 = 0 Then
 												If act_oth = Otvet1 Then
-													vngMaxIkra = Otvet2
-													varVaria = IncludedPr2
+													vOther1 = Otvet2
+													vOther2 = IncludedPr2
 													IncludedQ1 = 1
 												End If
 											End If
 											If IncludedQ1 = 0 Then
 												If act_oth = Otvet2 Then
-													vngMaxIkra = Otvet1
-													varVaria = IncludedPr2
+													vOther1 = Otvet1
+													vOther2 = IncludedPr2
 													IncludedQ1 = 1
 												End If
 											End If
 											If IncludedQ1 = 0 Then
 												If act_oth = IncludedPr2 Then
-													vngMaxIkra = Otvet1
-													varVaria = Otvet2
+													vOther1 = Otvet1
+													vOther2 = Otvet2
 													IncludedQ1 = 1
 												End If
 											End If
@@ -618,16 +618,16 @@ Partial Public Class myPriv1
 												' pr_act_oth, from column 1 of the vPozicIgrok20
 												' match, must differ from both ActQuest1 and Int1
 												' before anything is recorded.
-												If Not myGlobalData.f2.fAdvantage_loss(vngMaxIkra) And Not myGlobalData.f2.fAdvantage_loss(varVaria) And pr_act_oth <> ActQuest1 And pr_act_oth <> Int1 Then
+												If Not myGlobalData.f2.fAdvantage_loss(vOther1) And Not myGlobalData.f2.fAdvantage_loss(vOther2) And pr_act_oth <> ActQuest1 And pr_act_oth <> Int1 Then
 													' Example: remaining positions 10, 20 and 40, with a
 													' vPozicIgrok15 row starting with 20, give
-													' vngMaxIkra=10 and varVaria=40. This records
+													' vOther1=10 and vOther2=40. This records
 													' (ActQuest1,10), (Int1,10), (ActQuest1,40) and
 													' (Int1,40) at level 2.
-													Call fMass53(ActQuest1, vngMaxIkra, C_2F2, 2, lngPrizActiv)
-													Call fMass53(Int1, vngMaxIkra, C_2F2, 2, lngPrizActiv)
-													Call fMass53(ActQuest1, varVaria, C_2F2, 2, lngPrizActiv)
-													Call fMass53(Int1, varVaria, C_2F2, 2, lngPrizActiv)
+													Call fMass53(ActQuest1, vOther1, C_2F2, 2, lngPrizActiv)
+													Call fMass53(Int1, vOther1, C_2F2, 2, lngPrizActiv)
+													Call fMass53(ActQuest1, vOther2, C_2F2, 2, lngPrizActiv)
+													Call fMass53(Int1, vOther2, C_2F2, 2, lngPrizActiv)
 												End If
 											End If
 										End If
@@ -720,31 +720,31 @@ Partial Public Class myPriv1
 											IncludedQ1 = 0
 											If IncludedQ1 = 0 Then
 												If act_oth = Otvet1 Then
-													vngMaxIkra = Otvet2
-													varVaria = IncludedPr2
+													vOther1 = Otvet2
+													vOther2 = IncludedPr2
 													IncludedQ1 = 1
 												End If
 											End If
 											If IncludedQ1 = 0 Then
 												If act_oth = Otvet2 Then
-													vngMaxIkra = Otvet1
-													varVaria = IncludedPr2
+													vOther1 = Otvet1
+													vOther2 = IncludedPr2
 													IncludedQ1 = 1
 												End If
 											End If
 											If IncludedQ1 = 0 Then
 												If act_oth = IncludedPr2 Then
-													vngMaxIkra = Otvet1
-													varVaria = Otvet2
+													vOther1 = Otvet1
+													vOther2 = Otvet2
 													IncludedQ1 = 1
 												End If
 											End If
 											If IncludedQ1 = 1 Then
-												If Not myGlobalData.f2.fAdvantage_prize_4Z(vngMaxIkra) And Not myGlobalData.f2.fAdvantage_prize_4Z(varVaria) And pr_act_oth <> ActQuest1 And pr_act_oth <> Int1 Then
-													Call fMass53(ActQuest1, vngMaxIkra, C_2F2, 1, lngPrizActiv)
-													Call fMass53(Int1, vngMaxIkra, C_2F2, 1, lngPrizActiv)
-													Call fMass53(ActQuest1, varVaria, C_2F2, 1, lngPrizActiv)
-													Call fMass53(Int1, varVaria, C_2F2, 1, lngPrizActiv)
+												If Not myGlobalData.f2.fAdvantage_prize_4Z(vOther1) And Not myGlobalData.f2.fAdvantage_prize_4Z(vOther2) And pr_act_oth <> ActQuest1 And pr_act_oth <> Int1 Then
+													Call fMass53(ActQuest1, vOther1, C_2F2, 1, lngPrizActiv)
+													Call fMass53(Int1, vOther1, C_2F2, 1, lngPrizActiv)
+													Call fMass53(ActQuest1, vOther2, C_2F2, 1, lngPrizActiv)
+													Call fMass53(Int1, vOther2, C_2F2, 1, lngPrizActiv)
 												End If
 											End If
 										End If
