@@ -8,117 +8,117 @@ Partial Public Class myPriv1
     Private Sub fProtection_4_Combo46()
         '****** Защиты 4 от Треть + Роб + прорыв оста - в этом Долгожданном прорыве белых 4-ых - Прорыв белых 4-ых - Прорыв белых четвертых ***
         '****** + обещание
-        Dim a41 As Int32
-        Dim k3, d3, z3, z33, z44, z5, z66 As Int32
-        Dim zz3, zz33, zz44, zz7, zz88, zz77 As Int32
-        Dim zzz3, zzz33, zzz44, zzz7, zzz88, zzz77, ddd3 As Int32
-        Dim zzzz3, zzzzz33, zzzzz44, zzzzz5, zzzzz66, b44, e33 As Int32
-        ' Each 30-cell k3 is tried in table order, and only 20-rows whose column 0 equals k3 go
+        Dim vFound1 As Int32
+        Dim v30_0, vKey, v20_0, v20_1, v20_3, v20_4, v20_5 As Int32
+        Dim v15_0, v15_1, v15_2, v15_6, v15_7, v15_3 As Int32
+        Dim v15b_0, v15b_1, v15b_2, v15b_6, v15b_7, v15b_3, vOther15 As Int32
+        Dim v20b_1, v20b_0, v20b_3, v20b_4, v20b_5, vFound2, vOther15b As Int32
+        ' Each 30-cell v30_0 is tried in table order, and only 20-rows whose column 0 equals v30_0 go
         ' further.
-        For a14 As Int32 = 0 To myGlobalData.vNumPozicProtivnik30 - 1
-            k3 = myGlobalData.vPozicProtivnik30(a14, 0)
-            For a18 As Int32 = 0 To myGlobalData.vNumPozicProtivnik20 - 1
-                d3 = myGlobalData.vPozicProtivnik20(a18, 0)
-                Select Case d3
-                    Case k3
-                        z3 = myGlobalData.vPozicProtivnik20(a18, 0) : z33 = myGlobalData.vPozicProtivnik20(a18, 1)
-                        z44 = myGlobalData.vPozicProtivnik20(a18, 3) : z5 = myGlobalData.vPozicProtivnik20(a18, 4) : z66 = myGlobalData.vPozicProtivnik20(a18, 5)
+        For i30 As Int32 = 0 To myGlobalData.vNumPozicProtivnik30 - 1
+            v30_0 = myGlobalData.vPozicProtivnik30(i30, 0)
+            For i20 As Int32 = 0 To myGlobalData.vNumPozicProtivnik20 - 1
+                vKey = myGlobalData.vPozicProtivnik20(i20, 0)
+                Select Case vKey
+                    Case v30_0
+                        v20_0 = myGlobalData.vPozicProtivnik20(i20, 0) : v20_1 = myGlobalData.vPozicProtivnik20(i20, 1)
+                        v20_3 = myGlobalData.vPozicProtivnik20(i20, 3) : v20_4 = myGlobalData.vPozicProtivnik20(i20, 4) : v20_5 = myGlobalData.vPozicProtivnik20(i20, 5)
                         ' And binds tighter than Or, so the bracket reads (A And B And C) Or (Not
-                        ' A And (Not B Or Not C)), with A = fPosRoundPos(z3, z33), B = (z44, z5)
-                        ' and C = (z5, z66). The row passes only when A equals (B And C). For
+                        ' A And (Not B Or Not C)), with A = fPosRoundPos(v20_0, v20_1), B = (v20_3, v20_4)
+                        ' and C = (v20_4, v20_5). The row passes only when A equals (B And C). For
                         ' example, A true, B true, C false fails, while A false, B true, C false
                         ' passes. And does not short-circuit, so every f2 call in this condition
                         ' runs even when an earlier term already decides it.
-                        If Not myGlobalData.f2.fAdvantage_prize(z33, -1, -1, 1) And (myGlobalData.f2.fPosRoundPos(z3, z33) And myGlobalData.f2.fPosRoundPos(z44, z5) And myGlobalData.f2.fPosRoundPos(z5, z66) _
-                        Or Not myGlobalData.f2.fPosRoundPos(z3, z33) And (Not myGlobalData.f2.fPosRoundPos(z44, z5) Or Not myGlobalData.f2.fPosRoundPos(z5, z66))) Then
-                            ' Only 15-rows whose column 0 is the same cell z3 are followed.
-                            For a17 As Int32 = 0 To myGlobalData.vNumPozicProtivnik15 - 1
-                                d3 = myGlobalData.vPozicProtivnik15(a17, 0)
-                                Select Case d3
-                                    Case z3
-                                        zz3 = myGlobalData.vPozicProtivnik15(a17, 0) : zz33 = myGlobalData.vPozicProtivnik15(a17, 1) : zz44 = myGlobalData.vPozicProtivnik15(a17, 2)
-                                        zz7 = myGlobalData.vPozicProtivnik15(a17, 6) : zz88 = myGlobalData.vPozicProtivnik15(a17, 7) : zz77 = myGlobalData.vPozicProtivnik15(a17, 3)
-                                        If Not myGlobalData.f2.fAdvantage_prize_4Z(zz7) And Not myGlobalData.f2.fAdvantage_prize_4Z(zz88) Then
-                                            ' The second 15-row must start on zz33 or zz44. If
-                                            ' either of those equals z3, this can be the same row
+                        If Not myGlobalData.f2.fAdvantage_prize(v20_1, -1, -1, 1) And (myGlobalData.f2.fPosRoundPos(v20_0, v20_1) And myGlobalData.f2.fPosRoundPos(v20_3, v20_4) And myGlobalData.f2.fPosRoundPos(v20_4, v20_5) _
+                        Or Not myGlobalData.f2.fPosRoundPos(v20_0, v20_1) And (Not myGlobalData.f2.fPosRoundPos(v20_3, v20_4) Or Not myGlobalData.f2.fPosRoundPos(v20_4, v20_5))) Then
+                            ' Only 15-rows whose column 0 is the same cell v20_0 are followed.
+                            For i15 As Int32 = 0 To myGlobalData.vNumPozicProtivnik15 - 1
+                                vKey = myGlobalData.vPozicProtivnik15(i15, 0)
+                                Select Case vKey
+                                    Case v20_0
+                                        v15_0 = myGlobalData.vPozicProtivnik15(i15, 0) : v15_1 = myGlobalData.vPozicProtivnik15(i15, 1) : v15_2 = myGlobalData.vPozicProtivnik15(i15, 2)
+                                        v15_6 = myGlobalData.vPozicProtivnik15(i15, 6) : v15_7 = myGlobalData.vPozicProtivnik15(i15, 7) : v15_3 = myGlobalData.vPozicProtivnik15(i15, 3)
+                                        If Not myGlobalData.f2.fAdvantage_prize_4Z(v15_6) And Not myGlobalData.f2.fAdvantage_prize_4Z(v15_7) Then
+                                            ' The second 15-row must start on v15_1 or v15_2. If
+                                            ' either of those equals v20_0, this can be the same row
                                             ' as the first one.
-                                            For a15 As Int32 = 0 To myGlobalData.vNumPozicProtivnik15 - 1
-                                                d3 = myGlobalData.vPozicProtivnik15(a15, 0)
-                                                Select Case d3
-                                                    Case zz33, zz44
-                                                        zzz3 = myGlobalData.vPozicProtivnik15(a15, 0) : zzz33 = myGlobalData.vPozicProtivnik15(a15, 1) : zzz44 = myGlobalData.vPozicProtivnik15(a15, 2)
-                                                        zzz7 = myGlobalData.vPozicProtivnik15(a15, 6) : zzz88 = myGlobalData.vPozicProtivnik15(a15, 7) : zzz77 = myGlobalData.vPozicProtivnik15(a15, 3)
+                                            For i15b As Int32 = 0 To myGlobalData.vNumPozicProtivnik15 - 1
+                                                vKey = myGlobalData.vPozicProtivnik15(i15b, 0)
+                                                Select Case vKey
+                                                    Case v15_1, v15_2
+                                                        v15b_0 = myGlobalData.vPozicProtivnik15(i15b, 0) : v15b_1 = myGlobalData.vPozicProtivnik15(i15b, 1) : v15b_2 = myGlobalData.vPozicProtivnik15(i15b, 2)
+                                                        v15b_6 = myGlobalData.vPozicProtivnik15(i15b, 6) : v15b_7 = myGlobalData.vPozicProtivnik15(i15b, 7) : v15b_3 = myGlobalData.vPozicProtivnik15(i15b, 3)
                                                         ' The two 15-rows must differ in column 3. Columns 6
                                                         ' and 7 of this row must also be clear under
                                                         ' fAdvantage_prize_4Z, like those of the first
                                                         ' 15-row.
-                                                        If zzz77 <> zz77 And Not myGlobalData.f2.fAdvantage_prize_4Z(zzz7) And Not myGlobalData.f2.fAdvantage_prize_4Z(zzz88) Then
-                                                            a41 = 0
-                                                            ' Picks the partner of d3 within the pair (zz33,
-                                                            ' zz44). For example, zz33 = 5, zz44 = 9 and d3 = 9
-                                                            ' gives ddd3 = 5. If zz33 equals zz44, the first
-                                                            ' test wins and ddd3 is that same cell. Checking a41
+                                                        If v15b_3 <> v15_3 And Not myGlobalData.f2.fAdvantage_prize_4Z(v15b_6) And Not myGlobalData.f2.fAdvantage_prize_4Z(v15b_7) Then
+                                                            vFound1 = 0
+                                                            ' Picks the partner of vKey within the pair (v15_1,
+                                                            ' v15_2). For example, v15_1 = 5, v15_2 = 9 and vKey = 9
+                                                            ' gives vOther15 = 5. If v15_1 equals v15_2, the first
+                                                            ' test wins and vOther15 is that same cell. Checking vFound1
                                                             ' before the second Select stops a second overwrite.
-                                                            If a41 = 0 Then
-                                                                ' d3 still holds the column 0 value just read in the
-                                                                ' a15 loop, because the a22 loop that reuses d3 has
+                                                            If vFound1 = 0 Then
+                                                                ' vKey still holds the column 0 value just read in the
+                                                                ' i15b loop, because the i20b loop that reuses vKey has
                                                                 ' not started yet.
-                                                                Select Case d3
-                                                                    Case zz33
-                                                                        ddd3 = zz44 : a41 = 1
+                                                                Select Case vKey
+                                                                    Case v15_1
+                                                                        vOther15 = v15_2 : vFound1 = 1
                                                                 End Select
                                                             End If
-                                                            If a41 = 0 Then
-                                                                Select Case d3
-                                                                    Case zz44
-                                                                        ddd3 = zz33 : a41 = 1
+                                                            If vFound1 = 0 Then
+                                                                Select Case vKey
+                                                                    Case v15_2
+                                                                        vOther15 = v15_1 : vFound1 = 1
                                                                 End Select
                                                             End If
-                                                            If a41 = 1 Then
-                                                                If Not myGlobalData.f2.fAdvantage_prize_4Z(ddd3) Then
-                                                                    ' The last 20-row must start on zzz33 or zzz44, the
+                                                            If vFound1 = 1 Then
+                                                                If Not myGlobalData.f2.fAdvantage_prize_4Z(vOther15) Then
+                                                                    ' The last 20-row must start on v15b_1 or v15b_2, the
                                                                     ' other side of the second 15-row.
-                                                                    For a22 As Int32 = 0 To myGlobalData.vNumPozicProtivnik20 - 1
-                                                                        d3 = myGlobalData.vPozicProtivnik20(a22, 0)
-                                                                        Select Case d3
-                                                                            Case zzz33, zzz44
-                                                                                zzzz3 = myGlobalData.vPozicProtivnik20(a22, 1)
-                                                                                zzzzz33 = myGlobalData.vPozicProtivnik20(a22, 0)
-                                                                                zzzzz44 = myGlobalData.vPozicProtivnik20(a22, 3) : zzzzz5 = myGlobalData.vPozicProtivnik20(a22, 4) : zzzzz66 = myGlobalData.vPozicProtivnik20(a22, 5)
+                                                                    For i20b As Int32 = 0 To myGlobalData.vNumPozicProtivnik20 - 1
+                                                                        vKey = myGlobalData.vPozicProtivnik20(i20b, 0)
+                                                                        Select Case vKey
+                                                                            Case v15b_1, v15b_2
+                                                                                v20b_1 = myGlobalData.vPozicProtivnik20(i20b, 1)
+                                                                                v20b_0 = myGlobalData.vPozicProtivnik20(i20b, 0)
+                                                                                v20b_3 = myGlobalData.vPozicProtivnik20(i20b, 3) : v20b_4 = myGlobalData.vPozicProtivnik20(i20b, 4) : v20b_5 = myGlobalData.vPozicProtivnik20(i20b, 5)
                                                                                 ' And binds before Or, so this matches a row holding
                                                                                 ' the same two cells as the first 20-row, in either
-                                                                                ' order. For example, (7, 3) matches z3 = 3, z33 =
+                                                                                ' order. For example, (7, 3) matches v20_0 = 3, v20_1 =
                                                                                 ' 7. The empty Then branch skips that row, so the
                                                                                 ' second link cannot reuse the first.
-                                                                                If zzzz3 = z3 And zzzzz33 = z33 Or zzzzz33 = z3 And zzzz3 = z33 Then
+                                                                                If v20b_1 = v20_0 And v20b_0 = v20_1 Or v20b_0 = v20_0 And v20b_1 = v20_1 Then
 
                                                                                 Else
                                                                                     ' Columns 3 to 5 are checked as one set against
-                                                                                    ' zzz77, so the order in which they are loaded does
+                                                                                    ' v15b_3, so the order in which they are loaded does
                                                                                     ' not matter.
-                                                                                    If zzz77 <> zzzzz44 And zzz77 <> zzzzz5 And zzz77 <> zzzzz66 And Not myGlobalData.f2.fAdvantage_prize_4Z(zzzz3) Then
-                                                                                        b44 = 0
-                                                                                        ' Same partner rule as a41, applied to (zzz33,
-                                                                                        ' zzz44): e33 becomes the cell of the pair that is
-                                                                                        ' not d3.
-                                                                                        If b44 = 0 Then
-                                                                                            Select Case d3
-                                                                                                Case zzz33
-                                                                                                    e33 = zzz44 : b44 = 1
+                                                                                    If v15b_3 <> v20b_3 And v15b_3 <> v20b_4 And v15b_3 <> v20b_5 And Not myGlobalData.f2.fAdvantage_prize_4Z(v20b_1) Then
+                                                                                        vFound2 = 0
+                                                                                        ' Same partner rule as vFound1, applied to (v15b_1,
+                                                                                        ' v15b_2): vOther15b becomes the cell of the pair that is
+                                                                                        ' not vKey.
+                                                                                        If vFound2 = 0 Then
+                                                                                            Select Case vKey
+                                                                                                Case v15b_1
+                                                                                                    vOther15b = v15b_2 : vFound2 = 1
                                                                                             End Select
                                                                                         End If
-                                                                                        If b44 = 0 Then
-                                                                                            Select Case d3
-                                                                                                Case zzz44
-                                                                                                    e33 = zzz33 : b44 = 1
+                                                                                        If vFound2 = 0 Then
+                                                                                            Select Case vKey
+                                                                                                Case v15b_2
+                                                                                                    vOther15b = v15b_1 : vFound2 = 1
                                                                                             End Select
                                                                                         End If
-                                                                                        If b44 = 1 Then
-                                                                                            If Not myGlobalData.f2.fAdvantage_prize_4Z(e33) Then
-                                                                                                ' The move is zz3, the column 0 cell of the first
-                                                                                                ' 15-row, which equals z3 and k3. It is not the
+                                                                                        If vFound2 = 1 Then
+                                                                                            If Not myGlobalData.f2.fAdvantage_prize_4Z(vOther15b) Then
+                                                                                                ' The move is v15_0, the column 0 cell of the first
+                                                                                                ' 15-row, which equals v20_0 and v30_0. It is not the
                                                                                                 ' 20-row cell that completed the chain.
-                                                                                                myGlobalData.vPozicIgrok = zz3
+                                                                                                myGlobalData.vPozicIgrok = v15_0
                                                                                                 ' The first complete chain wins. The row order of
                                                                                                 ' the tables therefore decides which move is chosen
                                                                                                 ' when several chains qualify.
@@ -151,91 +151,91 @@ Partial Public Class myPriv1
     ''' </summary>
     Private Sub fCombo46(ByVal n As Int32)
         '*** Долгожданный прорыв белых четвертых - Прорыв белых 4-ых - Прорыв белых четвертых - Прорыв белых четвертых ***
-        Dim d3, z3, z33, z44, z5, z66 As Int32
-        Dim zz3, zz33, zz44, zz7, zz88, zz77 As Int32
-        Dim zzz3, zzz33, zzz44, zzz7, zzz88, zzz77 As Int32
-        Dim b43, zzzzzz3, a41, ddd3 As Int32
-        Dim zzzz3, zzzzz33, zzzzz44, zzzzz5, zzzzz66, b44, e33 As Int32
+        Dim vKey, v20_0, v20_1, v20_3, v20_4, v20_5 As Int32
+        Dim v15_0, v15_1, v15_2, v15_6, v15_7, v15_3 As Int32
+        Dim v15b_0, v15b_1, v15b_2, v15b_6, v15b_7, v15b_3 As Int32
+        Dim vFound1Igrok, vOther15Igrok, vFound1, vOther15 As Int32
+        Dim v20b_1, v20b_0, v20b_4, v20b_3, v20b_5, vFound2, vOther15b As Int32
         ' The player block runs first. If it finds a move it exits, and the opponent block is
         ' never reached.
         If n = 2 Then
-            For a18 As Int32 = 0 To myGlobalData.vNumPozicIgrok20 - 1
-                z3 = myGlobalData.vPozicIgrok20(a18, 0)
-                z33 = myGlobalData.vPozicIgrok20(a18, 1)
-                z44 = myGlobalData.vPozicIgrok20(a18, 3) : z5 = myGlobalData.vPozicIgrok20(a18, 4) : z66 = myGlobalData.vPozicIgrok20(a18, 5)
-                If Not myGlobalData.f2.fAdvantage_loss(z33) Then
-                    For a17 As Int32 = 0 To myGlobalData.vNumPozicIgrok15 - 1
-                        d3 = myGlobalData.vPozicIgrok15(a17, 0)
-                        Select Case d3
-                            Case z3
-                                zz3 = myGlobalData.vPozicIgrok15(a17, 0) : zz33 = myGlobalData.vPozicIgrok15(a17, 1) : zz44 = myGlobalData.vPozicIgrok15(a17, 2)
-                                zz7 = myGlobalData.vPozicIgrok15(a17, 6) : zz88 = myGlobalData.vPozicIgrok15(a17, 7) : zz77 = myGlobalData.vPozicIgrok15(a17, 3)
+            For i20 As Int32 = 0 To myGlobalData.vNumPozicIgrok20 - 1
+                v20_0 = myGlobalData.vPozicIgrok20(i20, 0)
+                v20_1 = myGlobalData.vPozicIgrok20(i20, 1)
+                v20_3 = myGlobalData.vPozicIgrok20(i20, 3) : v20_4 = myGlobalData.vPozicIgrok20(i20, 4) : v20_5 = myGlobalData.vPozicIgrok20(i20, 5)
+                If Not myGlobalData.f2.fAdvantage_loss(v20_1) Then
+                    For i15 As Int32 = 0 To myGlobalData.vNumPozicIgrok15 - 1
+                        vKey = myGlobalData.vPozicIgrok15(i15, 0)
+                        Select Case vKey
+                            Case v20_0
+                                v15_0 = myGlobalData.vPozicIgrok15(i15, 0) : v15_1 = myGlobalData.vPozicIgrok15(i15, 1) : v15_2 = myGlobalData.vPozicIgrok15(i15, 2)
+                                v15_6 = myGlobalData.vPozicIgrok15(i15, 6) : v15_7 = myGlobalData.vPozicIgrok15(i15, 7) : v15_3 = myGlobalData.vPozicIgrok15(i15, 3)
                                 ' Unlike fProtection_4_Combo46, column 3 of the 15-row must also
                                 ' differ from columns 3 to 5 of the first 20-row.
-                                If zz77 <> z44 And zz77 <> z5 And zz77 <> z66 And Not myGlobalData.f2.fAdvantage_loss(zz7) And Not myGlobalData.f2.fAdvantage_loss(zz88) Then
-                                    For a15 As Int32 = 0 To myGlobalData.vNumPozicIgrok15 - 1
-                                        d3 = myGlobalData.vPozicIgrok15(a15, 0)
-                                        Select Case d3
-                                            Case zz33, zz44
-                                                zzz3 = myGlobalData.vPozicIgrok15(a15, 0) : zzz33 = myGlobalData.vPozicIgrok15(a15, 1) : zzz44 = myGlobalData.vPozicIgrok15(a15, 2)
-                                                zzz7 = myGlobalData.vPozicIgrok15(a15, 6) : zzz88 = myGlobalData.vPozicIgrok15(a15, 7) : zzz77 = myGlobalData.vPozicIgrok15(a15, 3)
+                                If v15_3 <> v20_3 And v15_3 <> v20_4 And v15_3 <> v20_5 And Not myGlobalData.f2.fAdvantage_loss(v15_6) And Not myGlobalData.f2.fAdvantage_loss(v15_7) Then
+                                    For i15b As Int32 = 0 To myGlobalData.vNumPozicIgrok15 - 1
+                                        vKey = myGlobalData.vPozicIgrok15(i15b, 0)
+                                        Select Case vKey
+                                            Case v15_1, v15_2
+                                                v15b_0 = myGlobalData.vPozicIgrok15(i15b, 0) : v15b_1 = myGlobalData.vPozicIgrok15(i15b, 1) : v15b_2 = myGlobalData.vPozicIgrok15(i15b, 2)
+                                                v15b_6 = myGlobalData.vPozicIgrok15(i15b, 6) : v15b_7 = myGlobalData.vPozicIgrok15(i15b, 7) : v15b_3 = myGlobalData.vPozicIgrok15(i15b, 3)
 
                                                 ' Column 3 must differ between the two 15-rows, and
                                                 ' columns 6 and 7 of the second row must be clear.
-                                                If zzz77 <> zz77 And Not myGlobalData.f2.fAdvantage_loss(zzz7) And Not myGlobalData.f2.fAdvantage_loss(zzz88) Then
-                                                    b43 = 0
-                                                    ' Picks the partner of d3 in (zz33, zz44). If the
+                                                If v15b_3 <> v15_3 And Not myGlobalData.f2.fAdvantage_loss(v15b_6) And Not myGlobalData.f2.fAdvantage_loss(v15b_7) Then
+                                                    vFound1Igrok = 0
+                                                    ' Picks the partner of vKey in (v15_1, v15_2). If the
                                                     ' two are equal, the first test wins.
-                                                    If b43 = 0 Then
-                                                        Select Case d3
-                                                            Case zz33
-                                                                zzzzzz3 = zz44 : b43 = 1
+                                                    If vFound1Igrok = 0 Then
+                                                        Select Case vKey
+                                                            Case v15_1
+                                                                vOther15Igrok = v15_2 : vFound1Igrok = 1
                                                         End Select
                                                     End If
-                                                    If b43 = 0 Then
-                                                        Select Case d3
-                                                            Case zz44
-                                                                zzzzzz3 = zz33 : b43 = 1
+                                                    If vFound1Igrok = 0 Then
+                                                        Select Case vKey
+                                                            Case v15_2
+                                                                vOther15Igrok = v15_1 : vFound1Igrok = 1
                                                         End Select
                                                     End If
-                                                    If b43 = 1 Then
-                                                        If Not myGlobalData.f2.fAdvantage_loss(zzzzzz3) Then
-                                                            For a22 As Int32 = 0 To myGlobalData.vNumPozicIgrok20 - 1
-                                                                d3 = myGlobalData.vPozicIgrok20(a22, 0)
-                                                                Select Case d3
-                                                                    Case zzz33, zzz44
-                                                                        zzzz3 = myGlobalData.vPozicIgrok20(a22, 1)
-                                                                        zzzzz5 = myGlobalData.vPozicIgrok20(a22, 3) : zzzzz44 = myGlobalData.vPozicIgrok20(a22, 4) : zzzzz66 = myGlobalData.vPozicIgrok20(a22, 5)
-                                                                        zzzzz33 = myGlobalData.vPozicIgrok20(a22, 0)
+                                                    If vFound1Igrok = 1 Then
+                                                        If Not myGlobalData.f2.fAdvantage_loss(vOther15Igrok) Then
+                                                            For i20b As Int32 = 0 To myGlobalData.vNumPozicIgrok20 - 1
+                                                                vKey = myGlobalData.vPozicIgrok20(i20b, 0)
+                                                                Select Case vKey
+                                                                    Case v15b_1, v15b_2
+                                                                        v20b_1 = myGlobalData.vPozicIgrok20(i20b, 1)
+                                                                        v20b_3 = myGlobalData.vPozicIgrok20(i20b, 3) : v20b_4 = myGlobalData.vPozicIgrok20(i20b, 4) : v20b_5 = myGlobalData.vPozicIgrok20(i20b, 5)
+                                                                        v20b_0 = myGlobalData.vPozicIgrok20(i20b, 0)
                                                                         ' Skips a 20-row holding the same pair as the first
                                                                         ' 20-row in either order, because And binds before
                                                                         ' Or.
-                                                                        If zzzz3 = z3 And zzzzz33 = z33 Or zzzzz33 = z3 And zzzz3 = z33 Then
+                                                                        If v20b_1 = v20_0 And v20b_0 = v20_1 Or v20b_0 = v20_0 And v20b_1 = v20_1 Then
                                                                         Else
-                                                                            ' Here column 3 loads into zzzzz5 and column 4 into
-                                                                            ' zzzzz44. All three are compared as one set, so the
+                                                                            ' Here column 3 loads into v20b_3 and column 4 into
+                                                                            ' v20b_4. All three are compared as one set, so the
                                                                             ' result is the same as in fProtection_4_Combo46.
-                                                                            If zzz77 <> zzzzz5 And zzz77 <> zzzzz44 And zzz77 <> zzzzz66 And Not myGlobalData.f2.fAdvantage_loss(zzzz3) Then
-                                                                                b44 = 0
-                                                                                If b44 = 0 Then
-                                                                                    Select Case d3
-                                                                                        Case zzz33
-                                                                                            e33 = zzz44 : b44 = 1
+                                                                            If v15b_3 <> v20b_3 And v15b_3 <> v20b_4 And v15b_3 <> v20b_5 And Not myGlobalData.f2.fAdvantage_loss(v20b_1) Then
+                                                                                vFound2 = 0
+                                                                                If vFound2 = 0 Then
+                                                                                    Select Case vKey
+                                                                                        Case v15b_1
+                                                                                            vOther15b = v15b_2 : vFound2 = 1
                                                                                     End Select
                                                                                 End If
-                                                                                If b44 = 0 Then
-                                                                                    Select Case d3
-                                                                                        Case zzz44
-                                                                                            e33 = zzz33 : b44 = 1
+                                                                                If vFound2 = 0 Then
+                                                                                    Select Case vKey
+                                                                                        Case v15b_2
+                                                                                            vOther15b = v15b_1 : vFound2 = 1
                                                                                     End Select
                                                                                 End If
-                                                                                If b44 = 1 Then
-                                                                                    If Not myGlobalData.f2.fAdvantage_loss(e33) Then
-                                                                                        ' The move is d3, the column 0 cell of the last
-                                                                                        ' 20-row, which is zzz33 or zzz44.
+                                                                                If vFound2 = 1 Then
+                                                                                    If Not myGlobalData.f2.fAdvantage_loss(vOther15b) Then
+                                                                                        ' The move is vKey, the column 0 cell of the last
+                                                                                        ' 20-row, which is v15b_1 or v15b_2.
                                                                                         ' fProtection_4_Combo46 answers with the chain start
                                                                                         ' instead.
-                                                                                        myGlobalData.vPozicIgrok = d3
+                                                                                        myGlobalData.vPozicIgrok = vKey
                                                                                         vFlag3 = 1 : Exit Sub
                                                                                     End If
                                                                                 End If
@@ -257,68 +257,68 @@ Partial Public Class myPriv1
         ' Mirror of the n = 2 block on the opponent tables, with fAdvantage_prize_4Z in place of
         ' fAdvantage_loss. The column layout is the same.
         If n = 1 Then
-            For a18 As Int32 = 0 To myGlobalData.vNumPozicProtivnik20 - 1
-                z3 = myGlobalData.vPozicProtivnik20(a18, 0)
-                z33 = myGlobalData.vPozicProtivnik20(a18, 1)
-                z44 = myGlobalData.vPozicProtivnik20(a18, 3) : z5 = myGlobalData.vPozicProtivnik20(a18, 4) : z66 = myGlobalData.vPozicProtivnik20(a18, 5)
-                If Not myGlobalData.f2.fAdvantage_prize_4Z(z33) Then
-                    For a17 As Int32 = 0 To myGlobalData.vNumPozicProtivnik15 - 1
-                        d3 = myGlobalData.vPozicProtivnik15(a17, 0)
-                        Select Case d3
-                            Case z3
-                                zz3 = myGlobalData.vPozicProtivnik15(a17, 0) : zz33 = myGlobalData.vPozicProtivnik15(a17, 1) : zz44 = myGlobalData.vPozicProtivnik15(a17, 2)
-                                zz7 = myGlobalData.vPozicProtivnik15(a17, 6) : zz88 = myGlobalData.vPozicProtivnik15(a17, 7) : zz77 = myGlobalData.vPozicProtivnik15(a17, 3)
-                                If zz77 <> z44 And zz77 <> z5 And zz77 <> z66 And Not myGlobalData.f2.fAdvantage_prize_4Z(zz7) And Not myGlobalData.f2.fAdvantage_prize_4Z(zz88) Then
-                                    For a15 As Int32 = 0 To myGlobalData.vNumPozicProtivnik15 - 1
-                                        d3 = myGlobalData.vPozicProtivnik15(a15, 0)
-                                        Select Case d3
-                                            Case zz33, zz44
-                                                zzz3 = myGlobalData.vPozicProtivnik15(a15, 0) : zzz33 = myGlobalData.vPozicProtivnik15(a15, 1) : zzz44 = myGlobalData.vPozicProtivnik15(a15, 2)
-                                                zzz7 = myGlobalData.vPozicProtivnik15(a15, 6) : zzz88 = myGlobalData.vPozicProtivnik15(a15, 7) : zzz77 = myGlobalData.vPozicProtivnik15(a15, 3)
-                                                If zzz77 <> zz77 And Not myGlobalData.f2.fAdvantage_prize_4Z(zzz7) And Not myGlobalData.f2.fAdvantage_prize_4Z(zzz88) Then
-                                                    a41 = 0
-                                                    If a41 = 0 Then
-                                                        Select Case d3
-                                                            Case zz33
-                                                                ddd3 = zz44 : a41 = 1
+            For i20 As Int32 = 0 To myGlobalData.vNumPozicProtivnik20 - 1
+                v20_0 = myGlobalData.vPozicProtivnik20(i20, 0)
+                v20_1 = myGlobalData.vPozicProtivnik20(i20, 1)
+                v20_3 = myGlobalData.vPozicProtivnik20(i20, 3) : v20_4 = myGlobalData.vPozicProtivnik20(i20, 4) : v20_5 = myGlobalData.vPozicProtivnik20(i20, 5)
+                If Not myGlobalData.f2.fAdvantage_prize_4Z(v20_1) Then
+                    For i15 As Int32 = 0 To myGlobalData.vNumPozicProtivnik15 - 1
+                        vKey = myGlobalData.vPozicProtivnik15(i15, 0)
+                        Select Case vKey
+                            Case v20_0
+                                v15_0 = myGlobalData.vPozicProtivnik15(i15, 0) : v15_1 = myGlobalData.vPozicProtivnik15(i15, 1) : v15_2 = myGlobalData.vPozicProtivnik15(i15, 2)
+                                v15_6 = myGlobalData.vPozicProtivnik15(i15, 6) : v15_7 = myGlobalData.vPozicProtivnik15(i15, 7) : v15_3 = myGlobalData.vPozicProtivnik15(i15, 3)
+                                If v15_3 <> v20_3 And v15_3 <> v20_4 And v15_3 <> v20_5 And Not myGlobalData.f2.fAdvantage_prize_4Z(v15_6) And Not myGlobalData.f2.fAdvantage_prize_4Z(v15_7) Then
+                                    For i15b As Int32 = 0 To myGlobalData.vNumPozicProtivnik15 - 1
+                                        vKey = myGlobalData.vPozicProtivnik15(i15b, 0)
+                                        Select Case vKey
+                                            Case v15_1, v15_2
+                                                v15b_0 = myGlobalData.vPozicProtivnik15(i15b, 0) : v15b_1 = myGlobalData.vPozicProtivnik15(i15b, 1) : v15b_2 = myGlobalData.vPozicProtivnik15(i15b, 2)
+                                                v15b_6 = myGlobalData.vPozicProtivnik15(i15b, 6) : v15b_7 = myGlobalData.vPozicProtivnik15(i15b, 7) : v15b_3 = myGlobalData.vPozicProtivnik15(i15b, 3)
+                                                If v15b_3 <> v15_3 And Not myGlobalData.f2.fAdvantage_prize_4Z(v15b_6) And Not myGlobalData.f2.fAdvantage_prize_4Z(v15b_7) Then
+                                                    vFound1 = 0
+                                                    If vFound1 = 0 Then
+                                                        Select Case vKey
+                                                            Case v15_1
+                                                                vOther15 = v15_2 : vFound1 = 1
                                                         End Select
                                                     End If
-                                                    If a41 = 0 Then
-                                                        Select Case d3
-                                                            Case zz44
-                                                                ddd3 = zz33 : a41 = 1
+                                                    If vFound1 = 0 Then
+                                                        Select Case vKey
+                                                            Case v15_2
+                                                                vOther15 = v15_1 : vFound1 = 1
                                                         End Select
                                                     End If
-                                                    If a41 = 1 Then
-                                                        If Not myGlobalData.f2.fAdvantage_prize_4Z(ddd3) Then
-                                                            For a22 As Int32 = 0 To myGlobalData.vNumPozicProtivnik20 - 1
-                                                                d3 = myGlobalData.vPozicProtivnik20(a22, 0)
-                                                                Select Case d3
-                                                                    Case zzz33, zzz44
-                                                                        zzzz3 = myGlobalData.vPozicProtivnik20(a22, 1)
-                                                                        zzzzz5 = myGlobalData.vPozicProtivnik20(a22, 3) : zzzzz44 = myGlobalData.vPozicProtivnik20(a22, 4) : zzzzz66 = myGlobalData.vPozicProtivnik20(a22, 5)
-                                                                        zzzzz33 = myGlobalData.vPozicProtivnik20(a22, 0)
-                                                                        If zzzz3 = z3 And zzzzz33 = z33 Or zzzzz33 = z3 And zzzz3 = z33 Then
+                                                    If vFound1 = 1 Then
+                                                        If Not myGlobalData.f2.fAdvantage_prize_4Z(vOther15) Then
+                                                            For i20b As Int32 = 0 To myGlobalData.vNumPozicProtivnik20 - 1
+                                                                vKey = myGlobalData.vPozicProtivnik20(i20b, 0)
+                                                                Select Case vKey
+                                                                    Case v15b_1, v15b_2
+                                                                        v20b_1 = myGlobalData.vPozicProtivnik20(i20b, 1)
+                                                                        v20b_3 = myGlobalData.vPozicProtivnik20(i20b, 3) : v20b_4 = myGlobalData.vPozicProtivnik20(i20b, 4) : v20b_5 = myGlobalData.vPozicProtivnik20(i20b, 5)
+                                                                        v20b_0 = myGlobalData.vPozicProtivnik20(i20b, 0)
+                                                                        If v20b_1 = v20_0 And v20b_0 = v20_1 Or v20b_0 = v20_0 And v20b_1 = v20_1 Then
                                                                         Else
-                                                                            If zzz77 <> zzzzz5 And zzz77 <> zzzzz44 And zzz77 <> zzzzz66 And Not myGlobalData.f2.fAdvantage_prize_4Z(zzzz3) Then
-                                                                                b44 = 0
-                                                                                If b44 = 0 Then
-                                                                                    Select Case d3
-                                                                                        Case zzz33
-                                                                                            e33 = zzz44 : b44 = 1
+                                                                            If v15b_3 <> v20b_3 And v15b_3 <> v20b_4 And v15b_3 <> v20b_5 And Not myGlobalData.f2.fAdvantage_prize_4Z(v20b_1) Then
+                                                                                vFound2 = 0
+                                                                                If vFound2 = 0 Then
+                                                                                    Select Case vKey
+                                                                                        Case v15b_1
+                                                                                            vOther15b = v15b_2 : vFound2 = 1
                                                                                     End Select
                                                                                 End If
-                                                                                If b44 = 0 Then
-                                                                                    Select Case d3
-                                                                                        Case zzz44
-                                                                                            e33 = zzz33 : b44 = 1
+                                                                                If vFound2 = 0 Then
+                                                                                    Select Case vKey
+                                                                                        Case v15b_2
+                                                                                            vOther15b = v15b_1 : vFound2 = 1
                                                                                     End Select
                                                                                 End If
-                                                                                If b44 = 1 Then
-                                                                                    If Not myGlobalData.f2.fAdvantage_prize_4Z(e33) Then
+                                                                                If vFound2 = 1 Then
+                                                                                    If Not myGlobalData.f2.fAdvantage_prize_4Z(vOther15b) Then
                                                                                         ' As in the player block, the chosen cell is the
                                                                                         ' start of the last 20-row.
-                                                                                        myGlobalData.vPozicIgrok = d3
+                                                                                        myGlobalData.vPozicIgrok = vKey
                                                                                         vFlag3 = 1 : Exit Sub
                                                                                     End If
                                                                                 End If
