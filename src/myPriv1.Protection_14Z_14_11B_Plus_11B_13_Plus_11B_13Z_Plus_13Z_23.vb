@@ -465,7 +465,6 @@ Partial Public Class myPriv1
                                                                                     For vVar9 = 0 To vNumPozicProtivnik20 - 1
                                                                                         vVar3 = vPozicProtivnik20(vVar9, 0)
                                                                                         If vVar3 = vN9 Then
-                                                                                            vVar3 = vPozicProtivnik20(vVar9, 0)
                                                                                             vN24 = vPozicProtivnik20(vVar9, 1)
                                                                                             vN25 = vPozicProtivnik20(vVar9, 3)
                                                                                             vN6 = vPozicProtivnik20(vVar9, 4)
