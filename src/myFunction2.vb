@@ -805,8 +805,8 @@ Public Class myFunction2
 
     ''' <summary>
     ''' Counts vpole2 cells equal to vSymbol in the square of half-width r around vPos1, excluding
-    ''' the centre. r 1 covers up to 8 cells and r 2 up to 24, while r 0 gives 0. Steps fZonaPole
-    ''' rejects with edge band r are skipped.
+    ''' the centre. r 1 covers up to 8 cells and r 2 up to 24, while r 0 gives 0. Cells off the
+    ''' board, or reached by wrapping round a side edge, are skipped.
     ''' </summary>
     Public Function fCountSymbolsInRadius(ByVal vPos1 As Int32, ByVal r As Int32, ByVal vSymbol As String) As Int32
         Dim vv1 As Int32
@@ -820,8 +820,9 @@ Public Class myFunction2
 
                 myGlobalData.vFStep = vSizePole2 * v1 + v2
                 myGlobalData.vvL = vPos1 + vFStep
+                myGlobalData.f.fRez_N(vSizePole2, vPos1)
+                If myGlobalData.f2.fZonaPole(myGlobalData.f.j + v1, myGlobalData.f.i + v2, vFStep, 1, r) Then Continue For
                 myGlobalData.f.fRez_N(vSizePole2, vvL)
-                If myGlobalData.f2.fZonaPole(myGlobalData.f.j, myGlobalData.f.i, vFStep, 0, r) Then Continue For
                 myGlobalData.s = vpole2(myGlobalData.f.j, myGlobalData.f.i)
                 If myGlobalData.s = vSymbol Then
                     vv1 += 1
@@ -848,8 +849,9 @@ Public Class myFunction2
 
                 myGlobalData.vFStep = vSizePole2 * v1 + v2
                 myGlobalData.vvL = vPos1 + vFStep
+                myGlobalData.f.fRez_N(vSizePole2, vPos1)
+                If myGlobalData.f2.fZonaPole(myGlobalData.f.j + v1, myGlobalData.f.i + v2, vFStep, 1, r) Then Continue For
                 myGlobalData.f.fRez_N(vSizePole2, vvL)
-                If myGlobalData.f2.fZonaPole(myGlobalData.f.j, myGlobalData.f.i, vFStep, 0, r) Then Continue For
                 myGlobalData.s = vpole4_1(myGlobalData.f.j, myGlobalData.f.i)
                 If myGlobalData.s = vSymbol Then
                     vv1 += 1
@@ -2410,7 +2412,7 @@ maz4567:
                 ' g is decomposed again on each pass because the target decomposition below
                 ' replaces f.j and f.i.
                 myGlobalData.f.fRez_N(vSizePole2, g)
-                If myGlobalData.f2.fZonaPole(myGlobalData.f.j, myGlobalData.f.i, vFStep, 0, 1) Then Exit For
+                If myGlobalData.f2.fZonaPole(myGlobalData.f.j, myGlobalData.f.i, vFStep, 0, 1) Then Continue For
                 vvG = g + vFStep
                 myGlobalData.f.fRez_N(vSizePole2, vvG)
                 If myGlobalData.f.j >= 0 And myGlobalData.f.j <= vSizePole2 - 1 And _
@@ -2548,15 +2550,15 @@ maz4567:
         i3 = i1 + i2
         j3 = j1 + j2
 
-        ' The carry adjustments apply only when st is 14 or -14. Other steps are judged by the
-        ' plain sums.
-        If i3 >= vSizePole And (st = -1 * 14 Or st = 1 * 14) Then
-            f_2.fRez_N(vSizePole, i3)
-            i3 = f_2.i
-            j3 = j3 + f_2.j
+        ' The carry adjustments apply only when st is vSizePole - 1 or its negative, one row and
+        ' one column the other way. fRez_N splits such a st·z one row short, so the column part is
+        ' always carried by one row. Other steps are judged by the plain sums.
+        If r1 > 0 And (st = -1 * (vSizePole - 1) Or st = 1 * (vSizePole - 1)) Then
+            i3 = i3 - vSizePole
+            j3 = j3 + 1
         End If
 
-        If i3 < 0 And i3 >= vSizePole * -1 And (st = -1 * 14 Or st = 1 * 14) Then
+        If r1 < 0 And (st = -1 * (vSizePole - 1) Or st = 1 * (vSizePole - 1)) Then
             i3 = i3 + vSizePole
             j3 = j3 - 1
         End If
