@@ -19,12 +19,12 @@ Partial Public Class myPriv1
                     myGlobalData.vFStep = myGlobalData.vSizePole2 * myGlobalData.vj + myGlobalData.vi
                     myGlobalData.vvL = vPosition + myGlobalData.vFStep
 
-                    myGlobalData.f.fRez_N(myGlobalData.vSizePole2, myGlobalData.vvL)
-                    ' Exit For leaves only the vi loop: the rest of that neighbour row is skipped,
-                    ' but the next row is still examined.
-                    If (myGlobalData.f2.fZonaPole(myGlobalData.f.j, myGlobalData.f.i, myGlobalData.vFStep, myGlobalData.z, 1)) = True Then
-                        Exit For
+                    myGlobalData.f.fRez_N(myGlobalData.vSizePole2, vPosition)
+                    ' Neighbours off the board, or reached by wrapping round a side edge, are skipped.
+                    If (myGlobalData.f2.fZonaPole(myGlobalData.f.j + myGlobalData.vj, myGlobalData.f.i + myGlobalData.vi, myGlobalData.vFStep, 1, 1)) = True Then
+                        Continue For
                     End If
+                    myGlobalData.f.fRez_N(myGlobalData.vSizePole2, myGlobalData.vvL)
                     myGlobalData.s = myGlobalData.vpole2(myGlobalData.f.j, myGlobalData.f.i)
                     If myGlobalData.s = vSymbol_1 Then myGlobalData.vKol = myGlobalData.vKol + 1
                 End If
@@ -199,11 +199,12 @@ Partial Public Class myPriv1
                         myGlobalData.vFStep = myGlobalData.vSizePole2 * myGlobalData.vj + myGlobalData.vi
                         myGlobalData.vvL = myGlobalData.vPozic + myGlobalData.vFStep
 
-                        myGlobalData.f.fRez_N(myGlobalData.vSizePole2, myGlobalData.vvL)
-                        ' As in fCountSymbols, only the rest of this neighbour row is skipped.
-                        If (myGlobalData.f2.fZonaPole(myGlobalData.f.j, myGlobalData.f.i, myGlobalData.vFStep, myGlobalData.z, 1)) = True Then
-                            Exit For
+                        myGlobalData.f.fRez_N(myGlobalData.vSizePole2, myGlobalData.vPozic)
+                        ' As in fCountSymbols.
+                        If (myGlobalData.f2.fZonaPole(myGlobalData.f.j + myGlobalData.vj, myGlobalData.f.i + myGlobalData.vi, myGlobalData.vFStep, 1, 1)) = True Then
+                            Continue For
                         End If
+                        myGlobalData.f.fRez_N(myGlobalData.vSizePole2, myGlobalData.vvL)
                         myGlobalData.s = myGlobalData.vpole4_1(myGlobalData.f.j, myGlobalData.f.i)
                         If myGlobalData.s = "B" Then myGlobalData.vKol = myGlobalData.vKol + 1
                     End If
