@@ -230,15 +230,8 @@ Partial Public Class myPriv1
                                                                                                                 ' Kletka_3I_15, the cell the count was taken around.
                                                                                                                 myGlobalData.vPozicIgrok = Kletka_2I_15
                                                                                                                 vFlag3 = 1
+                                                                                                                Exit Sub
                                                                                                             End If
-                                                                                                            ' This Exit Sub sits outside the count test. The
-                                                                                                            ' first vPozicProtivnik30 row that matches ends the
-                                                                                                            ' whole search even when fewer than Limit12 "."
-                                                                                                            ' cells were counted. In that case no later
-                                                                                                            ' candidate is tried, and vFlag3 and
-                                                                                                            ' myGlobalData.vPozicIgrok keep their previous
-                                                                                                            ' values.
-                                                                                                            Exit Sub
 
                                                                                                         End If
 
