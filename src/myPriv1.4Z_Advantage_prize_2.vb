@@ -62,10 +62,10 @@ Partial Public Class myPriv1
                                         vPozProtivn2G_2 = myGlobalData.vPozicIgrok15(kIg, 3)
                                         ' And evaluates every call even after one returns True,
                                         ' and AndAlso would skip the later calls if
-                                        ' fAdvantage_loss has side effects. Column 2 is read but
-                                        ' not tested.
+                                        ' fAdvantage_loss has side effects. Column 2 is tested
+                                        ' just below.
                                         If (myGlobalData.f2.fAdvantage_loss(vPozIgrok15_1) = False) And (myGlobalData.f2.fAdvantage_loss(vPozIgrok15_2) = False) And (myGlobalData.f2.fAdvantage_loss(vPozIgrok15_4) = False) And (myGlobalData.f2.fAdvantage_loss(vPozIgrok15_5) = False) Then
-                                            If myGlobalData.f2.fAdvantage_loss(vPos1_1) = False Then
+                                            If myGlobalData.f2.fAdvantage_loss(vPozIgrok15_3) = False Then
                                                 ' Only the existence of a matching vPozicProtivnik27
                                                 ' row matters here, and its columns are not tested.
                                                 For kProt = 0 To myGlobalData.vNumPozicProtivnik27 - 1
