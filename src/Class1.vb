@@ -556,7 +556,7 @@ L0:
     'Выход:
     'Целое число
     'Если на входе ошибка, то функция возвращает 0.
-    Public Function fBinToDec(ByVal vBin As String) As Integer
+    Public Function fBinToDec(ByVal vBin As String) As System.Numerics.BigInteger
         If vBin = "" Then
             Return 0
         End If
@@ -567,7 +567,7 @@ L0:
 
         vLenNumZnach = vBin.Length
         'Перевод в десятичное число
-        Dim vNumZnachDec As Integer
+        Dim vNumZnachDec As System.Numerics.BigInteger
         vNumZnachDec = 0
         For i As Integer = vLenNumZnach - 1 To 0 Step -1
             vSymbol = vBin.Substring(i, 1)
@@ -576,7 +576,7 @@ L0:
             End If
             vNum = Convert.ToInt32(vSymbol.ToString)
             vFlagKoef = vLenNumZnach - 1 - i
-            vNumZnachDec += vNum * (2 ^ vFlagKoef)
+            vNumZnachDec += vNum * System.Numerics.BigInteger.Pow(2, vFlagKoef)
         Next
 
         Return vNumZnachDec
