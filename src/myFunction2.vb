@@ -2273,12 +2273,13 @@ maz4567:
         Next
 
         vvNom = 0
-        For vvj = 0 To 999
+        ' A full list has no -1, so both scans also stop at the end of their array.
+        For vvj = 0 To Math.Min(999, vMas1.GetUpperBound(0))
             vPozic = vMas1(vvj)
             If vPozic = -1 Then Exit For
 
             vKol = 0
-            For vvi = 0 To 999
+            For vvi = 0 To Math.Min(999, vMas2.GetUpperBound(0) - 1)
                 ' Tip 1 does not compare the vMas2 element at the same index as the current vMas1
                 ' element. Tip 2 compares every element.
                 If vvj = vvi And tip = 1 Then Continue For
