@@ -13,7 +13,7 @@ Partial Public Class myPriv1
 
 
 		Dim k, kT, kIg, kProt As Integer
-		Dim vPos1, vPos1_1 As Integer
+		Dim vPos1 As Integer
 		Dim vPozProtivn1G, vPozProtivn1G_1, vPozProtivn2G_1, vPozProtivn2G_1_1, vPozProtivn2G_2 As Integer
 		Dim vPozProtivn15_1, vPozProtivn15_2, vPozProtivn15_3, vPozProtivn15_4 As Integer
 		Dim vPozProtivn15b_1, vPozProtivn15b_2, vPozProtivn15b_3, vPozProtivn15b_4 As Integer
